@@ -1,0 +1,4 @@
+Partial Class FrmInvoiceStructure
+    Inherits System.Windows.Forms.Form
+
+End Class

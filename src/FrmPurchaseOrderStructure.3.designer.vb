@@ -1,0 +1,4 @@
+Partial Class FrmPurchaseOrderStructure
+    Inherits System.Windows.Forms.Form
+
+End Class

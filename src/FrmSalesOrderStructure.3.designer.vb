@@ -1,0 +1,4 @@
+Partial Class FrmSalesOrderStructure
+    Inherits System.Windows.Forms.Form
+
+End Class

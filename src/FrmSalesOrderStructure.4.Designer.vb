@@ -1,0 +1,5 @@
+Partial Class FrmSalesOrderStructure
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents TxtIFOrderOrProforma As System.Windows.Forms.TextBox
+End Class

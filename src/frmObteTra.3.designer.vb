@@ -1,0 +1,52 @@
+Partial Class FrmObteTra
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Label2 As Label
+    Friend WithEvents TxtBoxSuccessPath As TextBox
+    Friend WithEvents Btn_Browse_Failed As Button
+    Friend WithEvents Label1 As Label
+    Friend WithEvents TxtBoxFailedPath As TextBox
+    Friend WithEvents Label19 As Label
+    Friend WithEvents TxtBoxInterval As TextBox
+    Friend WithEvents Btn_Browse_Import As Button
+    Friend WithEvents Label17 As Label
+    Friend WithEvents TxtBoxImportPath As TextBox
+    Friend WithEvents ListBoxBatchResults As ListBox
+    Friend WithEvents ChKBoxTransimport As CheckBox
+    Friend WithEvents ChkBoxPurchaseOrder As CheckBox
+    Friend WithEvents ChkBoxSalesOrder As CheckBox
+    Friend WithEvents ChkBoxCustomer As CheckBox
+    Friend WithEvents BtnCustomerStructure As Button
+    Friend WithEvents BtnInvoiceStructure As Button
+    Friend WithEvents BtnPurchaseOrderStructure As Button
+    Friend WithEvents BtnSalesOrderStructure As Button
+    Friend WithEvents OpenImportFile As OpenFileDialog
+    Friend WithEvents BtnTransStructure As Button
+    Friend WithEvents BtnExportToFile As Button
+    Friend WithEvents Label8 As Label
+    Friend WithEvents TxtBoxTransactionFolder As TextBox
+    Friend WithEvents Label5 As Label
+    Friend WithEvents TxtBoxSupplierFolder As TextBox
+    Friend WithEvents Label4 As Label
+    Friend WithEvents TxtBoxCustomerFolder As TextBox
+    Friend WithEvents DataGridValidation As DataGridView
+    Friend WithEvents DataGridImport As DataGridView
+    Friend WithEvents Label9 As Label
+    Friend WithEvents BtnLogFileBrowse As Button
+    Friend WithEvents TxtLogFileLocation As TextBox
+    Friend WithEvents LblRecordCounter As Label
+    Friend WithEvents BtnCheckSno As Button
+    Friend WithEvents BtnViewTotals As Button
+    Friend WithEvents TxtBoxInvoiceFolder As TextBox
+    Friend WithEvents Label3 As Label
+    Friend WithEvents Label10 As Label
+    Friend WithEvents TxtBoxPurchaseOrderFolder As TextBox
+    Friend WithEvents Label11 As Label
+    Friend WithEvents TxtBoxSalesOrderFolder As TextBox
+    Friend WithEvents BtnExportBatchResults As Button
+    Friend WithEvents ChkBoxDirectDebit As CheckBox
+    Friend WithEvents ChkBoxNCALL As CheckBox
+    Friend WithEvents BtnExportValidationResults As Button
+    Friend WithEvents BtnExportImportResults As Button
+    Friend WithEvents BtnNCALLStructure As Button
+End Class

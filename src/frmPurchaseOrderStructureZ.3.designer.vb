@@ -1,0 +1,4 @@
+Partial Class frmPurchaseOrderStructureZ
+    Inherits System.Windows.Forms.Form
+
+End Class
