@@ -47,7 +47,7 @@ Partial Public Class FrmObteTra
         dtImport.Rows.Add(rowImport)
 
     End Sub
-    Sub SubWriteError(ByVal strError, ByVal strRow, ByVal strCol)
+    Sub SubWriteError(ByVal strError, Optional ByVal strRow = "", Optional ByVal strCol = "")
 
         ' dtValidation needs at least three columns: error, row and column.
         rowValidation = dtValidation.NewRow

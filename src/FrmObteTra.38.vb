@@ -137,17 +137,6 @@ Partial Public Class FrmObteTra
     Dim NoOfFilesFailed As Decimal = 0
     Public bZtech As Boolean = False
     Public StrSelectedSageDataPath As String = ""
-    ''' <summary>
-    ''' The return value is an HRESULT, where 0 means success.
-    ''' </summary>
-    Public Declare Function CoCreateInstance Lib "ole32.Dll" (ByRef clsid As System.Guid, <MarshalAs(UnmanagedType.IUnknown)> ByVal inner As Object, ByVal context As UInt32, ByRef uuid As System.Guid, <MarshalAs(UnmanagedType.IUnknown), Out()> ByRef rReturnedComObject As Object) As UInt32
-
-
-    <DllImport("ole32.dll")> _
-    Private Shared Function CLSIDFromProgID(<MarshalAs(UnmanagedType.LPWStr)> ByVal lpszProgID As String, _
-           <Out()> ByRef pclsid As System.Guid) As Integer
-
-    End Function ' CLSIDFromProgID        
     Sub New()
 
         ' This call is required by the Windows Form Designer.

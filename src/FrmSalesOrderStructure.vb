@@ -1,6 +1,5 @@
 Imports System
 Imports System.Environment
-Imports System.String
 Imports System.Data.SqlClient
 Imports System.Runtime.InteropServices
 Imports System.Math
