@@ -55,7 +55,7 @@ Partial Public Class frmBOMStructure
 
         tmpstr = ""
         tmpstr = System.IO.Path.GetDirectoryName(Application.ExecutablePath)
-        tmpstr = tmpstr & "\Config\BFBOMCFG.CII"
+        tmpstr = tmpstr & "\config\BFBOMCFG.CII"
 
         If FrmObteTra.FileExists(tmpstr) Then
             'Ok file Exists

@@ -535,7 +535,7 @@ exit_label:
         strDefCritFullpath = ""
         ' Creates a default settings file on first run, so that fLoadfields always has a file to
         ' read.
-        strDefCritFullpath = Path.GetDirectoryName(Application.ExecutablePath) & "\Config\DFCFG.CII"
+        strDefCritFullpath = Path.GetDirectoryName(Application.ExecutablePath) & "\config\DFCFG.CII"
         If FrmObteTra.FileExists(strDefCritFullpath) = True Then
         Else
             FrmObteTra.MakeFile(strDefCritFullpath)

@@ -536,7 +536,7 @@ Partial Public Class FrmInvoiceStructure
 
         ' The layout file sits in a Config folder below the program's own folder, so every run of
         ' this copy of the program starts from the same saved layout.
-        FullPathAndFileName = System.IO.Path.GetDirectoryName(Application.ExecutablePath) & "\Config\IFCFG.CII"
+        FullPathAndFileName = System.IO.Path.GetDirectoryName(Application.ExecutablePath) & "\config\IFCFG.CII"
 
 
         ' When the file is missing, a blank one is created before loading so fLoadfields has a

@@ -95,7 +95,7 @@ Partial Public Class FrmObteTra
             If FolderExists(System.IO.Path.GetDirectoryName(Application.ExecutablePath) & "\config") = True Then
 
             Else
-                MakeFolder(System.IO.Path.GetDirectoryName(Application.ExecutablePath) & "\Config")
+                MakeFolder(System.IO.Path.GetDirectoryName(Application.ExecutablePath) & "\config")
             End If
             ' bFirstRun is True only when bfImports.cfg is missing at start-up.
             bFirstRun = False

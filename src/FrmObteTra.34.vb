@@ -464,7 +464,7 @@ Partial Public Class FrmObteTra
     End Function
     Public Function MakeFile(ByVal FileFullPath As String) As Boolean
         Dim oFInfo As New System.IO.FileInfo(FileFullPath)
-        oFInfo.CreateText()
+        oFInfo.CreateText().Close()
         oFInfo = Nothing
     End Function
     ''' <summary>

@@ -503,7 +503,7 @@ Partial Public Class FrmPurchaseOrderStructure
         Dim intSetting As Integer
         ' The path is built from the executable's folder, not the current directory, so the same
         ' file is found however the program is started.
-        strPath = System.IO.Path.GetDirectoryName(Application.ExecutablePath) & "\Config\POFCFG.CII"
+        strPath = System.IO.Path.GetDirectoryName(Application.ExecutablePath) & "\config\POFCFG.CII"
         ' On first use the blank settings file is written here. On later runs the existing file is
         ' read as is.
         If FrmObteTra.FileExists(strPath) Then

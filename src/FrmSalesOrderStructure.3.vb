@@ -390,7 +390,7 @@ Partial Public Class FrmSalesOrderStructure
         Dim file As System.IO.StreamReader
         ' The path is built from the executable's folder, not the working directory, so the same
         ' file is used however the program is started.
-        FullPath = System.IO.Path.GetDirectoryName(Application.ExecutablePath) & "\Config\" & "SOFCFG.CII"
+        FullPath = System.IO.Path.GetDirectoryName(Application.ExecutablePath) & "\config\" & "SOFCFG.CII"
 
         ' The default file is written only when FrmObteTra.FileExists reports the file missing. An
         ' existing mapping is never overwritten by opening the form.

@@ -565,7 +565,7 @@ PROC_EXIT:
         bREgisteredforRB = False
         'Read in the configuration details first of all
 
-        strSFCFGFile = System.IO.Path.GetDirectoryName(Application.ExecutablePath) & "\Config\SNCFG.CII"
+        strSFCFGFile = System.IO.Path.GetDirectoryName(Application.ExecutablePath) & "\config\SNCFG.CII"
 
         If FrmObteTra.FileExists(strSFCFGFile) = True Then
             'Do nothing as the file exists.

@@ -987,7 +987,7 @@ Public Class frmCustomerStructure
         ' This is the same file Save writes to. The folder name differs only in case, which
         ' Windows paths ignore.
         Strfilepath = System.IO.Path.GetDirectoryName(Application.ExecutablePath) & _
-            "\Config\CFCFG.CII"
+            "\config\CFCFG.CII"
         ' When the settings file is absent, one is created and filled first, so the load below has
         ' a file to read.
         If FrmObteTra.FileExists(Strfilepath) Then

@@ -565,7 +565,7 @@ Partial Public Class frmNCALLStructure
         Dim strpath As String = ""
         ' The settings file sits in a Config folder next to the executable, so everyone who runs
         ' this install shares one file.
-        strpath = System.IO.Path.GetDirectoryName(Application.ExecutablePath) & "\Config\NFCFG.CII"
+        strpath = System.IO.Path.GetDirectoryName(Application.ExecutablePath) & "\config\NFCFG.CII"
         ' A missing file is created and filled with defaults before loading, so fLoadfields has a
         ' file to open on first run.
         If FrmObteTra.FileExists(strpath) Then

@@ -24,7 +24,7 @@ Public Class frmPriceListStructure
         ' If the config file does not exist - it will be created with blank lines
         '
         strpath = ""
-        strpath = Path.GetDirectoryName(Application.ExecutablePath) & "\Config\PFCFG.CII"
+        strpath = Path.GetDirectoryName(Application.ExecutablePath) & "\config\PFCFG.CII"
         If FrmObteTra.FileExists(strpath) Then
         Else
             FrmObteTra.MakeFile(strpath)

@@ -379,7 +379,7 @@ Partial Public Class frmPurchaseOrderStructureZ
         Dim FilepathStr As String = ""
         ' The settings file lives in a Config folder beside the running executable. For a program
         ' folder holding the executable, the path is that folder plus Config\POFCFG.CII.
-        FilepathStr = System.IO.Path.GetDirectoryName(Application.ExecutablePath) + "\Config\" & "POFCFG.CII"
+        FilepathStr = System.IO.Path.GetDirectoryName(Application.ExecutablePath) + "\config\" & "POFCFG.CII"
         ' When no settings file exists, one is made and filled with blank lines so the load below
         ' always has a file to read.
         If FrmObteTra.FileExists(FilepathStr) Then

@@ -17,7 +17,7 @@ Partial Public Class frmStockStructure
         strStockStructure = ""
         strStockStructure = _
                 System.IO.Path.GetDirectoryName(System.Windows.Forms.Application.ExecutablePath) & _
-                "\Config\BFSTOCKCFG.CII"
+                "\config\BFSTOCKCFG.CII"
 
         '2]if not exists then
         '      Create new file

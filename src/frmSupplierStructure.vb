@@ -941,7 +941,7 @@ Public Class frmSupplierStructure
         Dim FWriter As System.IO.StreamWriter
         ' Windows paths are not case-sensitive, so "\Config\" here and "\config\" in
         ' BtnSFSave_Click name the same SFCFG.CII file.
-        strpath = System.IO.Path.GetDirectoryName(Application.ExecutablePath) & "\Config\SFCFG.CII"
+        strpath = System.IO.Path.GetDirectoryName(Application.ExecutablePath) & "\config\SFCFG.CII"
 
         ' On first run the default file is created, so that fLoadfields below always has a file to
         ' open.

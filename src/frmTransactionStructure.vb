@@ -688,7 +688,7 @@ finish:
         End If
         'read in the parameters from settings file
 
-        strFilename = Path.GetDirectoryName(Application.ExecutablePath) + "\Config\TFCFG.CII"
+        strFilename = Path.GetDirectoryName(Application.ExecutablePath) + "\config\TFCFG.CII"
 
 
         If FrmObteTra.FileExists(strFilename) Then
