@@ -83,6 +83,7 @@ Partial Public Class FrmObteTra
 
         ' The failed folder for each type must exist before a rejected file can be moved into
         ' it and its .TXT error log written beside it.
+        If Not FolderExists(TxtBoxFailedPath.Text & "\Logon Failures") Then MakeFolder(TxtBoxFailedPath.Text & "\Logon Failures")
         If Not FolderExists(TxtBoxFailedPath.Text & "\" & TxtBoxSupplierFolder.Text) Then MakeFolder(TxtBoxFailedPath.Text & "\" & TxtBoxSupplierFolder.Text)
         If Not FolderExists(TxtBoxFailedPath.Text & "\" & TxtBoxTransactionFolder.Text) Then MakeFolder(TxtBoxFailedPath.Text & "\" & TxtBoxTransactionFolder.Text)
         If Not FolderExists(TxtBoxFailedPath.Text & "\" & TxtBoxCustomerFolder.Text) Then MakeFolder(TxtBoxFailedPath.Text & "\" & TxtBoxCustomerFolder.Text)
@@ -300,7 +301,7 @@ Partial Public Class FrmObteTra
                                 IO.File.Move(strCopyFromPath, strCopyToPath)
                             Catch ex As Exception
                                 Do While System.IO.File.Exists(strCopyToPath)
-                                    strCopyToPath = TxtBoxSuccessPath.Text & "\" & TxtBoxCustomerFolder.Text & "\" & Date.Today.Day & Date.Today.Month & Date.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirSupplierfiles.ToString
+                                    strCopyToPath = TxtBoxSuccessPath.Text & "\" & TxtBoxCustomerFolder.Text & "\" & Date.Today.Day & Date.Today.Month & Date.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirCUSTOMERfiles.ToString
                                 Loop
                             End Try
                         End If
@@ -390,7 +391,7 @@ Partial Public Class FrmObteTra
                                 IO.File.Move(strCopyFromPath, strCopyToPath)
                             Catch ex As Exception
                                 Do While System.IO.File.Exists(strCopyToPath)
-                                    strCopyToPath = TxtBoxSuccessPath.Text & "\" & TxtBoxTransactionFolder.Text & "\" & Date.Today.Day & Date.Today.Month & Date.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirSupplierfiles.ToString
+                                    strCopyToPath = TxtBoxSuccessPath.Text & "\" & TxtBoxTransactionFolder.Text & "\" & Date.Today.Day & Date.Today.Month & Date.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirTRANSfiles.ToString
                                 Loop
                             End Try
 
@@ -473,7 +474,7 @@ Partial Public Class FrmObteTra
                                 IO.File.Move(strCopyFromPath, strCopyToPath)
                             Catch ex As Exception
                                 Do While System.IO.File.Exists(strCopyToPath)
-                                    strCopyToPath = TxtBoxSuccessPath.Text & "\" & TxtBoxSalesOrderFolder.Text & "\" & System.DateTime.Today.Day & System.DateTime.Today.Month & System.DateTime.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirSupplierfiles.ToString
+                                    strCopyToPath = TxtBoxSuccessPath.Text & "\" & TxtBoxSalesOrderFolder.Text & "\" & System.DateTime.Today.Day & System.DateTime.Today.Month & System.DateTime.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirSALESORDERfiles.ToString
                                 Loop
                             End Try
 
@@ -570,7 +571,7 @@ Partial Public Class FrmObteTra
                                 IO.File.Move(strCopyFromPath, strCopyToPath)
                             Catch ex As Exception
                                 Do While System.IO.File.Exists(strCopyToPath)
-                                    strCopyToPath = TxtBoxSuccessPath.Text & "\" & TxtBoxPurchaseOrderFolder.Text & "\" & System.DateTime.Today.Day & System.DateTime.Today.Month & System.DateTime.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirSupplierfiles.ToString
+                                    strCopyToPath = TxtBoxSuccessPath.Text & "\" & TxtBoxPurchaseOrderFolder.Text & "\" & System.DateTime.Today.Day & System.DateTime.Today.Month & System.DateTime.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirPURCHASEORDERfiles.ToString
                                 Loop
                             End Try
 
@@ -659,7 +660,7 @@ Partial Public Class FrmObteTra
                                 IO.File.Move(strCopyFromPath, strCopyToPath)
                             Catch ex As Exception
                                 Do While System.IO.File.Exists(strCopyToPath)
-                                    strCopyToPath = TxtBoxSuccessPath.Text & "\" & TxtBoxInvoiceFolder.Text & "\" & System.DateTime.Today.Day & System.DateTime.Today.Month & System.DateTime.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirSupplierfiles.ToString
+                                    strCopyToPath = TxtBoxSuccessPath.Text & "\" & TxtBoxInvoiceFolder.Text & "\" & System.DateTime.Today.Day & System.DateTime.Today.Month & System.DateTime.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirINVOICEfiles.ToString
                                 Loop
                             End Try
 
@@ -749,7 +750,7 @@ Partial Public Class FrmObteTra
                                 IO.File.Move(strCopyFromPath, strCopyToPath)
                             Catch ex As Exception
                                 Do While System.IO.File.Exists(strCopyToPath)
-                                    strCopyToPath = TxtBoxSuccessPath.Text & "\" & TxtBoxDirectDebitFolder.Text & "\" & System.DateTime.Today.Day & System.DateTime.Today.Month & System.DateTime.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirSupplierfiles.ToString
+                                    strCopyToPath = TxtBoxSuccessPath.Text & "\" & TxtBoxDirectDebitFolder.Text & "\" & System.DateTime.Today.Day & System.DateTime.Today.Month & System.DateTime.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirDIRECTDEBITfiles.ToString
                                 Loop
                             End Try
 
@@ -838,7 +839,7 @@ Partial Public Class FrmObteTra
                                 IO.File.Move(strCopyFromPath, strCopyToPath)
                             Catch ex As Exception
                                 Do While System.IO.File.Exists(strCopyToPath)
-                                    strCopyToPath = TxtBoxSuccessPath.Text & "\" & TxtBoxNCALLFolder.Text & "\" & System.DateTime.Today.Day & System.DateTime.Today.Month & System.DateTime.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirSupplierfiles.ToString
+                                    strCopyToPath = TxtBoxSuccessPath.Text & "\" & TxtBoxNCALLFolder.Text & "\" & System.DateTime.Today.Day & System.DateTime.Today.Month & System.DateTime.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirNCALLfiles.ToString
                                 Loop
                             End Try
 

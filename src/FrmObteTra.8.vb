@@ -217,6 +217,7 @@ Partial Public Class FrmObteTra
                         BtnBatch.Refresh()
                         BatchStopPressed = False
                         bBatchRunning = True
+                        bBatchInProgress = True
                         folderFailed = Nothing
                         folderSuccess = Nothing
 
@@ -268,6 +269,7 @@ Partial Public Class FrmObteTra
             BtnBatch.Text = "&Start"
             BtnBatch.Refresh()
             bBatchRunning = False
+            bBatchInProgress = False
             BatchStopPressed = True
             Me.ListBoxBatchResults.Items.Add("Batch Processing Stopped " & Date.Today & " " & TimeOfDay)
             System.Windows.Forms.Application.DoEvents()
