@@ -58,10 +58,10 @@ Partial Public Class FrmObteTra
                 ' A quote that opens the line is always dropped.
                 If counter = 1 Then
                 Else
-                    ' On the last character, the quote is dropped only when a comma comes just
+                    ' On the last character, the quote is dropped unless a comma comes just
                     ' before it.
                     If counter + 1 > Len(parsedstring2) Then
-                        If Mid(parsedstring2, counter - 1, 1) = "," Then
+                        If Mid(parsedstring2, counter - 1, 1) <> "," Then
 
                         Else
                             parsedstring3 = parsedstring3 & CStr(Mid(parsedstring2, counter, 1))
