@@ -275,7 +275,6 @@ Partial Public Class FrmObteTra
                     strPayBank = Trim(fSOColumn(strAryLine, frm2.TxtIFPaymentBankAccount))
                 End If
 
-AddLines:
                 ' Every line adds exactly one item to the current order.
                 oSOPItem = oSOPPost.Items.Add
                 blnLineFields = True
