@@ -49,9 +49,8 @@ Public Class SettingsTests
     <Fact>
     Public Sub StoredLayoutIsRestored()
         TestProgram.Main()
-        Dim layout As New EllaZo.frmCustomerStructure()
+        Dim layout = OnUi(Function() New EllaZo.frmCustomerStructure())
         Dim name = "Stored" & DateTime.Now.Ticks
-        Dim ok As Boolean = False
         DialogHandler = Function(dialog)
                             Dim box = dialog.Controls.OfType(Of TextBox)().FirstOrDefault()
                             If box Is Nothing Then Return False
