@@ -177,4 +177,29 @@ Public Module TestProgram
         End While
         Return condition()
     End Function
+
+    Private SageFolder As String
+
+    ''' <summary>
+    ''' Points the program at a copy of the sample Sage folder (stubs/SampleSage, one copy a test
+    ''' run) as a user does: company path typed, its company ticked, user MANAGER / letmein.
+    ''' </summary>
+    Public Sub UseSampleCompany(form As EllaZo.FrmObteTra)
+        If SageFolder Is Nothing Then
+            SageFolder = Path.Combine(Path.GetTempPath(), "EllaZoSage" & DateTime.Now.Ticks)
+            Dim sample = Path.GetFullPath(Path.Combine(ExeFolder, "../../../../../stubs/SampleSage"))
+            For Each source In Directory.GetFiles(sample, "*", SearchOption.AllDirectories)
+                Dim target = SageFolder & source.Substring(sample.Length)
+                Directory.CreateDirectory(Path.GetDirectoryName(target))
+                File.Copy(source, target)
+            Next
+            File.WriteAllText(SageFolder & "/COMPANY", SageFolder & "/Company.000" & vbCrLf)
+        End If
+        SetText(form, "TxtPathToCompanyFile", SageFolder)
+        Dim grid = CType(Member(form, "DataGridCompanies"), DataGridView)
+        OnUi(Sub() grid.Rows(0).Cells(0).Value = True)
+        CallMethod(form, "DataGridCompanies_CellContentClick", grid, New DataGridViewCellEventArgs(0, 0))
+        SetText(form, "MskTxtBoxSage50UserName", "MANAGER")
+        SetText(form, "MskTxtBoxSage50Password", "letmein")
+    End Sub
 End Module
