@@ -1205,18 +1205,18 @@ Partial Public Class FrmObteTra
                         End If
 
                     End If
-                    If IsDBNull(oSourceFile.TxtNFMessagesRelayedCostPer.Text) Then
+                    If IsDBNull(oSourceFile.TxtMessagesFaxedCostPerMsgFaxed.Text) Then
 
                     Else
-                        If oSourceFile.TxtNFMessagesRelayedCostPer.Text = Nothing Then
+                        If oSourceFile.TxtMessagesFaxedCostPerMsgFaxed.Text = Nothing Then
                         Else
-                            If Len(oSourceFile.TxtNFMessagesRelayedCostPer.Text) = 0 Then
+                            If Len(oSourceFile.TxtMessagesFaxedCostPerMsgFaxed.Text) = 0 Then
 
                             Else
-                                If IsNumeric(aTextArray(CInt(oSourceFile.TxtNFMessagesRelayedCostPer.Text))) = False Then
-                                    SubWriteError("Messages Faxed cost per call must be numeric   ", iLineNo, oSourceFile.TxtNFMessagesRelayedCostPer.Text)
+                                If IsNumeric(aTextArray(CInt(oSourceFile.TxtMessagesFaxedCostPerMsgFaxed.Text))) = False Then
+                                    SubWriteError("Messages Faxed cost per call must be numeric   ", iLineNo, oSourceFile.TxtMessagesFaxedCostPerMsgFaxed.Text)
                                 Else
-                                    decMessagesFaxedCostPerMessageEmailed = CDec(aTextArray(CInt(oSourceFile.TxtNFMessagesRelayedCostPer.Text)))
+                                    decMessagesFaxedCostPerMessageEmailed = CDec(aTextArray(CInt(oSourceFile.TxtMessagesFaxedCostPerMsgFaxed.Text)))
                                 End If
 
                             End If
@@ -1418,18 +1418,18 @@ Partial Public Class FrmObteTra
 
                     End If
 
-                    If IsDBNull(oSourceFile.TxtNFMessagesRelayedTotalCost.Text) Then
+                    If IsDBNull(oSourceFile.TxtMessagesRelayedCharged.Text) Then
 
                     Else
-                        If oSourceFile.TxtNFMessagesRelayedTotalCost.Text = Nothing Then
+                        If oSourceFile.TxtMessagesRelayedCharged.Text = Nothing Then
                         Else
-                            If Len(oSourceFile.TxtNFMessagesRelayedTotalCost.Text) = 0 Then
+                            If Len(oSourceFile.TxtMessagesRelayedCharged.Text) = 0 Then
 
                             Else
-                                If IsNumeric(aTextArray(CInt(oSourceFile.TxtNFMessagesRelayedTotalCost.Text))) = False Then
-                                    SubWriteError("Messages relayed charged must be numeric   ", iLineNo, oSourceFile.TxtNFMessagesRelayedTotalCost.Text)
+                                If IsNumeric(aTextArray(CInt(oSourceFile.TxtMessagesRelayedCharged.Text))) = False Then
+                                    SubWriteError("Messages relayed charged must be numeric   ", iLineNo, oSourceFile.TxtMessagesRelayedCharged.Text)
                                 Else
-                                    intMessagesRelayedCharged = CInt(aTextArray(CInt(oSourceFile.TxtNFMessagesRelayedTotalCost.Text)))
+                                    intMessagesRelayedCharged = CInt(aTextArray(CInt(oSourceFile.TxtMessagesRelayedCharged.Text)))
 
                                 End If
 

@@ -618,9 +618,9 @@ Partial Public Class FrmObteTra
 
         End Try
         ' Strfeatures holds up to two two-character codes, at positions 1 and 3, and each code is
-        ' checked in both positions. PACFG.CII must exist whenever code 01 is present; its first
-        ' two lines are heading lines and the default location.
-        If Mid(Strfeatures, 1, 2) = "01" Or Mid(Strfeatures, 3, 2) = "01" Then
+        ' checked in both positions. With code 01, PACFG.CII (saved by the JalmeTor form) is read
+        ' when it exists; its first two lines are heading lines and the default location.
+        If (Mid(Strfeatures, 1, 2) = "01" Or Mid(Strfeatures, 3, 2) = "01") And FileExists(System.IO.Path.GetDirectoryName(Application.ExecutablePath) & "\config\PACFG.CII") Then
             pa4youfullpath = System.IO.Path.GetDirectoryName(Application.ExecutablePath) & "\config\PACFG.CII"
             objStreamReader = New StreamReader(pa4youfullpath)
             JalmeTorTxtNoOfHeadingLines = objStreamReader.ReadLine

@@ -343,7 +343,7 @@ errorhand:
 
             ' The settings file is only read when connected. Otherwise the location box keeps
             ' whatever it already held.
-            fLoadfields(strpath)
+            If FrmObteTra.FileExists(strpath) Then fLoadfields(strpath)
         End If
         fLoadUpJalmeTor()
         fsetupJalmeTor()
@@ -602,6 +602,7 @@ errorhand:
         ' shown, and the XML save still runs.
         fStoreTofile("", Strpathout)
         SubSavetoXML()
+        FrmObteTra.jalmetorTxtDefaultLocation = Me.TxtDefaultLocation.Text
         FrmObteTra.fLoadUpJalmeTor()
         Me.Close()
 
