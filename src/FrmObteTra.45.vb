@@ -15,6 +15,8 @@ Partial Public Class FrmObteTra
         Dim dtBelvelia As DataTable
         Dim rowBelvelia As DataRow
 
+        ' fimportbelvelia enables Next when it ends; it stays off while the loops below call DoEvents.
+        BtnNext.Enabled = False
         ' Each pass counts and reports only its own allocations.
         lngSAllocation = 0
         lngSFailedAllocation = 0
