@@ -483,12 +483,12 @@ Partial Public Class FrmInvoiceStructure
         TxtIFPaymentType.Text = SpFileReader.ReadLine
         TxtIFSettlementDays.Text = SpFileReader.ReadLine
         TxtIFSettlementDiscPercentage.Text = SpFileReader.ReadLine
-        ' In a freshly created file both of these lines hold a single space. Only the location is
+        ' In a freshly created file both of these lines are empty. Only the location is
         ' replaced below.
         TxtNoOfHeadingLines.Text = SpFileReader.ReadLine
         TxtDefaultLocation.Text = SpFileReader.ReadLine
         ' Directory.Exists returns False for a blank, space-only or unreachable path rather than
-        ' throwing, so the single space of a new file becomes the Desktop here.
+        ' throwing, so the empty line of a new file becomes the Desktop here.
         If (System.IO.Directory.Exists(TxtDefaultLocation.Text)) Then
         Else
             TxtDefaultLocation.Text = My.Computer.FileSystem.SpecialDirectories.Desktop
@@ -548,11 +548,10 @@ Partial Public Class FrmInvoiceStructure
             Try
                 MyStream = New IO.StreamWriter(FullPathAndFileName)
                 Dim C3 As Integer = 1
-                ' Writes 90 space lines, then "0", then one more space: 92 lines in all. That is
-                ' more than the 70 fLoadfields reads, so each loaded field starts as a single
-                ' space.
+                ' Writes 90 empty lines, then "0", then one space: 92 lines in all. That is
+                ' more than the 70 fLoadfields reads, so each loaded field starts empty.
                 Do Until C3 > 90
-                    MyStream.WriteLine(Chr(32))
+                    MyStream.WriteLine("")
                     C3 += 1
                 Loop
                 MyStream.WriteLine("0")
