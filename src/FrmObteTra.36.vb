@@ -128,7 +128,7 @@ Partial Public Class FrmObteTra
             For Each dirSupplierfiles In dirSUPPLIERinfoArray
                 ' TxtFileToImport carries the full path of the current file; the validate and
                 ' import routines below are called without arguments.
-                TxtFileToImport.Text = TxtBoxImportPath.Text & "\" & TxtBoxSupplierFolder.Text & "\" & dirSupplierfiles.ToString
+                TxtFileToImport.Text = TxtBoxImportPath.Text & "\" & TxtBoxSupplierFolder.Text & "\" & dirSupplierfiles.Name
                 ChkBoxDirectDebit.Checked = False
                 ChkBoxNCALL.Checked = False
                 ' Only the supplier box is ticked; every other type box is cleared for each
@@ -179,7 +179,7 @@ Partial Public Class FrmObteTra
                         ' second with no padding or separators, e.g. day 7, month 3, hour 9,
                         ' minute 5, second 2 give single digits in those places, so prefix
                         ' length varies.
-                        strCopyToPath = TxtBoxSuccessPath.Text & "\" & TxtBoxSupplierFolder.Text & "\" & Date.Today.Day & Date.Today.Month & Date.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirSupplierfiles.ToString
+                        strCopyToPath = TxtBoxSuccessPath.Text & "\" & TxtBoxSupplierFolder.Text & "\" & Date.Today.Day & Date.Today.Month & Date.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirSupplierfiles.Name
                         ' The move is skipped when the source file is no longer at its import
                         ' path.
                         If System.IO.File.Exists(strCopyFromPath) Then
@@ -193,7 +193,7 @@ Partial Public Class FrmObteTra
                                 ' changes when the second changes, so this can spin for up to
                                 ' a second.
                                 Do While System.IO.File.Exists(strCopyToPath)
-                                    strCopyToPath = TxtBoxSuccessPath.Text & "\" & TxtBoxSupplierFolder.Text & "\" & Date.Today.Day & Date.Today.Month & Date.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirSupplierfiles.ToString
+                                    strCopyToPath = TxtBoxSuccessPath.Text & "\" & TxtBoxSupplierFolder.Text & "\" & Date.Today.Day & Date.Today.Month & Date.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirSupplierfiles.Name
                                     ListBoxBatchResults.Items.Add("Supplier file moved " & strCopyToPath)
                                 Loop
                             End Try
@@ -209,13 +209,13 @@ Partial Public Class FrmObteTra
                     strCopyFromPath = TxtFileToImport.Text
                     ' The failed name uses the same unpadded day, month, year and time prefix
                     ' as success names.
-                    strCopyToPath = TxtBoxFailedPath.Text & "\" & TxtBoxSupplierFolder.Text & "\" & Date.Today.Day & Date.Today.Month & Date.Now.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirSupplierfiles.ToString
+                    strCopyToPath = TxtBoxFailedPath.Text & "\" & TxtBoxSupplierFolder.Text & "\" & Date.Today.Day & Date.Today.Month & Date.Now.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirSupplierfiles.Name
                     If System.IO.File.Exists(strCopyFromPath) Then
                         Try
                             IO.File.Move(strCopyFromPath, strCopyToPath)
                         Catch ex As Exception
                             Do While System.IO.File.Exists(strCopyToPath)
-                                strCopyToPath = TxtBoxFailedPath.Text & "\" & TxtBoxSupplierFolder.Text & "\" & Date.Today.Day & Date.Today.Month & Date.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirSupplierfiles.ToString
+                                strCopyToPath = TxtBoxFailedPath.Text & "\" & TxtBoxSupplierFolder.Text & "\" & Date.Today.Day & Date.Today.Month & Date.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirSupplierfiles.Name
                             Loop
                         End Try
 
@@ -258,7 +258,7 @@ Partial Public Class FrmObteTra
         ' Customer files are skipped entirely unless the customer import is registered.
         If bRegisteredForCustomer = True Then
             For Each dirCUSTOMERfiles As FileInfo In dirCUSTOMERinfoArray
-                TxtFileToImport.Text = TxtBoxImportPath.Text & "\" & TxtBoxCustomerFolder.Text & "\" & dirCUSTOMERfiles.ToString
+                TxtFileToImport.Text = TxtBoxImportPath.Text & "\" & TxtBoxCustomerFolder.Text & "\" & dirCUSTOMERfiles.Name
                 ChkBoxDirectDebit.Checked = False
                 ChkBoxNCALL.Checked = False
                 ChkBoxSupplier.Checked = False
@@ -295,13 +295,13 @@ Partial Public Class FrmObteTra
                         Call fImportcustomerFile()
                         NoOfFilesSuccessful += 1
                         strCopyFromPath = TxtFileToImport.Text
-                        strCopyToPath = TxtBoxSuccessPath.Text & "\" & TxtBoxCustomerFolder.Text & "\" & Date.Today.Day & Date.Today.Month & Date.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirCUSTOMERfiles.ToString
+                        strCopyToPath = TxtBoxSuccessPath.Text & "\" & TxtBoxCustomerFolder.Text & "\" & Date.Today.Day & Date.Today.Month & Date.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirCUSTOMERfiles.Name
                         If System.IO.File.Exists(strCopyFromPath) Then
                             Try
                                 IO.File.Move(strCopyFromPath, strCopyToPath)
                             Catch ex As Exception
                                 Do While System.IO.File.Exists(strCopyToPath)
-                                    strCopyToPath = TxtBoxSuccessPath.Text & "\" & TxtBoxCustomerFolder.Text & "\" & Date.Today.Day & Date.Today.Month & Date.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirCUSTOMERfiles.ToString
+                                    strCopyToPath = TxtBoxSuccessPath.Text & "\" & TxtBoxCustomerFolder.Text & "\" & Date.Today.Day & Date.Today.Month & Date.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirCUSTOMERfiles.Name
                                 Loop
                             End Try
                         End If
@@ -313,11 +313,11 @@ Partial Public Class FrmObteTra
                     strCopyFromPath = TxtFileToImport.Text
                     ' The customer failed branch moves the file without first checking that it
                     ' still exists.
-                    strCopyToPath = TxtBoxFailedPath.Text & "\" & TxtBoxCustomerFolder.Text & "\" & Date.Today.Day & Date.Today.Month & Date.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirCUSTOMERfiles.ToString
+                    strCopyToPath = TxtBoxFailedPath.Text & "\" & TxtBoxCustomerFolder.Text & "\" & Date.Today.Day & Date.Today.Month & Date.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirCUSTOMERfiles.Name
                     Try
                         IO.File.Move(strCopyFromPath, strCopyToPath)
                     Catch ex As Exception
-                        strCopyToPath = TxtBoxFailedPath.Text & "\" & TxtBoxCustomerFolder.Text & "\" & Date.Today.Day & Date.Today.Month & Date.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirCUSTOMERfiles.ToString
+                        strCopyToPath = TxtBoxFailedPath.Text & "\" & TxtBoxCustomerFolder.Text & "\" & Date.Today.Day & Date.Today.Month & Date.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirCUSTOMERfiles.Name
                     End Try
                     ListBoxBatchResults.Items.Add("Customer file failed validation " & TxtFileToImport.Text)
                     'Now export the validation  to a failed file
@@ -350,7 +350,7 @@ Partial Public Class FrmObteTra
         ' Skipped unless the audit transaction import is registered.
         If bRegisteredForTransimport = True Then
             For Each dirTRANSfiles In dirTRANSINFOarray
-                TxtFileToImport.Text = TxtBoxImportPath.Text & "\" & TxtBoxTransactionFolder.Text & "\" & dirTRANSfiles.ToString
+                TxtFileToImport.Text = TxtBoxImportPath.Text & "\" & TxtBoxTransactionFolder.Text & "\" & dirTRANSfiles.Name
                 ChkBoxDirectDebit.Checked = False
                 ChkBoxNCALL.Checked = False
                 ChkBoxSupplier.Checked = False
@@ -385,13 +385,13 @@ Partial Public Class FrmObteTra
                         Call fimporttransactionfile()
                         NoOfFilesSuccessful += 1
                         strCopyFromPath = TxtFileToImport.Text
-                        strCopyToPath = TxtBoxSuccessPath.Text & "\" & TxtBoxTransactionFolder.Text & "\" & Date.Today.Day & Date.Today.Month & Date.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirTRANSfiles.ToString
+                        strCopyToPath = TxtBoxSuccessPath.Text & "\" & TxtBoxTransactionFolder.Text & "\" & Date.Today.Day & Date.Today.Month & Date.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirTRANSfiles.Name
                         If System.IO.File.Exists(strCopyFromPath) Then
                             Try
                                 IO.File.Move(strCopyFromPath, strCopyToPath)
                             Catch ex As Exception
                                 Do While System.IO.File.Exists(strCopyToPath)
-                                    strCopyToPath = TxtBoxSuccessPath.Text & "\" & TxtBoxTransactionFolder.Text & "\" & Date.Today.Day & Date.Today.Month & Date.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirTRANSfiles.ToString
+                                    strCopyToPath = TxtBoxSuccessPath.Text & "\" & TxtBoxTransactionFolder.Text & "\" & Date.Today.Day & Date.Today.Month & Date.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirTRANSfiles.Name
                                 Loop
                             End Try
 
@@ -402,7 +402,7 @@ Partial Public Class FrmObteTra
                 Else
                     NoOfFilesFailed += 1
                     strCopyFromPath = TxtFileToImport.Text
-                    strCopyToPath = TxtBoxFailedPath.Text & "\" & TxtBoxTransactionFolder.Text & "\" & Date.Today.Day & Date.Today.Month & Date.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirTRANSfiles.ToString
+                    strCopyToPath = TxtBoxFailedPath.Text & "\" & TxtBoxTransactionFolder.Text & "\" & Date.Today.Day & Date.Today.Month & Date.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirTRANSfiles.Name
                     ' From here on, for each type the error log is only written inside this
                     ' check, so a failed file that has already left the import folder gets no
                     ' .TXT log.
@@ -411,7 +411,7 @@ Partial Public Class FrmObteTra
                             IO.File.Move(strCopyFromPath, strCopyToPath)
                         Catch ex As Exception
                             Do While System.IO.File.Exists(strCopyToPath)
-                                strCopyToPath = TxtBoxFailedPath.Text & "\" & TxtBoxTransactionFolder.Text & "\" & Date.Today.Day & Date.Today.Month & Date.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirTRANSfiles.ToString
+                                strCopyToPath = TxtBoxFailedPath.Text & "\" & TxtBoxTransactionFolder.Text & "\" & Date.Today.Day & Date.Today.Month & Date.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirTRANSfiles.Name
                             Loop
                         End Try
                         ListBoxBatchResults.Items.Add("Audit transaction file failed validation " & TxtFileToImport.Text)
@@ -444,7 +444,7 @@ Partial Public Class FrmObteTra
         ' Skipped unless the sales order import is registered.
         If bRegisteredForSOPPort = True Then
             For Each dirSALESORDERfiles In dirSALESORDERinfoarray
-                TxtFileToImport.Text = TxtBoxImportPath.Text & "\" & TxtBoxSalesOrderFolder.Text & "\" & dirSALESORDERfiles.ToString
+                TxtFileToImport.Text = TxtBoxImportPath.Text & "\" & TxtBoxSalesOrderFolder.Text & "\" & dirSALESORDERfiles.Name
                 ChkBoxDirectDebit.Checked = False
                 ChkBoxNCALL.Checked = False
                 ChkBoxSupplier.Checked = False
@@ -468,13 +468,13 @@ Partial Public Class FrmObteTra
                         Call fImportSalesOrderFile()
                         NoOfFilesSuccessful += 1
                         strCopyFromPath = TxtFileToImport.Text
-                        strCopyToPath = TxtBoxSuccessPath.Text & "\" & TxtBoxSalesOrderFolder.Text & "\" & System.DateTime.Today.Day & System.DateTime.Today.Month & System.DateTime.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirSALESORDERfiles.ToString
+                        strCopyToPath = TxtBoxSuccessPath.Text & "\" & TxtBoxSalesOrderFolder.Text & "\" & System.DateTime.Today.Day & System.DateTime.Today.Month & System.DateTime.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirSALESORDERfiles.Name
                         If System.IO.File.Exists(strCopyFromPath) Then
                             Try
                                 IO.File.Move(strCopyFromPath, strCopyToPath)
                             Catch ex As Exception
                                 Do While System.IO.File.Exists(strCopyToPath)
-                                    strCopyToPath = TxtBoxSuccessPath.Text & "\" & TxtBoxSalesOrderFolder.Text & "\" & System.DateTime.Today.Day & System.DateTime.Today.Month & System.DateTime.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirSALESORDERfiles.ToString
+                                    strCopyToPath = TxtBoxSuccessPath.Text & "\" & TxtBoxSalesOrderFolder.Text & "\" & System.DateTime.Today.Day & System.DateTime.Today.Month & System.DateTime.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirSALESORDERfiles.Name
                                 Loop
                             End Try
 
@@ -486,13 +486,13 @@ Partial Public Class FrmObteTra
                     NoOfFilesFailed += 1
                     strCopyFromPath = TxtFileToImport.Text
                     ' Same unpadded time-prefixed name as the other failed moves.
-                    strCopyToPath = TxtBoxFailedPath.Text & "\" & TxtBoxSalesOrderFolder.Text & "\" & System.DateTime.Today.Day & System.DateTime.Today.Month & System.DateTime.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirSALESORDERfiles.ToString
+                    strCopyToPath = TxtBoxFailedPath.Text & "\" & TxtBoxSalesOrderFolder.Text & "\" & System.DateTime.Today.Day & System.DateTime.Today.Month & System.DateTime.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirSALESORDERfiles.Name
                     If System.IO.File.Exists(strCopyFromPath) Then
                         Try
                             IO.File.Move(strCopyFromPath, strCopyToPath)
                         Catch ex As Exception
                             Do While System.IO.File.Exists(strCopyToPath)
-                                strCopyToPath = TxtBoxFailedPath.Text & "\" & TxtBoxSalesOrderFolder.Text & "\" & System.DateTime.Today.Day & System.DateTime.Today.Month & System.DateTime.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirSALESORDERfiles.ToString
+                                strCopyToPath = TxtBoxFailedPath.Text & "\" & TxtBoxSalesOrderFolder.Text & "\" & System.DateTime.Today.Day & System.DateTime.Today.Month & System.DateTime.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirSALESORDERfiles.Name
                             Loop
                         End Try
                         ListBoxBatchResults.Items.Add("Sales order file failed validation " & TxtFileToImport.Text)
@@ -525,7 +525,7 @@ Partial Public Class FrmObteTra
         ' Skipped unless the purchase order import is registered.
         If bRegisteredForPOPPort = True Then
             For Each dirPURCHASEORDERfiles In dirPURCHASEORDERinfoarray
-                TxtFileToImport.Text = TxtBoxImportPath.Text & "\" & TxtBoxPurchaseOrderFolder.Text & "\" & dirPURCHASEORDERfiles.ToString
+                TxtFileToImport.Text = TxtBoxImportPath.Text & "\" & TxtBoxPurchaseOrderFolder.Text & "\" & dirPURCHASEORDERfiles.Name
                 ChkBoxDirectDebit.Checked = False
                 ChkBoxNCALL.Checked = False
                 ChkBoxSupplier.Checked = False
@@ -565,13 +565,13 @@ Partial Public Class FrmObteTra
                         End If
                         NoOfFilesSuccessful += 1
                         strCopyFromPath = TxtFileToImport.Text
-                        strCopyToPath = TxtBoxSuccessPath.Text & "\" & TxtBoxPurchaseOrderFolder.Text & "\" & System.DateTime.Today.Day & System.DateTime.Today.Month & System.DateTime.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirPURCHASEORDERfiles.ToString
+                        strCopyToPath = TxtBoxSuccessPath.Text & "\" & TxtBoxPurchaseOrderFolder.Text & "\" & System.DateTime.Today.Day & System.DateTime.Today.Month & System.DateTime.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirPURCHASEORDERfiles.Name
                         If System.IO.File.Exists(strCopyFromPath) Then
                             Try
                                 IO.File.Move(strCopyFromPath, strCopyToPath)
                             Catch ex As Exception
                                 Do While System.IO.File.Exists(strCopyToPath)
-                                    strCopyToPath = TxtBoxSuccessPath.Text & "\" & TxtBoxPurchaseOrderFolder.Text & "\" & System.DateTime.Today.Day & System.DateTime.Today.Month & System.DateTime.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirPURCHASEORDERfiles.ToString
+                                    strCopyToPath = TxtBoxSuccessPath.Text & "\" & TxtBoxPurchaseOrderFolder.Text & "\" & System.DateTime.Today.Day & System.DateTime.Today.Month & System.DateTime.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirPURCHASEORDERfiles.Name
                                 Loop
                             End Try
 
@@ -582,13 +582,13 @@ Partial Public Class FrmObteTra
                     NoOfFilesFailed += 1
                     strCopyFromPath = TxtFileToImport.Text
                     ' Same unpadded time-prefixed name as the other failed moves.
-                    strCopyToPath = TxtBoxFailedPath.Text & "\" & TxtBoxPurchaseOrderFolder.Text & "\" & System.DateTime.Today.Day & System.DateTime.Today.Month & System.DateTime.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirPURCHASEORDERfiles.ToString
+                    strCopyToPath = TxtBoxFailedPath.Text & "\" & TxtBoxPurchaseOrderFolder.Text & "\" & System.DateTime.Today.Day & System.DateTime.Today.Month & System.DateTime.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirPURCHASEORDERfiles.Name
                     If System.IO.File.Exists(strCopyFromPath) Then
                         Try
                             IO.File.Move(strCopyFromPath, strCopyToPath)
                         Catch ex As Exception
                             Do While System.IO.File.Exists(strCopyToPath)
-                                strCopyToPath = TxtBoxFailedPath.Text & "\" & TxtBoxPurchaseOrderFolder.Text & "\" & System.DateTime.Today.Day & System.DateTime.Today.Month & System.DateTime.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirPURCHASEORDERfiles.ToString
+                                strCopyToPath = TxtBoxFailedPath.Text & "\" & TxtBoxPurchaseOrderFolder.Text & "\" & System.DateTime.Today.Day & System.DateTime.Today.Month & System.DateTime.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirPURCHASEORDERfiles.Name
                             Loop
                         End Try
                         ListBoxBatchResults.Items.Add("purchase order file failed validation " & TxtFileToImport.Text)
@@ -621,7 +621,7 @@ Partial Public Class FrmObteTra
         ' Skipped unless the invoice import is registered.
         If bRegisteredForINVPort = True Then
             For Each dirINVOICEfiles In dirINVOICESinfoarray
-                TxtFileToImport.Text = TxtBoxImportPath.Text & "\" & TxtBoxInvoiceFolder.Text & "\" & dirINVOICEfiles.ToString
+                TxtFileToImport.Text = TxtBoxImportPath.Text & "\" & TxtBoxInvoiceFolder.Text & "\" & dirINVOICEfiles.Name
                 ChkBoxDirectDebit.Checked = False
                 ChkBoxNCALL.Checked = False
                 ChkBoxSupplier.Checked = False
@@ -654,13 +654,13 @@ Partial Public Class FrmObteTra
                         Call fImportInvoiceFile()
                         NoOfFilesSuccessful += 1
                         strCopyFromPath = TxtFileToImport.Text
-                        strCopyToPath = TxtBoxSuccessPath.Text & "\" & TxtBoxInvoiceFolder.Text & "\" & System.DateTime.Today.Day & System.DateTime.Today.Month & System.DateTime.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirINVOICEfiles.ToString
+                        strCopyToPath = TxtBoxSuccessPath.Text & "\" & TxtBoxInvoiceFolder.Text & "\" & System.DateTime.Today.Day & System.DateTime.Today.Month & System.DateTime.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirINVOICEfiles.Name
                         If System.IO.File.Exists(strCopyFromPath) Then
                             Try
                                 IO.File.Move(strCopyFromPath, strCopyToPath)
                             Catch ex As Exception
                                 Do While System.IO.File.Exists(strCopyToPath)
-                                    strCopyToPath = TxtBoxSuccessPath.Text & "\" & TxtBoxInvoiceFolder.Text & "\" & System.DateTime.Today.Day & System.DateTime.Today.Month & System.DateTime.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirINVOICEfiles.ToString
+                                    strCopyToPath = TxtBoxSuccessPath.Text & "\" & TxtBoxInvoiceFolder.Text & "\" & System.DateTime.Today.Day & System.DateTime.Today.Month & System.DateTime.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirINVOICEfiles.Name
                                 Loop
                             End Try
 
@@ -671,13 +671,13 @@ Partial Public Class FrmObteTra
                 Else
                     NoOfFilesFailed += 1
                     strCopyFromPath = TxtFileToImport.Text
-                    strCopyToPath = TxtBoxFailedPath.Text & "\" & TxtBoxInvoiceFolder.Text & "\" & System.DateTime.Today.Day & System.DateTime.Today.Month & System.DateTime.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirINVOICEfiles.ToString
+                    strCopyToPath = TxtBoxFailedPath.Text & "\" & TxtBoxInvoiceFolder.Text & "\" & System.DateTime.Today.Day & System.DateTime.Today.Month & System.DateTime.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirINVOICEfiles.Name
                     If System.IO.File.Exists(strCopyFromPath) Then
                         Try
                             IO.File.Move(strCopyFromPath, strCopyToPath)
                         Catch ex As Exception
                             Do While System.IO.File.Exists(strCopyToPath)
-                                strCopyToPath = TxtBoxFailedPath.Text & "\" & TxtBoxInvoiceFolder.Text & "\" & System.DateTime.Today.Day & System.DateTime.Today.Month & System.DateTime.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirINVOICEfiles.ToString
+                                strCopyToPath = TxtBoxFailedPath.Text & "\" & TxtBoxInvoiceFolder.Text & "\" & System.DateTime.Today.Day & System.DateTime.Today.Month & System.DateTime.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirINVOICEfiles.Name
                             Loop
                         End Try
                         ListBoxBatchResults.Items.Add("invoice file failed validation " & TxtFileToImport.Text)
@@ -710,7 +710,7 @@ Partial Public Class FrmObteTra
         ' Skipped unless the direct debit import is registered.
         If bRegisteredForDirectDebit = True Then
             For Each dirDIRECTDEBITfiles In dirDIRECTDEBITinfoarray
-                TxtFileToImport.Text = TxtBoxImportPath.Text & "\" & TxtBoxDirectDebitFolder.Text & "\" & dirDIRECTDEBITfiles.ToString
+                TxtFileToImport.Text = TxtBoxImportPath.Text & "\" & TxtBoxDirectDebitFolder.Text & "\" & dirDIRECTDEBITfiles.Name
                 ChkBoxDirectDebit.Checked = True
                 ChkBoxNCALL.Checked = False
                 ChkBoxSupplier.Checked = False
@@ -744,13 +744,13 @@ Partial Public Class FrmObteTra
                         Call fimportDirectDebitfile()
                         NoOfFilesSuccessful += 1
                         strCopyFromPath = TxtFileToImport.Text
-                        strCopyToPath = TxtBoxSuccessPath.Text & "\" & TxtBoxDirectDebitFolder.Text & "\" & System.DateTime.Today.Day & System.DateTime.Today.Month & System.DateTime.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirDIRECTDEBITfiles.ToString
+                        strCopyToPath = TxtBoxSuccessPath.Text & "\" & TxtBoxDirectDebitFolder.Text & "\" & System.DateTime.Today.Day & System.DateTime.Today.Month & System.DateTime.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirDIRECTDEBITfiles.Name
                         If System.IO.File.Exists(strCopyFromPath) Then
                             Try
                                 IO.File.Move(strCopyFromPath, strCopyToPath)
                             Catch ex As Exception
                                 Do While System.IO.File.Exists(strCopyToPath)
-                                    strCopyToPath = TxtBoxSuccessPath.Text & "\" & TxtBoxDirectDebitFolder.Text & "\" & System.DateTime.Today.Day & System.DateTime.Today.Month & System.DateTime.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirDIRECTDEBITfiles.ToString
+                                    strCopyToPath = TxtBoxSuccessPath.Text & "\" & TxtBoxDirectDebitFolder.Text & "\" & System.DateTime.Today.Day & System.DateTime.Today.Month & System.DateTime.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirDIRECTDEBITfiles.Name
                                 Loop
                             End Try
 
@@ -760,14 +760,14 @@ Partial Public Class FrmObteTra
                 Else
                     NoOfFilesFailed += 1
                     strCopyFromPath = TxtFileToImport.Text
-                    strCopyToPath = TxtBoxFailedPath.Text & "\" & TxtBoxDirectDebitFolder.Text & "\" & System.DateTime.Today.Day & System.DateTime.Today.Month & System.DateTime.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirDIRECTDEBITfiles.ToString
+                    strCopyToPath = TxtBoxFailedPath.Text & "\" & TxtBoxDirectDebitFolder.Text & "\" & System.DateTime.Today.Day & System.DateTime.Today.Month & System.DateTime.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirDIRECTDEBITfiles.Name
                     If System.IO.File.Exists(strCopyFromPath) Then
                         Try
                             IO.File.Move(strCopyFromPath, strCopyToPath)
 
                         Catch ex As Exception
                             Do While System.IO.File.Exists(strCopyToPath)
-                                strCopyToPath = TxtBoxFailedPath.Text & "\" & TxtBoxDirectDebitFolder.Text & "\" & System.DateTime.Today.Day & System.DateTime.Today.Month & System.DateTime.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirDIRECTDEBITfiles.ToString
+                                strCopyToPath = TxtBoxFailedPath.Text & "\" & TxtBoxDirectDebitFolder.Text & "\" & System.DateTime.Today.Day & System.DateTime.Today.Month & System.DateTime.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirDIRECTDEBITfiles.Name
                             Loop
                         End Try
                         ListBoxBatchResults.Items.Add("directdebit file failed validation " & TxtFileToImport.Text)
@@ -800,7 +800,7 @@ Partial Public Class FrmObteTra
         ' Skipped unless the NCALL import is registered.
         If bRegisteredForNCALL = True Then
             For Each dirNCALLfiles In dirNCALLinfoarray
-                TxtFileToImport.Text = TxtBoxImportPath.Text & "\" & TxtBoxNCALLFolder.Text & "\" & dirNCALLfiles.ToString
+                TxtFileToImport.Text = TxtBoxImportPath.Text & "\" & TxtBoxNCALLFolder.Text & "\" & dirNCALLfiles.Name
                 ChkBoxNCALL.Checked = True
                 ChkBoxSupplier.Checked = False
                 ChkBoxSupplier.Checked = False
@@ -833,13 +833,13 @@ Partial Public Class FrmObteTra
                         Call fimportNCALLFile()
                         NoOfFilesSuccessful += 1
                         strCopyFromPath = TxtFileToImport.Text
-                        strCopyToPath = TxtBoxSuccessPath.Text & "\" & TxtBoxNCALLFolder.Text & "\" & System.DateTime.Today.Day & System.DateTime.Today.Month & System.DateTime.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirNCALLfiles.ToString
+                        strCopyToPath = TxtBoxSuccessPath.Text & "\" & TxtBoxNCALLFolder.Text & "\" & System.DateTime.Today.Day & System.DateTime.Today.Month & System.DateTime.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirNCALLfiles.Name
                         If System.IO.File.Exists(strCopyFromPath) Then
                             Try
                                 IO.File.Move(strCopyFromPath, strCopyToPath)
                             Catch ex As Exception
                                 Do While System.IO.File.Exists(strCopyToPath)
-                                    strCopyToPath = TxtBoxSuccessPath.Text & "\" & TxtBoxNCALLFolder.Text & "\" & System.DateTime.Today.Day & System.DateTime.Today.Month & System.DateTime.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirNCALLfiles.ToString
+                                    strCopyToPath = TxtBoxSuccessPath.Text & "\" & TxtBoxNCALLFolder.Text & "\" & System.DateTime.Today.Day & System.DateTime.Today.Month & System.DateTime.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirNCALLfiles.Name
                                 Loop
                             End Try
 
@@ -849,13 +849,13 @@ Partial Public Class FrmObteTra
                 Else
                     NoOfFilesFailed += 1
                     strCopyFromPath = TxtFileToImport.Text
-                    strCopyToPath = TxtBoxFailedPath.Text & "\" & TxtBoxNCALLFolder.Text & "\" & System.DateTime.Today.Day & System.DateTime.Today.Month & System.DateTime.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirNCALLfiles.ToString
+                    strCopyToPath = TxtBoxFailedPath.Text & "\" & TxtBoxNCALLFolder.Text & "\" & System.DateTime.Today.Day & System.DateTime.Today.Month & System.DateTime.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirNCALLfiles.Name
                     If System.IO.File.Exists(strCopyFromPath) Then
                         Try
                             IO.File.Move(strCopyFromPath, strCopyToPath)
                         Catch ex As Exception
                             Do While System.IO.File.Exists(strCopyToPath)
-                                strCopyToPath = TxtBoxFailedPath.Text & "\" & TxtBoxNCALLFolder.Text & "\" & System.DateTime.Today.Day & System.DateTime.Today.Month & System.DateTime.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirNCALLfiles.ToString
+                                strCopyToPath = TxtBoxFailedPath.Text & "\" & TxtBoxNCALLFolder.Text & "\" & System.DateTime.Today.Day & System.DateTime.Today.Month & System.DateTime.Today.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & dirNCALLfiles.Name
                             Loop
                         End Try
                         ListBoxBatchResults.Items.Add("NCALL file failed validation " & TxtFileToImport.Text)

@@ -1,0 +1,58 @@
+Public Class BatchTests
+
+    <Fact>
+    Public Sub BatchPassMovesGoodAndBadFiles()
+        Dim form = TestProgram.Main()
+        UseSampleCompany(form)
+        Dim root = Path.Combine(Path.GetTempPath(), "EllaZoBatch" & DateTime.Now.Ticks)
+        Directory.CreateDirectory(root & "/import/Customer")
+        File.WriteAllText(root & "/import/Customer/good.csv", "Ref,Name" & vbCrLf & "BATCH01,Batch Customer One" & vbCrLf)
+        File.WriteAllText(root & "/import/Customer/bad.csv", "Ref,Name" & vbCrLf & "BATCHACCOUNTTOOLONG,Too Long" & vbCrLf)
+        ' The customer layout: account ref in column 1, name in column 2, one heading line.
+        Dim layout = OnUi(Function() New EllaZo.frmCustomerStructure())
+        SetText(layout, "TxtNoOfHeadingLines", "1")
+        SetText(layout, "TxtCFSageAccountREf", "1")
+        SetText(layout, "TxtCFAccountName", "2")
+        SetText(layout, "TxtDefaultLocation", root)
+        Click(layout, "BtnCFSave")
+        form.bRegisteredForCustomer = True
+        For Each setting In {({"TxtBoxImportPath", root & "/import"}), ({"TxtBoxSuccessPath", root & "/success"}), ({"TxtBoxFailedPath", root & "/failed"}),
+                             ({"TxtBoxCustomerFolder", "Customer"}), ({"TxtBoxInterval", "0.02"}), ({"TxtLogFileLocation", root})}
+            SetText(form, setting(0), setting(1))
+        Next
+        TakeMessages()
+        Dim batchButton = CType(Member(form, "BtnBatch"), Button)
+        OnUi(Sub() batchButton.Text = "&Start")
+        ' Start runs until Stop: it is clicked without waiting for it to return.
+        OnUi(Sub() batchButton.BeginInvoke(New Action(Sub() Click(form, "BtnBatch"))))
+        Assert.True(WaitFor(Function() Directory.Exists(root & "/failed/Customer") AndAlso Directory.GetFiles(root & "/failed/Customer").Length = 2 AndAlso
+                                       Directory.GetFiles(root & "/success/Customer").Length = 1, 60))
+        Click(form, "BtnBatch")
+        Assert.True(WaitFor(Function() OnUi(Function() batchButton.Text) = "&Start"))
+        Assert.Empty(Directory.GetFiles(root & "/import/Customer"))
+        Dim errors = File.ReadAllText(Directory.GetFiles(root & "/failed/Customer", "*.TXT")(0))
+        Assert.Contains("Error log for bad.csv", errors)
+        Assert.Equal("1", OnUi(Function() CType(Member(form, "lblNumberOfSuccessfulFilesQty"), Control).Text))
+        Assert.Equal("1", OnUi(Function() CType(Member(form, "lblNumberOfFailedFilesQty"), Control).Text))
+        Assert.Empty(TakeMessages())
+        ' Export Batch Results writes the list box to the log folder.
+        DialogHandler = Function(dialog)
+                            Dim box = dialog.Controls.OfType(Of TextBox)().FirstOrDefault()
+                            If box Is Nothing Then Return False
+                            box.Text = "run1"
+                            dialog.DialogResult = DialogResult.OK
+                            dialog.Close()
+                            Return True
+                        End Function
+        Try
+            Click(form, "BtnExportBatchResults")
+        Finally
+            DialogHandler = Nothing
+        End Try
+        Dim log = File.ReadAllText(root & "/BILOGrun1.TXT")
+        Assert.Contains("Batch Processing Stopped", log)
+        Assert.Contains("good.csv", log)
+        form.bRegisteredForCustomer = False
+    End Sub
+
+End Class
