@@ -702,7 +702,7 @@ finish:
                 Dim strLine As String
                 strLine = ""
 
-                For i As Integer = 1 To 47
+                For i As Integer = 1 To 20
                     sw.WriteLine(strLine)
                 Next i
                 sw.WriteLine("0") 'checkbox not checked
