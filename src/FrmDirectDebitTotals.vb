@@ -166,14 +166,14 @@ Public Class FrmDirectDebitTotals
         TxtPaidAllocated.Text = Format(decPaidAllocated, "#,###,###.00")
         TxtPaidUnallocated.Text = Format(decPaidUnAllocated, "#,###,###.00")
 
-        TxtUnpaidAllocated.Text = Format(decUnPaidAllocated, "#,###,###.00")
+        TxtUnpaidAllocated.Text = Format(decUnPaidAllocated + decUnPaidUnAllocated, "#,###,###.00")
 
         TxtRepresentedAllocated.Text = Format(decRepresentedAllocated, "#,###,###.00")
         TxtRepresentedUnallocated.Text = Format(decRepresentedUnAllocated, "#,###,###.00")
 
-        TxtRepresentedUnpaidAllocated.Text = Format(decRepresentedUnPaidAllocated, "#,###,###.00")
+        TxtRepresentedUnpaidAllocated.Text = Format(decRepresentedUnPaidAllocated + decRepresentedUnPaidUnAllocated, "#,###,###.00")
 
-        TxtIndemityClaimedAllocated.Text = Format(decIndemnityClaimedAllocated, "#,###,###.00")
+        TxtIndemityClaimedAllocated.Text = Format(decIndemnityClaimedAllocated + decIndemnityClaimedUnAllocated, "#,###,###.00")
 
     End Sub
 

@@ -516,7 +516,7 @@ Partial Public Class FrmObteTra
                             ' The postings check applies only to a project that already existed,
                             ' not to one created just above.
                             If oProject.status.postings = False Then
-                                SubWriteError("Line Project not set to allow postings ", LinesIn, frmMatchPOHeader1.TxtIFLineProject.Text)
+                                SubWriteError("Line Project not set to allow postings ", LinesIn, frmMatchPOHeader1.TxtIFProject.Text)
                                 ListBoxBatchResults.Items.Add("Draroria - Project does not allow postings " & LinesIn)
                             End If
 
@@ -590,7 +590,7 @@ Partial Public Class FrmObteTra
                     ElseIf Len(frmMatchPOHeader1.TxtIFCarriageNominalCode.Text) = 0 Then
                     ElseIf Len(LineString(CInt(frmMatchPOHeader1.TxtIFCarriageNominalCode.Text))) = 0 Then
                     ElseIf Len(LineString(CInt(frmMatchPOHeader1.TxtIFCarriageNominalCode.Text))) > 8 Then
-                        SubWriteError("Carriage nominal code cannot be larger than 8 characters   ", LinesIn, frmMatchPOHeader1.TxtIFAccountReference.Text)
+                        SubWriteError("Carriage nominal code cannot be larger than 8 characters   ", LinesIn, frmMatchPOHeader1.TxtIFCarriageNominalCode.Text)
                     Else
 
                         'READ CARRAGE NOMINAL record
@@ -954,7 +954,7 @@ Partial Public Class FrmObteTra
                     ElseIf Len(frmMatchPOHeader1.TxtIFLineDueDate.Text) = 0 Then
                     ElseIf Len(LineString(CInt(frmMatchPOHeader1.TxtIFLineDueDate.Text))) = 0 Then
                     ElseIf Not IsDate(LineString(CInt(frmMatchPOHeader1.TxtIFLineDueDate.Text))) Then
-                        SubWriteError("Line Due date must be a valid date   ", LinesIn, frmMatchPOHeader1.TxtIFDueDate.Text)
+                        SubWriteError("Line Due date must be a valid date   ", LinesIn, frmMatchPOHeader1.TxtIFLineDueDate.Text)
 
                     End If
 
@@ -992,7 +992,7 @@ Partial Public Class FrmObteTra
                     ElseIf Len(frmMatchPOHeader1.TxtIFLineNominalCode.Text) = 0 Then
                     ElseIf Len(LineString(CInt(frmMatchPOHeader1.TxtIFLineNominalCode.Text))) = 0 Then
                     ElseIf Len(LineString(CInt(frmMatchPOHeader1.TxtIFLineNominalCode.Text))) > 8 Then
-                        SubWriteError("Line nominal code cannot be larger than 8 characters   ", LinesIn, frmMatchPOHeader1.TxtIFAccountReference.Text)
+                        SubWriteError("Line nominal code cannot be larger than 8 characters   ", LinesIn, frmMatchPOHeader1.TxtIFLineNominalCode.Text)
                     Else
 
                         'READ LINE NOMINAL record

@@ -285,13 +285,13 @@ Partial Public Class FrmObteTra
                         ' Within one order, the account, order date and PO number carried forward
                         ' must match. Each mismatch is reported against the current record number.
                         If strLastAccountRef <> strSupplierAccountNo Then
-                            SubWriteError("Cannot have different supplier accounts on the same order  ", intRecordNoToProcess, frmPOStructure.TxtIFAccountReference)
+                            SubWriteError("Cannot have different supplier accounts on the same order  ", intRecordNoToProcess, frmPOStructure.TxtIFAccountReference.Text)
                         End If
                         If strLastOrderDate <> strOrderDate Then
-                            SubWriteError("Cannot have different order dates on the same order  ", intRecordNoToProcess, frmPOStructure.TxtIFDate)
+                            SubWriteError("Cannot have different order dates on the same order  ", intRecordNoToProcess, frmPOStructure.TxtIFDate.Text)
                         End If
                         If strLastPONo <> strSORDORDy Then
-                            SubWriteError("Cannot have different order numbers on the same order  ", intRecordNoToProcess, frmPOStructure.TxtIFPONo)
+                            SubWriteError("Cannot have different order numbers on the same order  ", intRecordNoToProcess, frmPOStructure.TxtIFPONo.Text)
                         End If
                         ' The carried values are moved forward so the next record of the same
                         ' order is compared against them.
@@ -794,7 +794,7 @@ Partial Public Class FrmObteTra
                             ' The nominal code is measured after Trim, and the trimmed value is
                             ' also what gets looked up.
                             If Len(Trim(strArrayLineItems(frmPOStructure.TxtIFCarriageNominalCode.Text))) > 8 Then
-                                SubWriteError("Carriage nominal code cannot be larger than 8 characters   ", intRecordNoToProcess, frmPOStructure.TxtIFAccountReference.Text)
+                                SubWriteError("Carriage nominal code cannot be larger than 8 characters   ", intRecordNoToProcess, frmPOStructure.TxtIFCarriageNominalCode.Text)
 
                             Else
                                 oNominalRecord.Fields.Item("account_ref").value = Trim(strArrayLineItems(frmPOStructure.TxtIFCarriageNominalCode.Text))
@@ -1364,7 +1364,7 @@ Partial Public Class FrmObteTra
                                 & Mid(strArrayLineItems(frmPOStructure.TxtIFLineDueDate.Text), 3, 2) & "/" _
                                 & Mid(strArrayLineItems(frmPOStructure.TxtIFLineDueDate.Text), 5, 4)) = True Then
                                 Else
-                                    SubWriteError("Line Due date must be a valid date   ", intRecordNoToProcess, frmPOStructure.TxtIFDueDate.Text)
+                                    SubWriteError("Line Due date must be a valid date   ", intRecordNoToProcess, frmPOStructure.TxtIFLineDueDate.Text)
                                 End If
                             End If
                         End If
@@ -1421,7 +1421,7 @@ Partial Public Class FrmObteTra
                         If Len(Trim(strArrayLineItems(frmPOStructure.TxtIFLineNominalCode.Text))) = 0 Then
                         Else
                             If Len(Trim(strArrayLineItems(frmPOStructure.TxtIFLineNominalCode.Text))) > 8 Then
-                                SubWriteError("Line nominal code cannot be larger than 8 characters   ", intRecordNoToProcess, frmPOStructure.TxtIFAccountReference.Text)
+                                SubWriteError("Line nominal code cannot be larger than 8 characters   ", intRecordNoToProcess, frmPOStructure.TxtIFLineNominalCode.Text)
 
                             Else
                                 oNominalRecord.Fields.Item("account_ref").value = Trim(strArrayLineItems(frmPOStructure.TxtIFLineNominalCode.Text))

@@ -581,8 +581,8 @@ Partial Public Class FrmObteTra
                         Else
                             If DataArray(FrmPurchaseOrder.TxtIFCarriageNominalCode.Text).Length > 8 Then
 
-                                Call SubWriteImportError("Carriage nominal code cannot be larger than 8 characters   ", CStr(InputLine), FrmPurchaseOrder.TxtIFAccountReference.Text)
-                                Call SubWriteError("Carriage nominal code cannot be larger than 8 characters   ", CStr(InputLine), FrmPurchaseOrder.TxtIFAccountReference.Text)
+                                Call SubWriteImportError("Carriage nominal code cannot be larger than 8 characters   ", CStr(InputLine), FrmPurchaseOrder.TxtIFCarriageNominalCode.Text)
+                                Call SubWriteError("Carriage nominal code cannot be larger than 8 characters   ", CStr(InputLine), FrmPurchaseOrder.TxtIFCarriageNominalCode.Text)
                             Else
                                 oNominalRecord.Fields.Item("ACCOUNT_REF").Value = DataArray(FrmPurchaseOrder.TxtIFCarriageNominalCode.Text)
                                 If oNominalRecord.Find(False) = True Then
@@ -1071,8 +1071,8 @@ Partial Public Class FrmObteTra
                                             If oProject.status.postings = False Then
 
 
-                                                Call SubWriteImportError("Line Project not set to allow postings ", CStr(InputLine), FrmPurchaseOrder.TxtIFLineProject.Text)
-                                                Call SubWriteError("Line Project not set to allow postings ", CStr(InputLine), FrmPurchaseOrder.TxtIFLineProject.Text)
+                                                Call SubWriteImportError("Line Project not set to allow postings ", CStr(InputLine), FrmPurchaseOrder.TxtIFProject.Text)
+                                                Call SubWriteError("Line Project not set to allow postings ", CStr(InputLine), FrmPurchaseOrder.TxtIFProject.Text)
                                             End If
 
                                             oPOPPost.Header("PROJECT_ID").value = oProject.projectid
@@ -1718,8 +1718,8 @@ AddLinesToPo:
                                     If Not IsDate(DataArray(FrmPurchaseOrder.TxtIFLineDueDate.Text)) Then
 
 
-                                        Call SubWriteImportError("Line Due date must be a valid date   ", CStr(InputLine), FrmPurchaseOrder.TxtIFDueDate.Text)
-                                        Call SubWriteError("Line Due date must be a valid date   ", CStr(InputLine), FrmPurchaseOrder.TxtIFDueDate.Text)
+                                        Call SubWriteImportError("Line Due date must be a valid date   ", CStr(InputLine), FrmPurchaseOrder.TxtIFLineDueDate.Text)
+                                        Call SubWriteError("Line Due date must be a valid date   ", CStr(InputLine), FrmPurchaseOrder.TxtIFLineDueDate.Text)
                                     Else
                                         oPOPItem.fields.item("DUE_DATE").value = CDate(DataArray(FrmPurchaseOrder.TxtIFLineDueDate.Text))
                                     End If
@@ -1826,8 +1826,8 @@ AddLinesToPo:
                             If Len(DataArray(FrmPurchaseOrder.TxtIFLineNominalCode.Text)) > 8 Then
 
 
-                                Call SubWriteImportError("Line nominal code cannot be larger than 8 characters   ", CStr(InputLine), FrmPurchaseOrder.TxtIFAccountReference.Text)
-                                Call SubWriteError("Line nominal code cannot be larger than 8 characters   ", CStr(InputLine), FrmPurchaseOrder.TxtIFAccountReference.Text)
+                                Call SubWriteImportError("Line nominal code cannot be larger than 8 characters   ", CStr(InputLine), FrmPurchaseOrder.TxtIFLineNominalCode.Text)
+                                Call SubWriteError("Line nominal code cannot be larger than 8 characters   ", CStr(InputLine), FrmPurchaseOrder.TxtIFLineNominalCode.Text)
                             Else
                                 oNominalRecord.Fields.Item("ACCOUNT_REF").Value = DataArray(FrmPurchaseOrder.TxtIFLineNominalCode.Text)
                                 If oNominalRecord.Find(False) = True Then

@@ -714,8 +714,8 @@ AddNextOrder:
                         Else
 
                             If Trim(strAryLine(frm2.TxtIFCarriageNominalCode.Text)).Length > 8 Then
-                                SubWriteImportError("Carriage nominal code cannot be larger than 8 characters   ", ln, frm2.TxtIFAccountReference.Text)
-                                SubWriteError("Carriage nominal code cannot be larger than 8 characters   ", ln, frm2.TxtIFAccountReference.Text)
+                                SubWriteImportError("Carriage nominal code cannot be larger than 8 characters   ", ln, frm2.TxtIFCarriageNominalCode.Text)
+                                SubWriteError("Carriage nominal code cannot be larger than 8 characters   ", ln, frm2.TxtIFCarriageNominalCode.Text)
                             Else
                                 oNominalRecord.Fields.Item("ACCOUNT_REF").Value = Trim(strAryLine(frm2.TxtIFCarriageNominalCode.Text))
                                 If oNominalRecord.Find(False) = True Then
@@ -1416,8 +1416,8 @@ AddNextOrder:
                                     Else
                                         blnProjFound = True
                                         If oProject.status.postings = False Then
-                                            SubWriteImportError("Line Project not set to allow postings ", ln, frm2.TxtIFLineProject.Text)
-                                            SubWriteError("Line Project not set to allow postings ", ln, frm2.TxtIFLineProject.Text)
+                                            SubWriteImportError("Line Project not set to allow postings ", ln, frm2.TxtIFProject.Text)
+                                            SubWriteError("Line Project not set to allow postings ", ln, frm2.TxtIFProject.Text)
                                         End If
                                         ' Lines take this project as Project_ID unless the line
                                         ' project column supplies another one.
@@ -2385,8 +2385,8 @@ NominalCode:
 
 
                             If Len(Trim(strAryLine(frm2.TxtIFLineNominalCode.Text))) > 8 Then
-                                SubWriteImportError("Line nominal code cannot be larger than 8 characters   ", ln, frm2.TxtIFAccountReference.Text)
-                                SubWriteError("Line nominal code cannot be larger than 8 characters   ", ln, frm2.TxtIFAccountReference.Text)
+                                SubWriteImportError("Line nominal code cannot be larger than 8 characters   ", ln, frm2.TxtIFLineNominalCode.Text)
+                                SubWriteError("Line nominal code cannot be larger than 8 characters   ", ln, frm2.TxtIFLineNominalCode.Text)
                             Else
 
                                 oNominalRecord.Fields.Item("ACCOUNT_REF").Value = Trim(strAryLine(frm2.TxtIFLineNominalCode.Text))

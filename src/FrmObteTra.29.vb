@@ -679,7 +679,7 @@ jump4:
                             End Try
 
                             ' allocate payment
-                            If UCase(inputrecord(frmValidateDirectDebitstruc.TxtDFStatus.Text)) = "PAID" Or UCase(inputrecord(frmValidateDirectDebitstruc.TxtDFStatus.Text)) = "REPRESENTED" Then
+                            If (UCase(inputrecord(frmValidateDirectDebitstruc.TxtDFStatus.Text)) = "PAID" Or UCase(inputrecord(frmValidateDirectDebitstruc.TxtDFStatus.Text)) = "REPRESENTED") And BoolInvFound Then
                                 ' The posting number of the receipt just written is read back so
                                 ' that its FIRST_SPLIT can be named as the payment side of each
                                 ' allocation below.

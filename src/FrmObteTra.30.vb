@@ -320,6 +320,8 @@ Partial Public Class FrmObteTra
                     Else
                         If Len(frmStockStructure.txtSFSalesNominalCode.Text) = 0 And strStockNominal = "" Then
                             SubWriteError("Must supply Sales nominal in file - default not set in settings  ", lngLineNo, "")
+                        ElseIf Len(frmStockStructure.txtSFSalesNominalCode.Text) = 0 Then
+
                         Else
                             If Len(strFields(frmStockStructure.txtSFSalesNominalCode.Text)) = 0 And strStockNominal = "" Then
                                 SubWriteError("Sales nominal not supplied and default not set in settings ", lngLineNo, frmStockStructure.txtSFSalesNominalCode.Text)

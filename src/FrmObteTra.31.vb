@@ -207,7 +207,6 @@ Partial Public Class FrmObteTra
                     strOriginalPriceListCode = strOriginalPriceListCode.PadRight(8, " ")
                     strOriginalPriceListDescription = "Price Imported"
                     bPriceListFound = False
-                    strCurrentPriceListCode = strOriginalPriceListCode
                     oPriceListRecord.fields.item("reference").value = strOriginalPriceListCode
                     If oPriceListRecord.find(False) = True Then
                         'found list
@@ -276,6 +275,7 @@ Partial Public Class FrmObteTra
                             SubWriteImportError("Price list Update failed " & ex.Message, strOriginalPriceListCode, "")
                         End Try
                     End If
+                    strCurrentPriceListCode = strOriginalPriceListCode
                     ' The price is added whether or not the list update succeeded.
                     oPriceRecord.AddNew()
                     LblSummary.Text = "Summary : Importing Record " & Str(intLineCount) & " adding/updating price "

@@ -160,7 +160,7 @@ Partial Public Class FrmObteTra
             Dim l As Long = 0
             For l = 0 To DataGridImport.RowCount - 1
                 strLogDetail = ""
-                strLogDetail = CStr(DataGridImport.Rows.Item(CInt(l)).Cells(0).Value)
+                strLogDetail = RTrim(DataGridImport.Rows.Item(CInt(l)).Cells(0).Value & "  " & DataGridImport.Rows.Item(CInt(l)).Cells(1).Value & "  " & DataGridImport.Rows.Item(CInt(l)).Cells(2).Value)
                 objWriter.WriteLine(strLogDetail)
             Next l
             objWriter.Close()
