@@ -60,7 +60,10 @@ Namespace SdoEng
         Function Coerce(name As String, v As Object) As Object
             If v Is Nothing OrElse TypeOf v Is DBNull OrElse (TypeOf v Is String AndAlso CStr(v).Trim() = "") Then Return Blank(name)
             Select Case KindOf(name)
-                Case TypeCode.Decimal : Return CDec(v)
+                Case TypeCode.Decimal
+                    ' A purchase order's INVOICE_NUMBER holds the supplier's reference, which may be text.
+                    If Not IsNumeric(v) AndAlso name.ToUpperInvariant() = "INVOICE_NUMBER" Then Return CStr(v)
+                    Return CDec(v)
                 Case TypeCode.DateTime : Return CDate(v)
                 Case TypeCode.Boolean : Return CBool(v)
             End Select
