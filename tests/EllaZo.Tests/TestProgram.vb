@@ -116,6 +116,8 @@ Public Module TestProgram
     ''' </summary>
     Public Function Main() As EllaZo.FrmObteTra
         SyncLock MessageBoxes
+            ' Each test starts here, with no message boxes left from the one before.
+            MessageBoxes.Clear()
             If Not Started Then
                 If Directory.Exists(ConfigFolder) Then Directory.Delete(ConfigFolder, True)
                 Started = True
