@@ -164,7 +164,7 @@ Partial Public Class FrmObteTra
                     ' The grouping key joins the trimmed values of up to five configured columns.
                     strInvoiceKey = ""
                     For Each TxtGrouping As TextBox In {frm2.TxtIFGrouping1, frm2.TxtIFGrouping2, frm2.TxtIFGrouping3, frm2.TxtIFGrouping4, frm2.TxtIFGrouping5}
-                        strInvoiceKey = strInvoiceKey & Trim(fIFColumn(strAryLine, TxtGrouping))
+                        strInvoiceKey = strInvoiceKey & Trim(fSOColumn(strAryLine, TxtGrouping))
                     Next
                 End If
 
@@ -225,7 +225,7 @@ Partial Public Class FrmObteTra
                     'INVOICE, CREDIT OR PROFORMA: the ledger transaction type the document becomes;
                     'a proforma becomes none
                     ''''
-                    Select Case UCase(Trim(fIFColumn(strAryLine, frm2.TxtIFInvoiceOrCredit)))
+                    Select Case UCase(Trim(fSOColumn(strAryLine, frm2.TxtIFInvoiceOrCredit)))
                         Case "C"
                             strDocument = "Credit Note"
                             oINVPost.Header("TYPE").Value = oTransTypeSC
@@ -242,7 +242,7 @@ Partial Public Class FrmObteTra
                     ''''
                     ' Name and address come from the customer first; invoice address columns
                     ' below overwrite them when they have values.
-                    oSalesRecord.Fields.Item("ACCOUNT_REF").Value = Trim(fIFColumn(strAryLine, frm2.TxtIFAccountReference))
+                    oSalesRecord.Fields.Item("ACCOUNT_REF").Value = Trim(fSOColumn(strAryLine, frm2.TxtIFAccountReference))
                     If oSalesRecord.Find(False) = True Then
                         If oSalesRecord.fields.item("CURRENCY").value <> intBaseCurrency Then
                             oCurrencyCodeData.Read(Convert.ToByte(oSalesRecord.Fields.Item("CURRENCY").Value) + 1)
@@ -256,19 +256,19 @@ Partial Public Class FrmObteTra
                     End If
 
                     For intIndex As Integer = 0 To TxtHeaderText.Length - 1
-                        If fIFColumn(strAryLine, TxtHeaderText(intIndex)) <> "" Then oINVPost.Header(strHeaderText(intIndex)).Value = fIFColumn(strAryLine, TxtHeaderText(intIndex))
+                        If fSOColumn(strAryLine, TxtHeaderText(intIndex)) <> "" Then oINVPost.Header(strHeaderText(intIndex)).Value = fSOColumn(strAryLine, TxtHeaderText(intIndex))
                     Next
                     For intIndex As Integer = 0 To TxtHeaderNumber.Length - 1
-                        If Trim(fIFColumn(strAryLine, TxtHeaderNumber(intIndex))) <> "" Then oINVPost.Header(strHeaderNumber(intIndex)).Value = CDec(Trim(fIFColumn(strAryLine, TxtHeaderNumber(intIndex))))
+                        If Trim(fSOColumn(strAryLine, TxtHeaderNumber(intIndex))) <> "" Then oINVPost.Header(strHeaderNumber(intIndex)).Value = CDec(Trim(fSOColumn(strAryLine, TxtHeaderNumber(intIndex))))
                     Next
                     ' As the purchase order number, an order number that is not numeric is left out.
-                    If IsNumeric(fIFColumn(strAryLine, frm2.TxtIFOrderNumber)) Then oINVPost.Header("ORDER_NUMBER").Value = CInt(fIFColumn(strAryLine, frm2.TxtIFOrderNumber))
-                    If fIFColumn(strAryLine, frm2.TxtIFCarriageVATCode) <> "" Then oINVPost.Header("CARR_TAX_CODE").Value = fIFTaxCode(fIFColumn(strAryLine, frm2.TxtIFCarriageVATCode))
+                    If IsNumeric(fSOColumn(strAryLine, frm2.TxtIFOrderNumber)) Then oINVPost.Header("ORDER_NUMBER").Value = CInt(fSOColumn(strAryLine, frm2.TxtIFOrderNumber))
+                    If fSOColumn(strAryLine, frm2.TxtIFCarriageVATCode) <> "" Then oINVPost.Header("CARR_TAX_CODE").Value = fSOTaxCode(fSOColumn(strAryLine, frm2.TxtIFCarriageVATCode))
 
                     ' Today is the default invoice date. A date column, any date text or DDMMYYYY,
                     ' replaces it.
                     oINVPost.Header("ORDER_DATE").Value = Date.Today
-                    strText = Trim(fIFColumn(strAryLine, frm2.TxtIFDate))
+                    strText = Trim(fSOColumn(strAryLine, frm2.TxtIFDate))
                     If strText <> "" Then
                         If Not IsDate(strText) Then strText = Mid(strText, 1, 2) & "/" & Mid(strText, 3, 2) & "/" & Mid(strText, 5, 4)
                         oINVPost.Header("ORDER_DATE").Value = CDate(strText)
@@ -277,12 +277,12 @@ Partial Public Class FrmObteTra
                     '''''
                     'courier reference: the record number of the first courier of that name
                     '''''
-                    If fIFColumn(strAryLine, frm2.TxtIFCourier) <> "" Then
+                    If fSOColumn(strAryLine, frm2.TxtIFCourier) <> "" Then
                         oCourierWWWData.Open(0)
                         blnFieldFound = False
                         For ii As Integer = 1 To oCourierWWWData.Count
                             oCourierWWWData.Read(ii)
-                            If UCase(Trim(oCourierWWWData.Fields.Item("NAME").Value)) = UCase(Trim(fIFColumn(strAryLine, frm2.TxtIFCourier))) Then
+                            If UCase(Trim(oCourierWWWData.Fields.Item("NAME").Value)) = UCase(Trim(fSOColumn(strAryLine, frm2.TxtIFCourier))) Then
                                 blnFieldFound = True
                                 Exit For
                             End If
@@ -292,9 +292,9 @@ Partial Public Class FrmObteTra
                     End If
 
                     ' The payment is posted once the invoice itself has been posted.
-                    strPayAmount = Trim(fIFColumn(strAryLine, frm2.TxtIFPaymentAmount))
-                    strPayRef = fIFColumn(strAryLine, frm2.TxtIFPaymentReference)
-                    strPayBank = Trim(fIFColumn(strAryLine, frm2.TxtIFPaymentBankAccount))
+                    strPayAmount = Trim(fSOColumn(strAryLine, frm2.TxtIFPaymentAmount))
+                    strPayRef = fSOColumn(strAryLine, frm2.TxtIFPaymentReference)
+                    strPayBank = Trim(fSOColumn(strAryLine, frm2.TxtIFPaymentBankAccount))
                 End If
 
                 ' Every line adds exactly one item to the current invoice.
@@ -310,7 +310,7 @@ Partial Public Class FrmObteTra
                 'any other line from the customer's
                 '''''
                 intVatCode = oSalesRecord.fields.item("DEF_TAX_CODE").value
-                strText = Trim(fIFColumn(strAryLine, frm2.TxtIFLineProductCode))
+                strText = Trim(fSOColumn(strAryLine, frm2.TxtIFLineProductCode))
                 Select Case UCase(strText)
                     Case ""
                     Case "S1", "S2", "S3", "M"
@@ -328,25 +328,25 @@ Partial Public Class FrmObteTra
 
                 ' The description from the file, else the product's; the override box puts the
                 ' product's description in place of the file's.
-                strText = fIFColumn(strAryLine, frm2.TxtIFLineDescription)
+                strText = fSOColumn(strAryLine, frm2.TxtIFLineDescription)
                 If blnStockFound = True And (strText = "" Or frm2.ChkBoxDescription.Checked) Then strText = oStockRecord.fields.item("DESCRIPTION").value
                 If strText <> "" Then oINVItem.fields.item("DESCRIPTION").Value = strText
                 For intIndex As Integer = 0 To TxtLineText.Length - 1
-                    If fIFColumn(strAryLine, TxtLineText(intIndex)) <> "" Then oINVItem.fields.item(strLineText(intIndex)).Value = fIFColumn(strAryLine, TxtLineText(intIndex))
+                    If fSOColumn(strAryLine, TxtLineText(intIndex)) <> "" Then oINVItem.fields.item(strLineText(intIndex)).Value = fSOColumn(strAryLine, TxtLineText(intIndex))
                 Next
                 ' The global columns of an invoice stand in for the line's own when those are blank.
-                strText = fIFColumn(strAryLine, frm2.TxtIFLineDetails)
-                If strText = "" Then strText = fIFColumn(strAryLine, frm2.TxtIFGlobalDetails)
+                strText = fSOColumn(strAryLine, frm2.TxtIFLineDetails)
+                If strText = "" Then strText = fSOColumn(strAryLine, frm2.TxtIFGlobalDetails)
                 If strText <> "" Then oINVItem.text = strText
 
                 ' A message line may leave the quantity blank and the price not numeric.
-                If Trim(fIFColumn(strAryLine, frm2.TxtIFLineQuantity)) <> "" Then dblQty = CDec(fIFColumn(strAryLine, frm2.TxtIFLineQuantity))
+                If Trim(fSOColumn(strAryLine, frm2.TxtIFLineQuantity)) <> "" Then dblQty = CDec(fSOColumn(strAryLine, frm2.TxtIFLineQuantity))
                 oINVItem.fields.item("QTY_ORDER").Value = dblQty
 
                 '''''
                 'line unit price: a blank price is the customer's price for the product in Sage
                 '''''
-                strText = Trim(fIFColumn(strAryLine, frm2.TxtIFLineUnitPrice))
+                strText = Trim(fSOColumn(strAryLine, frm2.TxtIFLineUnitPrice))
                 If strText = "" Then
                     dblUnitPrice = Math.Round(CDec(oCustPricing.customerunitprice(CStr(oSalesRecord("Account_Ref").value), CStr(oStockRecord("STOCK_CODE").value))), intUnitDP)
                 ElseIf IsNumeric(strText) Then
@@ -356,25 +356,25 @@ Partial Public Class FrmObteTra
 
                 ' Despite its name, dblNetAmount holds the line discount. A discount value
                 ' replaces one worked out from the percentage.
-                If Trim(fIFColumn(strAryLine, frm2.TxtIFLineDiscountPercentage)) <> "" Then
-                    oINVItem.fields.item("DISCOUNT_RATE").Value = CDec(fIFColumn(strAryLine, frm2.TxtIFLineDiscountPercentage))
+                If Trim(fSOColumn(strAryLine, frm2.TxtIFLineDiscountPercentage)) <> "" Then
+                    oINVItem.fields.item("DISCOUNT_RATE").Value = CDec(fSOColumn(strAryLine, frm2.TxtIFLineDiscountPercentage))
                     dblNetAmount = dblUnitPrice * dblQty * oINVItem.fields.item("DISCOUNT_RATE").Value / 100
                 End If
-                If Trim(fIFColumn(strAryLine, frm2.TxtIFLineDiscountValue)) <> "" Then
-                    oINVItem.fields.item("DISCOUNT_AMOUNT").Value = CDec(fIFColumn(strAryLine, frm2.TxtIFLineDiscountValue))
+                If Trim(fSOColumn(strAryLine, frm2.TxtIFLineDiscountValue)) <> "" Then
+                    oINVItem.fields.item("DISCOUNT_AMOUNT").Value = CDec(fSOColumn(strAryLine, frm2.TxtIFLineDiscountValue))
                     dblNetAmount = oINVItem.fields.item("DISCOUNT_AMOUNT").Value
                 End If
 
                 'Line Project
-                If Trim(fIFColumn(strAryLine, frm2.TxtIFLineProject)) <> "" Then
-                    If oProject.Load(fIFColumn(strAryLine, frm2.TxtIFLineProject)) = True Then oINVItem.fields.item("PROJECT_ID").value = oProject.projectid
+                If Trim(fSOColumn(strAryLine, frm2.TxtIFLineProject)) <> "" Then
+                    If oProject.Load(fSOColumn(strAryLine, frm2.TxtIFLineProject)) = True Then oINVItem.fields.item("PROJECT_ID").value = oProject.projectid
                 End If
 
                 '''''
                 'line dept: from the file, else the global one, the product's, the customer's, then 0
                 '''''
-                strText = Trim(fIFColumn(strAryLine, frm2.TxtIFLineDepartment))
-                If strText = "" Then strText = Trim(fIFColumn(strAryLine, frm2.TxtIFGlobalDepartment))
+                strText = Trim(fSOColumn(strAryLine, frm2.TxtIFLineDepartment))
+                If strText = "" Then strText = Trim(fSOColumn(strAryLine, frm2.TxtIFGlobalDepartment))
                 If strText = "" And blnStockFound = True Then strText = CStr(oStockRecord.fields.item("DEPT_NUMBER").value)
                 If strText = "" Then strText = CStr(oSalesRecord.fields.item("DEPT_NUMBER").value)
                 If strText = "" Then strText = "0"
@@ -384,8 +384,8 @@ Partial Public Class FrmObteTra
                 'line nominal code: from the file, else the global one, else the product's unless the
                 'customer overrides products, else the customer's
                 '''''
-                strText = Trim(fIFColumn(strAryLine, frm2.TxtIFLineNominalCode))
-                If strText = "" Then strText = Trim(fIFColumn(strAryLine, frm2.TxtIFGlobalNLCode))
+                strText = Trim(fSOColumn(strAryLine, frm2.TxtIFLineNominalCode))
+                If strText = "" Then strText = Trim(fSOColumn(strAryLine, frm2.TxtIFGlobalNLCode))
                 If strText = "" Then
                     If blnStockFound = True And oSalesRecord.fields.item("OVERRIDE_PRODUCT_NOMINAL").value <> 1 Then
                         strText = oStockRecord.fields.item("NOMINAL_CODE").value
@@ -400,8 +400,8 @@ Partial Public Class FrmObteTra
                 'overrides products
                 '''''
                 If oSalesRecord.fields.item("OVERRIDE_PRODUCT_TAX").value = 1 Then intVatCode = oSalesRecord.fields.item("DEF_TAX_CODE").value
-                If fIFColumn(strAryLine, frm2.TxtIFGlobalTaxCode) <> "" Then intVatCode = fIFTaxCode(fIFColumn(strAryLine, frm2.TxtIFGlobalTaxCode))
-                If fIFColumn(strAryLine, frm2.TxtIFLineVATCode) <> "" Then intVatCode = fIFTaxCode(fIFColumn(strAryLine, frm2.TxtIFLineVATCode))
+                If fSOColumn(strAryLine, frm2.TxtIFGlobalTaxCode) <> "" Then intVatCode = fSOTaxCode(fSOColumn(strAryLine, frm2.TxtIFGlobalTaxCode))
+                If fSOColumn(strAryLine, frm2.TxtIFLineVATCode) <> "" Then intVatCode = fSOTaxCode(fSOColumn(strAryLine, frm2.TxtIFLineVATCode))
                 oINVItem.fields.item("TAX_CODE").Value = intVatCode
                 oINVItem.FIELDS.ITEM("TAX_RATE").VALUE = dblVatArray(intVatCode)
 
@@ -409,8 +409,8 @@ Partial Public Class FrmObteTra
                 'line vat value: from the file, flagged, else worked out on the net
                 '''''
                 dblLineNet = dblQty * dblUnitPrice - dblNetAmount
-                If Trim(fIFColumn(strAryLine, frm2.TxtIFLineVATValue)) <> "" Then
-                    oINVItem.fields.item("TAX_AMOUNT").Value = CDec(fIFColumn(strAryLine, frm2.TxtIFLineVATValue))
+                If Trim(fSOColumn(strAryLine, frm2.TxtIFLineVATValue)) <> "" Then
+                    oINVItem.fields.item("TAX_AMOUNT").Value = CDec(fSOColumn(strAryLine, frm2.TxtIFLineVATValue))
                     oINVItem.Fields.Item("TAX_FLAG").Value = CByte(1)
                 Else
                     oINVItem.fields.item("TAX_AMOUNT").Value = dblLineNet * dblVatArray(intVatCode) / 100
@@ -447,17 +447,4 @@ ExitLoop:
         InLine = Nothing
         PrgBar.Visible = False
     End Sub
-
-    ''' <summary>The field at the column number held in TxtColumn, or "" when no column is set or the line is shorter.</summary>
-    Private Function fIFColumn(ByVal strAryLine() As String, ByVal TxtColumn As TextBox) As String
-        If Trim(TxtColumn.Text) = "" Then Return ""
-        If CInt(TxtColumn.Text) > UBound(strAryLine) Then Return ""
-        Return strAryLine(CInt(TxtColumn.Text))
-    End Function
-
-    ''' <summary>A tax code as the validator accepts it, "T1" or "1", as its number.</summary>
-    Private Function fIFTaxCode(ByVal strCode As String) As Integer
-        If UCase(Mid(strCode, 1, 1)) = "T" Then Return CInt(Mid(strCode, 2, 3))
-        Return CInt(strCode)
-    End Function
 End Class
