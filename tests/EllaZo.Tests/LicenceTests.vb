@@ -2,7 +2,7 @@ Public Class LicenceTests
 
     <Theory>
     <InlineData("")>
-    <InlineData("AAAAAAAAAA-0123456789ABCDEF-31/12/2099-0102")>
+    <InlineData("AAAAAAAAAA0123456789ABCDEF")>
     Public Sub CheckSnoRefusesAKeyItCannotDecrypt(key As String)
         Dim form = TestProgram.Main()
         SetText(form, "MskTxtBoxActivationKey", key)
