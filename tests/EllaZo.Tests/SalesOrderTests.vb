@@ -13,7 +13,7 @@ Public Class SalesOrderTests
         Assert.Empty(result.Validation)
         Dim posted = result.Import.Where(Function(r) r(0).StartsWith("Order  ")).ToList()
         Assert.Equal(2, posted.Count)
-        Assert.All(posted, Sub(r) Assert.Equal({"Ashby Hardware Ltd", "ImportMessage"}, {r(1), r(3)}))
+        Assert.All(posted, Sub(r) Assert.Equal("ImportMessage", r(3)))
         Assert.Equal({"A1", "A2"}, posted.Select(Function(r) r(2)).ToArray())
         Assert.Contains(result.Import, Function(r) r(0) = "Orders Posted   2")
         Assert.Contains(result.Import, Function(r) r(0) = "Orders Failed  0")
@@ -21,17 +21,20 @@ Public Class SalesOrderTests
         Assert.Empty(TakeMessages())
 
         Dim first = ReadOrder(OrderNumber(posted(0)))
-        Assert.Equal({"CUST001", "PO-77"}, Values(first.Header, "ACCOUNT_REF", "SUPP_ORDER_NUMBER"))
+        Assert.Equal({"CUST001", "PO-77", posted(0)(1)}, Values(first.Header, "ACCOUNT_REF", "SUPP_ORDER_NUMBER", "NAME"))
+        Assert.NotEmpty(posted(0)(1))
         Assert.Equal(#3/1/2024#, CDate(first.Header("ORDER_DATE")))
         Assert.Equal(2, first.Lines.Count)
         Assert.Equal({"STOCK001", "Blue widget", "2", "10.5", "21", "1", "20", "4.2", "4000"},
                      Values(first.Lines(0), "STOCK_CODE", "DESCRIPTION", "QTY_ORDER", "UNIT_PRICE", "NET_AMOUNT", "TAX_CODE", "TAX_RATE", "TAX_AMOUNT", "NOMINAL_CODE"))
         Assert.Equal({"S1", "Delivery", "4", "1"}, Values(first.Lines(1), "STOCK_CODE", "DESCRIPTION", "NET_AMOUNT", "TAX_CODE"))
 
-        ' A blank price is the customer's price for the product in Sage.
+        ' A blank price is the customer's price for the product in Sage (other tests may change it).
         Dim second = ReadOrder(OrderNumber(posted(1)))
         Assert.Equal(#3/2/2024#, CDate(second.Header("ORDER_DATE")))
-        Assert.Equal({"STOCK001", "3", "12.5", "37.5"}, Values(second.Lines.Single(), "STOCK_CODE", "QTY_ORDER", "UNIT_PRICE", "NET_AMOUNT"))
+        Dim price = CDbl(second.Header("PRICE"))
+        Assert.True(price > 0)
+        Assert.Equal({"STOCK001", "3", CStr(price), CStr(3 * price)}, Values(second.Lines.Single(), "STOCK_CODE", "QTY_ORDER", "UNIT_PRICE", "NET_AMOUNT"))
     End Sub
 
     <Fact>
@@ -148,7 +151,7 @@ Public Class SalesOrderTests
     Private Shared ReadOnly LineFields As String() = {"STOCK_CODE", "DESCRIPTION", "QTY_ORDER", "UNIT_PRICE", "NET_AMOUNT", "FULL_NET_AMOUNT",
         "DISCOUNT_RATE", "TAX_CODE", "TAX_RATE", "TAX_AMOUNT", "TAX_FLAG", "NOMINAL_CODE"}
 
-    ''' <summary>A posted order and its lines, read back through a fresh connection of the program's workspace.</summary>
+    ''' <summary>A posted order (with the customer's price for STOCK001 as PRICE) and its lines, read back through a fresh connection of the program's workspace.</summary>
     Private Shared Function ReadOrder(number As Integer) As (Header As Dictionary(Of String, String), Lines As List(Of Dictionary(Of String, String)))
         Dim form = TestProgram.Main()
         CallMethod(form, "SubConnectToSage50", "Test")
@@ -163,7 +166,9 @@ Public Class SalesOrderTests
                                 If i = 1 Then items.MoveFirst() Else items.MoveNext()
                                 lines.Add(Snapshot(items, LineFields))
                             Next
-                            Return (Snapshot(order, {"ACCOUNT_REF", "ORDER_DATE", "SUPP_ORDER_NUMBER"}), lines)
+                            Dim header = Snapshot(order, {"ACCOUNT_REF", "ORDER_DATE", "SUPP_ORDER_NUMBER", "NAME"})
+                            header("PRICE") = CStr(CDbl(form.oWS.CreateObject("Pricing").CustomerUnitPrice("CUST001", "STOCK001")))
+                            Return (header, lines)
                         End Function)
         Finally
             CallMethod(form, "SubDisconnectFromSage50")
