@@ -336,23 +336,17 @@ Namespace SdoEng
         End Property
     End Class
 
-    ''' <summary>A project (table PROJECT, key REFERENCE). Load finds one; after a failed Load, Update adds it.</summary>
-    Public Class Project
+    ''' <summary>A record found by its REFERENCE (a project or a cost code).</summary>
+    Public MustInherit Class ReferencedRecord
         Inherits SdoRecord
 
-        Friend Sub New(ws As WorkSpace)
-            MyBase.New(ws, "PROJECT", "REFERENCE")
+        Friend Sub New(ws As WorkSpace, table As String)
+            MyBase.New(ws, table, "REFERENCE")
         End Sub
 
         Public Function Load(reference As Object) As Boolean
             Return FindFirst("REFERENCE", reference)
         End Function
-
-        Public ReadOnly Property ProjectID As Integer
-            Get
-                Return RecordNumber
-            End Get
-        End Property
 
         Public Property Reference As String
             Get
@@ -361,6 +355,21 @@ Namespace SdoEng
             Set(v As String)
                 SetValue("REFERENCE", v)
             End Set
+        End Property
+    End Class
+
+    ''' <summary>A project (table PROJECT, key REFERENCE). Load finds one; after a failed Load, Update adds it.</summary>
+    Public Class Project
+        Inherits ReferencedRecord
+
+        Friend Sub New(ws As WorkSpace)
+            MyBase.New(ws, "PROJECT")
+        End Sub
+
+        Public ReadOnly Property ProjectID As Integer
+            Get
+                Return RecordNumber
+            End Get
         End Property
 
         Public Property Name As String
@@ -414,29 +423,16 @@ Namespace SdoEng
 
     ''' <summary>A project cost code (table COST_CODE, key REFERENCE).</summary>
     Public Class CostCode
-        Inherits SdoRecord
+        Inherits ReferencedRecord
 
         Friend Sub New(ws As WorkSpace)
-            MyBase.New(ws, "COST_CODE", "REFERENCE")
+            MyBase.New(ws, "COST_CODE")
         End Sub
-
-        Public Function Load(reference As Object) As Boolean
-            Return FindFirst("REFERENCE", reference)
-        End Function
 
         Public ReadOnly Property CostCodeID As Integer
             Get
                 Return RecordNumber
             End Get
-        End Property
-
-        Public Property Reference As String
-            Get
-                Return CStr(GetValue("REFERENCE"))
-            End Get
-            Set(v As String)
-                SetValue("REFERENCE", v)
-            End Set
         End Property
 
         Public Property Description As String
