@@ -26,10 +26,6 @@ Public Class BomTests
         Assert.Empty(TakeMessages())
     End Sub
 
-    Private Shared Function AllControls(parent As Control) As IEnumerable(Of Control)
-        Return parent.Controls.Cast(Of Control)().SelectMany(Function(c) {c}.Concat(AllControls(c)))
-    End Function
-
     ''' <summary>Ticks only the BOM box and names the file, as the user does on the wizard.</summary>
     Private Function Prepare(ParamArray lines() As String) As EllaZo.FrmObteTra
         Dim form = TestProgram.Main()

@@ -117,15 +117,6 @@ Public Class InvoiceTests
         Return (validation, import)
     End Function
 
-    Private Shared Function Rows(form As Object, table As String) As List(Of String())
-        Dim dt = CType(Member(form, table), DataTable)
-        Return OnUi(Function() dt.Rows.Cast(Of DataRow)().Select(Function(r) r.ItemArray.Select(Function(v) If(IsDBNull(v), "", CStr(v))).ToArray()).ToList())
-    End Function
-
-    Private Shared Function AllControls(parent As Control) As IEnumerable(Of Control)
-        Return parent.Controls.Cast(Of Control)().SelectMany(Function(c) {c}.Concat(AllControls(c)))
-    End Function
-
     ''' <summary>The stand-in's data file of the sample company, as the import left it (written on disconnect).</summary>
     Private Shared Function CompanyData() As XElement
         Dim sage = OnUi(Function() CType(Member(TestProgram.Main(), "TxtPathToCompanyFile"), Control).Text)

@@ -219,17 +219,8 @@ Public Class NcallTests
                             "|" & amount(e, "QTY_ORDER") & "|" & amount(e, "NET_AMOUNT"))).ToArray()
     End Function
 
-    Private Shared Function Rows(form As Object, table As String) As List(Of String())
-        Dim dt = CType(Member(form, table), DataTable)
-        Return OnUi(Function() dt.Rows.Cast(Of DataRow)().Select(Function(r) r.ItemArray.Select(Function(v) If(IsDBNull(v), "", CStr(v))).ToArray()).ToList())
-    End Function
-
     Private Shared Sub SetBox(parent As Control, name As String, text As String)
         AllControls(parent).First(Function(c) c.Name = name).Text = text
     End Sub
-
-    Private Shared Function AllControls(parent As Control) As IEnumerable(Of Control)
-        Return parent.Controls.Cast(Of Control)().SelectMany(Function(c) {c}.Concat(AllControls(c)))
-    End Function
 
 End Class

@@ -122,15 +122,6 @@ Public Class SalesOrderTests
         Return (validation, import)
     End Function
 
-    Private Shared Function Rows(form As Object, table As String) As List(Of String())
-        Dim dt = CType(Member(form, table), DataTable)
-        Return OnUi(Function() dt.Rows.Cast(Of DataRow)().Select(Function(r) r.ItemArray.Select(Function(v) If(IsDBNull(v), "", CStr(v))).ToArray()).ToList())
-    End Function
-
-    Private Shared Function AllControls(parent As Control) As IEnumerable(Of Control)
-        Return parent.Controls.Cast(Of Control)().SelectMany(Function(c) {c}.Concat(AllControls(c)))
-    End Function
-
     ''' <summary>The order number in an "Order  n Posted" row.</summary>
     Private Shared Function OrderNumber(row As String()) As Integer
         Return CInt(row(0).Split({" "c}, StringSplitOptions.RemoveEmptyEntries)(1))

@@ -204,4 +204,15 @@ Public Module TestProgram
         SetText(form, "MskTxtBoxSage50UserName", "MANAGER")
         SetText(form, "MskTxtBoxSage50Password", "letmein")
     End Sub
+
+    ''' <summary>The rows of a table of the form (dtValidation, dtImport), each as its cells' text.</summary>
+    Public Function Rows(form As Object, table As String) As List(Of String())
+        Dim dt = CType(Member(form, table), DataTable)
+        Return OnUi(Function() dt.Rows.Cast(Of DataRow)().Select(Function(r) r.ItemArray.Select(Function(v) If(IsDBNull(v), "", CStr(v))).ToArray()).ToList())
+    End Function
+
+    ''' <summary>Every control inside parent, nested ones too.</summary>
+    Public Function AllControls(parent As Control) As IEnumerable(Of Control)
+        Return parent.Controls.Cast(Of Control)().SelectMany(Function(c) {c}.Concat(AllControls(c)))
+    End Function
 End Module

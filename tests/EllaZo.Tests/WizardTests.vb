@@ -218,10 +218,6 @@ Public Class WizardTests
         Return IO.File.ReadAllLines(file)
     End Function
 
-    Private Shared Function AllControls(parent As Control) As IEnumerable(Of Control)
-        Return parent.Controls.Cast(Of Control)().SelectMany(Function(c) {c}.Concat(AllControls(c)))
-    End Function
-
     ''' <summary>Runs work on the program's workspace, connected to the stand-in's company.</summary>
     Private Shared Function InSage(Of T)(work As Func(Of Object, T)) As T
         Dim form = TestProgram.Main()
