@@ -417,32 +417,29 @@ Partial Public Class FrmObteTra
                                     If IsNumeric(Trim(strFields(frmStockStructure.TxtSFItemType.Text))) Then
                                         If CDbl(Trim(strFields(frmStockStructure.TxtSFItemType.Text))) > 2 Then
                                             SubWriteError("Item type cannot be greater than 2   ", lngLineNo, frmStockStructure.TxtSFItemType.Text)
-                                        Else
-
                                         End If
                                     Else
                                         ' The three names are compared exactly after Trim, with no
                                         ' change of case.
                                         If Trim(strFields(frmStockStructure.TxtSFItemType.Text)) <> "Stock Item" And Trim(strFields(frmStockStructure.TxtSFItemType.Text)) <> "Non-Stock" And Trim(strFields(frmStockStructure.TxtSFItemType.Text)) <> "Service Item" Then
                                             SubWriteError("Item type must be 0,1,2 or Stock Item, Non-Stock, Service Item   ", lngLineNo, frmStockStructure.TxtSFItemType.Text)
-                                        Else
-
-                                            Select Case Trim(strFields(frmStockStructure.TxtSFItemType.Text))
-                                                Case 0
-                                                    oStockRecord.fields.item("ITEM_TYPE").value = 0
-                                                Case "Stock Item"
-                                                    oStockRecord.fields.item("ITEM_TYPE").value = 0
-                                                Case 1
-                                                    oStockRecord.fields.item("ITEM_TYPE").value = 1
-                                                Case "Non-Stock"
-                                                    oStockRecord.fields.item("ITEM_TYPE").value = 1
-                                                Case 2
-                                                    oStockRecord.fields.item("ITEM_TYPE").value = 2
-                                                Case "Service Item"
-                                                    oStockRecord.fields.item("ITEM_TYPE").value = 2
-                                            End Select
                                         End If
                                     End If
+                                    ' A number sets ITEM_TYPE as its name does; a value reported above matches no case.
+                                    Select Case Trim(strFields(frmStockStructure.TxtSFItemType.Text))
+                                        Case 0
+                                            oStockRecord.fields.item("ITEM_TYPE").value = 0
+                                        Case "Stock Item"
+                                            oStockRecord.fields.item("ITEM_TYPE").value = 0
+                                        Case 1
+                                            oStockRecord.fields.item("ITEM_TYPE").value = 1
+                                        Case "Non-Stock"
+                                            oStockRecord.fields.item("ITEM_TYPE").value = 1
+                                        Case 2
+                                            oStockRecord.fields.item("ITEM_TYPE").value = 2
+                                        Case "Service Item"
+                                            oStockRecord.fields.item("ITEM_TYPE").value = 2
+                                    End Select
                                 End If
                             End If
                         End If

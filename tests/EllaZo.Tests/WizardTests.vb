@@ -38,9 +38,9 @@ Public Class WizardTests
         AddRecord("StockRecord", "STOCK_CODE", "WIZSTK1")
         SaveLayout("frmStockStructure", "BtnBFSave", "TxtSFProductCode=1;TxtSFDescription=2;TxtSFItemType=3;TxtSFSalesPrice=4")
         Assert.Equal({"Item Type not supplied|3|3"}, Errors("ChkBoxStock", "Code,Description,Type,Price", "WIZSTK1,A,0,1", "WIZSTK2,B,,1"))
-        Assert.Empty(Validate("ChkBoxStock", "Code,Description,Type,Price", "WIZSTK1,Wizard widget,0,13.50", "wizstk2,Wizard gadget,Non-Stock,2.25"))
+        Assert.Empty(Validate("ChkBoxStock", "Code,Description,Type,Price", "WIZSTK1,Wizard widget,Service Item,13.50", "wizstk2,Wizard gadget,1,2.25"))
         Assert.Equal({"Stock record Amended|WIZSTK1", "Stock record Added|wizstk2"}, Import().Take(2).Select(Function(r) r(0) & "|" & r(1)))
-        Assert.Equal({"Wizard widget", "13.50"}, Record("StockRecord", "STOCK_CODE", "WIZSTK1", "DESCRIPTION", "SALES_PRICE"))
+        Assert.Equal({"Wizard widget", "2", "13.50"}, Record("StockRecord", "STOCK_CODE", "WIZSTK1", "DESCRIPTION", "ITEM_TYPE", "SALES_PRICE"))
         Assert.Equal({"WIZSTK2", "Wizard gadget", "1", "2.25"}, Record("StockRecord", "STOCK_CODE", "WIZSTK2", "STOCK_CODE", "DESCRIPTION", "ITEM_TYPE", "SALES_PRICE"))
     End Sub
 
