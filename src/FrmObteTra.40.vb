@@ -183,7 +183,7 @@ Partial Public Class FrmObteTra
                                     oTransactionPost = oWS.createobject("TransactionPost")
                                     oTransactionPost.Header("TYPE").Value = otranstypeSA
                                     oTransactionPost.Header("ACCOUNT_REF").Value = CStr(oINVPost.Header("ACCOUNT_REF").Value)
-                                    oTransactionPost.Header("DATE").Value = CDate(oINVPost.Header("ORDER_DATE").Value)
+                                    oTransactionPost.Header("DATE").Value = CDate(oINVPost.Header("INVOICE_DATE").Value)
                                     oTransactionPost.Header("INV_REF").Value = strPayRef
                                     oTransactionPost.Header("BANK_CODE").Value = CInt(strPayBank)
                                     oSplitData = oTransactionPost.Items.Add
@@ -267,11 +267,11 @@ Partial Public Class FrmObteTra
 
                     ' Today is the default invoice date. A date column, any date text or DDMMYYYY,
                     ' replaces it.
-                    oINVPost.Header("ORDER_DATE").Value = Date.Today
+                    oINVPost.Header("INVOICE_DATE").Value = Date.Today
                     strText = Trim(fSOColumn(strAryLine, frm2.TxtIFDate))
                     If strText <> "" Then
                         If Not IsDate(strText) Then strText = Mid(strText, 1, 2) & "/" & Mid(strText, 3, 2) & "/" & Mid(strText, 5, 4)
-                        oINVPost.Header("ORDER_DATE").Value = CDate(strText)
+                        oINVPost.Header("INVOICE_DATE").Value = CDate(strText)
                     End If
 
                     '''''

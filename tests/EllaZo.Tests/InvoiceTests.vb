@@ -10,15 +10,16 @@ Public Class InvoiceTests
     Private Shared ReadOnly Layout As New Dictionary(Of String, String) From {
         {"TxtIFGrouping1", "1"}, {"TxtIFAccountReference", "2"}, {"TxtIFDate", "3"}, {"TxtIFFormat", "4"},
         {"TxtIFInvoiceOrCredit", "5"}, {"TxtIFInvoiceNumber", "6"}, {"TxtIFLineProductCode", "7"}, {"TxtIFLineQuantity", "8"},
-        {"TxtIFLineUnitPrice", "9"}, {"TxtIFLineDescription", "10"}, {"TxtIFLineVATCode", "11"}, {"TxtNoOfHeadingLines", "1"}}
+        {"TxtIFLineUnitPrice", "9"}, {"TxtIFLineDescription", "10"}, {"TxtIFLineVATCode", "11"}, {"TxtIFPaymentAmount", "12"},
+        {"TxtIFPaymentBankAccount", "13"}, {"TxtIFPaymentReference", "14"}, {"TxtNoOfHeadingLines", "1"}}
 
     <Fact>
     Public Sub ImportsAnInvoiceAndACreditNoteWithTheirNumbers()
-        Dim inv = NewNumber(), crd = inv + 1
+        Dim inv = NewNumber(), crd = inv + 1, payRef = "PAY" & inv
         Dim file = WriteFile(False,
-            $"A,{Customer},01/02/2026,P,I,{inv},{Product},2,10.00,Two widgets,T1",
+            $"A,{Customer},01/02/2026,P,I,{inv},{Product},2,10.00,Two widgets,T1,12.00,1200,{payRef}",
             $"A,{Customer},01/02/2026,P,I,{inv},{Product},3,,,T1",
-            $"B,{Customer},01/02/2026,P,C,{crd},{Product},1,10.00,Returned widget,T1")
+            $"B,{Customer},,P,C,{crd},{Product},1,10.00,Returned widget,T1")
         Dim result = Run(file)
         Assert.Empty(result.Validation)
         Assert.Contains(result.Import, Function(r) r(0).StartsWith("Invoice  " & inv & " Posted") AndAlso r(3) = "ImportMessage")
@@ -29,6 +30,10 @@ Public Class InvoiceTests
         Dim data = CompanyData()
         Assert.Equal(1D, Field(Invoice(data, inv), "TYPE"))           ' sales invoice
         Assert.Equal(2D, Field(Invoice(data, crd), "TYPE"))           ' sales credit
+        ' The file's date, or today where it gives none; the invoice's payment takes its date.
+        Assert.Equal("2026-02-01", Invoice(data, inv).Element("INVOICE_DATE").Value)
+        Assert.Equal(Date.Today.ToString("yyyy-MM-dd"), Invoice(data, crd).Element("INVOICE_DATE").Value)
+        Assert.Equal("2026-02-01", data.Elements("AUDIT_HEADER").Single(Function(e) e.Element("INV_REF")?.Value = payRef).Element("DATE").Value)
         Dim items = Lines(data, inv)
         Assert.Equal(2, items.Count)
         Assert.Equal("Two widgets", items(0).Element("DESCRIPTION").Value)
