@@ -25,6 +25,7 @@ Partial Public Class FrmObteTra
         Dim blnEOF As Boolean = False
         Dim blnLineFields As Boolean = False
         Dim blnFieldFound As Boolean = False
+        Dim blnStockFound As Boolean = False
         Dim dblNetAmount As Decimal = 0
         Dim dblUnitPrice As Decimal = 0
         Dim dblQty As Decimal = 0
@@ -232,8 +233,6 @@ Partial Public Class FrmObteTra
                             oSOPPost.Header("Currency_Used").value = oSalesRecord.fields.item("Currency").value
                             oSOPPost.Header("FOREIGN_RATE").Value = CDbl(oCurrencyCodeData.Fields.Item("EXCHANGE_RATE").Value)
                         End If
-                        ' The customer's default tax code is the starting tax code for the order.
-                        intVatCode = oSalesRecord.FIELDS.ITEM("DEF_TAX_CODE").VALUE
                         For Each strText In {"ACCOUNT_REF", "NAME", "ADDRESS_1", "ADDRESS_2", "ADDRESS_3", "ADDRESS_4", "ADDRESS_5"}
                             oSOPPost.header(strText).value = oSalesRecord.fields.item(strText).value
                         Next
@@ -278,13 +277,16 @@ Partial Public Class FrmObteTra
                 ' Every line adds exactly one item to the current order.
                 oSOPItem = oSOPPost.Items.Add
                 blnLineFields = True
+                blnStockFound = False
                 dblNetAmount = 0
                 dblUnitPrice = 0
                 dblQty = 0
 
                 '''''
-                'product code: S1 and S3 start from tax code 1, S2 from 0, a product from its own
+                'product code: S1 and S3 start from tax code 1, S2 from 0, a product from its own,
+                'any other line from the customer's
                 '''''
+                intVatCode = oSalesRecord.fields.item("DEF_TAX_CODE").value
                 strText = Trim(fSOColumn(strAryLine, frm2.TxtIFLineProductCode))
                 oSOPItem.fields.item("STOCK_CODE").value = "S3"
                 Select Case UCase(strText)
@@ -296,6 +298,7 @@ Partial Public Class FrmObteTra
                     Case Else
                         oStockRecord.Fields.Item("STOCK_CODE").Value = strText
                         If oStockRecord.Find(False) = True Then
+                            blnStockFound = True
                             oSOPItem.fields.item("STOCK_CODE").value = strText
                             If oSalesRecord.fields.item("OVERRIDE_PRODUCT_TAX").value = 0 Then intVatCode = oStockRecord.FIELDS.ITEM("TAX_CODE").VALUE
                         End If
@@ -342,21 +345,21 @@ Partial Public Class FrmObteTra
                 'line dept: from the file, else the product's, the customer's, then 0
                 '''''
                 strText = Trim(fSOColumn(strAryLine, frm2.TxtIFLineDepartment))
-                If strText = "" Then strText = CStr(oStockRecord.fields.item("DEPT_NUMBER").value)
+                If strText = "" And blnStockFound = True Then strText = CStr(oStockRecord.fields.item("DEPT_NUMBER").value)
                 If strText = "" Then strText = CStr(oSalesRecord.fields.item("DEPT_NUMBER").value)
                 If strText = "" Then strText = "0"
                 oSOPItem.fields.item("DEPT_NUMBER").Value = CInt(strText)
 
                 '''''
-                'line nominal code: from the file, else the customer's when it overrides products,
-                'else the product's
+                'line nominal code: from the file, else the product's unless the customer overrides
+                'products, else the customer's
                 '''''
                 strText = Trim(fSOColumn(strAryLine, frm2.TxtIFLineNominalCode))
                 If strText = "" Then
-                    If oSalesRecord.fields.item("OVERRIDE_PRODUCT_NOMINAL").value = 1 Then
-                        strText = oSalesRecord.fields.item("DEF_NOM_CODE").value
-                    Else
+                    If blnStockFound = True And oSalesRecord.fields.item("OVERRIDE_PRODUCT_NOMINAL").value <> 1 Then
                         strText = oStockRecord.fields.item("NOMINAL_CODE").value
+                    Else
+                        strText = oSalesRecord.fields.item("DEF_NOM_CODE").value
                     End If
                 End If
                 oSOPItem.fields.item("NOMINAL_CODE").value = strText

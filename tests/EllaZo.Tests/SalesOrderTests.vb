@@ -76,7 +76,41 @@ Public Class SalesOrderTests
         Assert.Equal(#3/5/2024#, CDate(receipt("DATE")))
     End Sub
 
+    <Fact>
+    Public Sub LinesTakeTheirOwnDefaultsNotTheLineBefores()
+        ' The customer's default nominal, 4905, is not the product's, 4000; its default tax code is T0.
+        ' S1 names no product, and M gives no tax code after a line with T5.
+        AddCustomer("SOLINE01", "4905", 0)
+        Dim result = Run(
+            "D1,SOLINE01,01/03/2024,P,STOCK001,1,10,,,,,,,,,,O",
+            "D1,SOLINE01,01/03/2024,P,S1,1,5,Service charge,T5,,,,,,,,O",
+            "D1,SOLINE01,01/03/2024,P,M,1,0,Call-out note,,,,,,,,,O")
+        Assert.Empty(result.Validation)
+        Dim order = ReadOrder(OrderNumber(result.Import.First(Function(r) r(0).StartsWith("Order  "))))
+        Assert.Equal({"4000|1", "4905|5", "4905|0"}, order.Lines.Select(Function(l) l("NOMINAL_CODE") & "|" & l("TAX_CODE")))
+    End Sub
+
     ' ---- helpers ----
+
+    ''' <summary>Adds a customer with these defaults unless the company has it.</summary>
+    Private Shared Sub AddCustomer(account As String, nominal As String, taxCode As Integer)
+        Dim form = TestProgram.Main()
+        UseSampleCompany(form)
+        CallMethod(form, "SubConnectToSage50", "Test")
+        Try
+            OnUi(Sub()
+                     Dim customer = form.oWS.CreateObject("SalesRecord")
+                     customer.Fields.Item("ACCOUNT_REF").Value = account
+                     If customer.Find(False) Then Exit Sub
+                     customer.Fields.Item("NAME").Value = account
+                     customer.Fields.Item("DEF_NOM_CODE").Value = nominal
+                     customer.Fields.Item("DEF_TAX_CODE").Value = taxCode
+                     customer.Update()
+                 End Sub)
+        Finally
+            CallMethod(form, "SubDisconnectFromSage50")
+        End Try
+    End Sub
 
     ' Columns of the test files: the layout below maps each box to its column.
     Private Shared ReadOnly Layout As New Dictionary(Of String, String) From {
