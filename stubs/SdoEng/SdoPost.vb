@@ -174,7 +174,9 @@ Namespace SdoEng
     ''' <summary>
     ''' A sales order (SOPPost), purchase order (POPPost) or sales invoice (InvoicePost): the header becomes a
     ''' record of SOP / POP / INVOICE and its lines records of SOP_ITEM / POP_ITEM / INVOICE_ITEM, joined by
-    ''' ORDER_NUMBER or INVOICE_NUMBER. A number left at 0 gets the next free one, which the header then holds.
+    ''' ORDER_NUMBER or INVOICE_NUMBER. A number left at 0 gets the next free one, which the header then holds;
+    ''' an order posted with an existing order's number replaces that order and its lines. A line with a
+    ''' TAX_CODE and no TAX_AMOUNT gets its tax at the company's rate for that code (CONTROL Tn_RATE).
     ''' </summary>
     Public Class OrderPost
         Inherits SdoPost
@@ -189,7 +191,7 @@ Namespace SdoEng
 
         Friend Overrides Function Check(d As CompanyData) As String
             Dim problem = Missing(d, _ledger, "ACCOUNT_REF", H("ACCOUNT_REF"), "Account")
-            If problem = "" AndAlso Num(Head.Buf, _number) <> 0 AndAlso d.FindRow(_table, _number, H(_number)) IsNot Nothing Then
+            If problem = "" AndAlso _table = "INVOICE" AndAlso Num(Head.Buf, _number) <> 0 AndAlso d.FindRow(_table, _number, H(_number)) IsNot Nothing Then
                 problem = _number & " " & CStr(H(_number)) & " already exists"
             End If
             For Each line In Items.Lines
@@ -203,6 +205,13 @@ Namespace SdoEng
             If Num(Head.Buf, _number) = 0 Then
                 Head.SetValue(_number, d.Table(_table).Select(Function(r) Num(r, _number)).DefaultIfEmpty(0D).Max() + 1)
             End If
+            For Each table In {_table, LineTable}
+                d.Table(table).RemoveAll(Function(r) Num(r, _number) = Num(Head.Buf, _number))
+            Next
+            Dim rates = d.Table("CONTROL").FirstOrDefault()
+            For Each l In Items.Lines.Where(Function(x) x.Buf.ContainsKey("TAX_CODE") AndAlso Not x.Buf.ContainsKey("TAX_AMOUNT"))
+                l.Buf("TAX_AMOUNT") = Math.Round(Num(l.Buf, "NET_AMOUNT") * Num(rates, "T" & CInt(Num(l.Buf, "TAX_CODE")) & "_RATE") / 100, 2)
+            Next
             If CStr(H("NAME")) = "" Then Head.SetValue("NAME", FieldOf(d.FindRow(_ledger, "ACCOUNT_REF", H("ACCOUNT_REF")), "NAME"))
             Dim doc = Head.Buf.Copy()
             doc("NET_AMOUNT") = Items.Lines.Sum(Function(l) Num(l.Buf, "NET_AMOUNT"))

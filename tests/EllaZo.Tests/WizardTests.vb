@@ -52,17 +52,39 @@ Public Class WizardTests
         form.bZtech = variantZ
         Try
             SaveLayout(layout, "BtnTFSave", "TxtIFAccountReference=1;TxtIFGrouping1=2;TxtIFLineProductCode=3;TxtIFLineQuantity=4;TxtIFLineUnitPrice=5;" &
-                       "TxtIFLineDescription=6;TxtIFDate=7;TxtIFLineUnits=8;TxtIFLineNominalCode=9" & If(variantZ, ";ChkCreateProject=False;ChkOnOrder=False;ChkReplacePO=False", ""))
-            Dim header = "Supplier,Order,Product,Qty,Price,Description,Date,Units,Nominal"
+                       "TxtIFLineDescription=6;TxtIFDate=7;TxtIFLineUnits=8;TxtIFLineNominalCode=9;TxtIFLineVATCode=10" & If(variantZ, ";ChkCreateProject=False;ChkOnOrder=False;ChkReplacePO=False", ""))
+            Dim header = "Supplier,Order,Product,Qty,Price,Description,Date,Units,Nominal,Tax"
             Assert.Equal({"Line nominal code cannot be larger than 8 characters|3|9"}, Errors("ChkBoxPurchaseOrder", header,
-                         "SUPP001,A,STOCK001,1,2,Blue,01/03/2024,Each,5000", "SUPP001,A,STOCK001,1,2,Blue,01/03/2024,Each,500000000"))
-            Assert.Empty(Validate("ChkBoxPurchaseOrder", header, "SUPP001,PO-A,STOCK001,10,7.25,Blue widget,01/03/2024,Each,5000",
-                                  "SUPP001,PO-A,STOCK001,5,7.00,Blue widget,01/03/2024,Each,5000", "SUPP001,PO-B,STOCK001,1,7.25,Blue widget,02/03/2024,Each,5000"))
+                         "SUPP001,A,STOCK001,1,2,Blue,01/03/2024,Each,5000,T1", "SUPP001,A,STOCK001,1,2,Blue,01/03/2024,Each,500000000,T1"))
+            ' No VAT value column: each line's VAT comes from its tax code, T1 20 % and T5 5 %.
+            Assert.Empty(Validate("ChkBoxPurchaseOrder", header, "SUPP001,PO-A,STOCK001,10,7.25,Blue widget,01/03/2024,Each,5000,T1",
+                                  "SUPP001,PO-A,STOCK001,5,7.00,Blue widget,01/03/2024,Each,5000,T5", "SUPP001,PO-B,STOCK001,1,7.25,Blue widget,02/03/2024,Each,5000,T1"))
             Dim posted = Import().Where(Function(r) r(2) <> "").ToList()
             Assert.Equal({"Brook Supplies Ltd|PO-A", "Brook Supplies Ltd|PO-B"}, posted.Select(Function(r) r(1) & "|" & r(2)))
             Dim number = Text.RegularExpressions.Regex.Match(posted(0)(0), "Order +(\d+)").Groups(1).Value
-            Dim order = Record("POPRecord", "ORDER_NUMBER", number, "ACCOUNT_REF", "NET_AMOUNT")
-            Assert.Equal({"SUPP001", "107.50"}, {order(0), CDec(order(1)).ToString("0.00")})
+            Dim order = Record("POPRecord", "ORDER_NUMBER", number, "ACCOUNT_REF", "NET_AMOUNT", "TAX_AMOUNT")
+            Assert.Equal({"SUPP001", "107.50", "16.25"}, {order(0), CDec(order(1)).ToString("0.00"), CDec(order(2)).ToString("0.00")})
+            Assert.Equal({"14.50", "1.75"}, OrderLines(number, "TAX_AMOUNT"))
+        Finally
+            form.bZtech = False
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ZPurchaseOrderWithReplaceTickedReplacesTheOrderOfItsNumber()
+        Dim form = TestProgram.Main()
+        form.bZtech = True
+        Try
+            SaveLayout("frmPurchaseOrderStructureZ", "BtnTFSave", "TxtIFAccountReference=1;TxtIFGrouping1=2;TxtIFLineProductCode=3;TxtIFLineQuantity=4;TxtIFLineUnitPrice=5;" &
+                       "TxtIFLineDescription=6;TxtIFDate=7;TxtIFLineUnits=8;TxtIFLineNominalCode=9;TxtIFPONo=10;ChkCreateProject=False;ChkOnOrder=False;ChkReplacePO=True")
+            Dim header = "Supplier,Order,Product,Qty,Price,Description,Date,Units,Nominal,PO"
+            Assert.Empty(Validate("ChkBoxPurchaseOrder", header, "SUPP001,Z1,STOCK001,2,7.25,Blue widget,01/03/2024,Each,5000,701",
+                                  "SUPP001,Z1,STOCK001,1,7.25,Blue widget,01/03/2024,Each,5000,701"))
+            Import()
+            Assert.Empty(Validate("ChkBoxPurchaseOrder", header, "SUPP001,Z1,STOCK001,4,7.00,Blue widget,02/03/2024,Each,5000,701"))
+            Assert.Contains(Import(), Function(r) r(0).Contains("Order  701 Posted"))
+            Assert.Equal({"28.00", "5.60"}, Record("POPRecord", "ORDER_NUMBER", "701", "NET_AMOUNT", "TAX_AMOUNT").Select(Function(v) CDec(v).ToString("0.00")))
+            Assert.Equal({"28.00"}, OrderLines("701", "NET_AMOUNT"))
         Finally
             form.bZtech = False
         End Try
@@ -237,6 +259,21 @@ Public Class WizardTests
                           rec.Fields.Item(keyField).Value = key
                           If Not rec.Find(False) Then Return Nothing
                           Return fields.Select(Function(f) CStr(rec.Fields.Item(f).Value)).ToArray()
+                      End Function)
+    End Function
+
+    ''' <summary>A field of each line of a purchase order, as money.</summary>
+    Private Shared Function OrderLines(number As String, field As String) As String()
+        Return InSage(Function(ws)
+                          Dim order As Object = ws.CreateObject("POPRecord")
+                          order.Fields.Item("ORDER_NUMBER").Value = number
+                          order.Find(False)
+                          Dim lines As Object = order.Link(), all As New List(Of String), more As Boolean = lines.MoveFirst()
+                          While more
+                              all.Add(CDec(lines.Fields.Item(field).Value).ToString("0.00"))
+                              more = lines.MoveNext()
+                          End While
+                          Return all.ToArray()
                       End Function)
     End Function
 
