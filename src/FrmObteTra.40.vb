@@ -269,10 +269,7 @@ Partial Public Class FrmObteTra
                     ' replaces it.
                     oINVPost.Header("INVOICE_DATE").Value = Date.Today
                     strText = Trim(fSOColumn(strAryLine, frm2.TxtIFDate))
-                    If strText <> "" Then
-                        If Not IsDate(strText) Then strText = Mid(strText, 1, 2) & "/" & Mid(strText, 3, 2) & "/" & Mid(strText, 5, 4)
-                        oINVPost.Header("INVOICE_DATE").Value = CDate(strText)
-                    End If
+                    If strText <> "" Then oINVPost.Header("INVOICE_DATE").Value = fSODate(strText)
 
                     '''''
                     'courier reference: the record number of the first courier of that name
