@@ -70,6 +70,8 @@ Public Module TestProgram
             ui.Start()
             ready.WaitOne()
             Watcher = New System.Threading.Timer(Sub() UiControl.BeginInvoke(New Action(AddressOf CloseDialogs)), Nothing, 300, 300)
+            ' Mono can hang unloading the test domain when it aborts the timer thread in the middle of a tick.
+            AddHandler AppDomain.CurrentDomain.DomainUnload, Sub() Watcher.Dispose()
         End SyncLock
     End Sub
 
