@@ -271,6 +271,8 @@ Partial Public Class FrmObteTra
             bBatchRunning = False
             bBatchInProgress = False
             BatchStopPressed = True
+            ' The countdown armed by Wait is stopped too, so no pass starts after Stop.
+            Me.CountDownTimer.Stop()
             Me.ListBoxBatchResults.Items.Add("Batch Processing Stopped " & Date.Today & " " & TimeOfDay)
             System.Windows.Forms.Application.DoEvents()
         End If

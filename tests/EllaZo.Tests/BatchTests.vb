@@ -27,9 +27,16 @@ Public Class BatchTests
         OnUi(Sub() batchButton.BeginInvoke(New Action(Sub() Click(form, "BtnBatch"))))
         Assert.True(WaitFor(Function() Directory.Exists(root & "/failed/Customer") AndAlso Directory.GetFiles(root & "/failed/Customer").Length = 2 AndAlso
                                        Directory.GetFiles(root & "/success/Customer").Length = 1, 60))
+        ' Stop is pressed once the pass has ended and the countdown to the next one is armed.
+        Dim results = CType(Member(form, "ListBoxBatchResults"), ListBox)
+        Assert.True(WaitFor(Function() OnUi(Function() form.bTimerRunning AndAlso results.Items.Cast(Of Object).Any(Function(item) item.ToString().StartsWith("Batch Processing Ending")))))
         Click(form, "BtnBatch")
         Assert.True(WaitFor(Function() OnUi(Function() batchButton.Text) = "&Start"))
         Assert.Empty(Directory.GetFiles(root & "/import/Customer"))
+        ' After Stop no pass runs: a file put into the import folder stays there past the interval.
+        File.WriteAllText(root & "/import/Customer/late.csv", "Ref,Name" & vbCrLf & "LATE01,Late Customer" & vbCrLf)
+        Threading.Thread.Sleep(4000)
+        Assert.True(OnUi(Function() File.Exists(root & "/import/Customer/late.csv")))
         Dim errors = File.ReadAllText(Directory.GetFiles(root & "/failed/Customer", "*.TXT")(0))
         Assert.Contains("Error log for bad.csv", errors)
         Assert.Equal("1", OnUi(Function() CType(Member(form, "lblNumberOfSuccessfulFilesQty"), Control).Text))
