@@ -50,9 +50,14 @@ Partial Public Class frmBOMStructure
             Return strerror
         End If
 
-        ' A blank field means that column is not used. It is skipped completely, so blank fields
+        ' Apart from the main product code, which must be supplied, a blank field means that
+        ' column is not used. It is skipped completely, so blank fields
         ' never count toward duplicates. Fields are examined in form order, and the first one that
         ' fails ends the run before any later field is looked at.
+        If Me.TxtBFProductCode.Text = "" Then
+            strerror = "Location of Product code must be supplied "
+            Return strerror
+        End If
         If IsDBNull(Me.TxtBFProductCode.Text) = False And Me.TxtBFProductCode.Text <> "" Then
             ' A non-blank position must pass IsNumeric. IsNumeric also accepts text such as "2.5".
             ' When that text is later used as an index, it is converted to a whole number with

@@ -36,7 +36,7 @@ Public Class LayoutTests
     <InlineData("BtnNCALLStructure", "frmNCALLStructure", "BtnTFSave", "TxtNFAddress1", "TxtNFAccountRef=1")>
     <InlineData("BtnDirectDebitStructure", "FrmDirectDebitStructure", "BtnTFSave", "TxtDFStatus", "TxtDFAmount=2;TxtDFPayerName=3;TxtDFCommentInvNo=4;TxtDFAccountName=5;TxtDFSageBankAccount=1200;TxtDFAccountRef=7")>
     <InlineData("BtnStockStructure", "frmStockStructure", "BtnBFSave", "TxtSFDescription", "")>
-    <InlineData("BtnBOMStructure", "frmBOMStructure", "BtnBFSave", "TxtBF1Qty", "")>
+    <InlineData("BtnBOMStructure", "frmBOMStructure", "BtnBFSave", "TxtBF1Qty", "TxtBFProductCode=1")>
     <InlineData("BtnPriceList", "frmPriceListStructure", "BtnPLSave", "TxtPLPrice", "")>
     <InlineData("BtnBelvelia", "frmBelvelia", "BtnTFSave", "TxtTFDepartment", "TxtTFAccountREf=1;TxtTFNominalCode=2;TxtTFDate=3;TxtTFNetAmount=4;TxtTFTaxCode=5;TxtTFTaxAmount=6;TxtTFTransactionType=7")>
     Public Sub SavedLayoutIsShownWhenReopened(button As String, formName As String, saveButton As String, box As String, required As String)
