@@ -93,7 +93,7 @@ Partial Public Class frmBOMStructure
         ScrStr = fValidateBFFields(ScrStr)
         ' The trailing "\" makes GetDirectoryName return the folder itself rather than its parent.
         ' For example, "C:\Imports" becomes "C:\Imports\" and then "C:\Imports", not "C:\".
-        If FolderExists(System.IO.Path.GetDirectoryName(TxtDefaultLocation.Text & "\")) Then
+        If FolderExists(If(System.IO.Path.GetDirectoryName(TxtDefaultLocation.Text & "\"), TxtDefaultLocation.Text)) Then
 
         Else
             ' A field validation message takes priority over the missing-folder message, so only
@@ -209,6 +209,7 @@ Partial Public Class frmBOMStructure
     ''' </summary>
     Public Function FolderExists(ByVal FolderPath As String) As Boolean
 
+        If String.IsNullOrEmpty(FolderPath) Then Return False
         Dim objDir As System.IO.DirectoryInfo = New System.IO.DirectoryInfo(FolderPath)
         Return objDir.Exists
 
