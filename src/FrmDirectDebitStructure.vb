@@ -52,7 +52,9 @@ Public Class FrmDirectDebitStructure
         End If
         strFullPath = ""
         strFullPath = Path.GetDirectoryName(Application.ExecutablePath) & "\config\DFCFG.CII"
-        fStoreTofile("", strFullPath)
+        If fStoreTofile("", strFullPath) <> "" Then
+            Exit Sub
+        End If
         Me.Close()
     End Sub
     ''' <summary>
@@ -182,11 +184,10 @@ Public Class FrmDirectDebitStructure
             Else
                 ' This is a Sage account reference, not a column, so it is not counted in
                 ' aDFFields. For example "1200" becomes 1200.
-                FrmObteTra.oBankRecord.fields.item("ACCOUNT_REF").value = CInt(TxtDFSageBankAccount.Text)
-
                 ' The account is only looked up in Sage when connected. Otherwise any numeric
                 ' value passes this check.
                 If FrmObteTra.bConnectedToSage = True Then
+                    FrmObteTra.oBankRecord.fields.item("ACCOUNT_REF").value = CInt(TxtDFSageBankAccount.Text)
                     If FrmObteTra.oBankRecord.find(False) = True Then
                     Else
                         strerror = "Bank account does not exist in Sage "
@@ -251,6 +252,7 @@ exit_label:
 
         strFileName = FilenameIn
         strFullPath = FullPathIn
+        strerror = ""
 
         Try
             ' The StreamWriter overwrites any existing file at this path.
@@ -344,6 +346,7 @@ exit_label:
             strerror = ex.Message
             MsgBox("Unable to update settings " & strFullPath, , "Update settings")
         End Try
+        Return strerror
     End Function
     ''' <summary>
     ''' Reads the lines in the same order that fStoreTofile writes them.
