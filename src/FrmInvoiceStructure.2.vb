@@ -22,6 +22,7 @@ Partial Public Class FrmInvoiceStructure
         Loop While i <= 400
         ' Any incoming value is discarded. An empty string at the end means every check passed.
         strerror = ""
+        On Error GoTo BadPosition
         If IsDBNull(Me.TxtNoOfHeadingLines.Text) Then
             strerror = "Must specify number of heading lines"
             GoTo ResetDataObject
@@ -48,7 +49,7 @@ Partial Public Class FrmInvoiceStructure
                 ' at 5 moves slot 5 from "0" to "1", and an invoice number also at 5 makes it "2",
                 ' which the final scan reports. CInt rounds fractional text to even, so "2.5"
                 ' claims column 2 and "3.5" claims column 4. A position below 0 or above 400
-                ' indexes outside the array and throws rather than returning a message.
+                ' indexes outside the array and is reported through the BadPosition handler.
                 numArray1(CInt(Me.TxtIFAccountReference.Text)) = CStr((CDbl(numArray1(CInt(Me.TxtIFAccountReference.Text))) + 1))
             End If
         Else
@@ -494,8 +495,6 @@ Partial Public Class FrmInvoiceStructure
             Else
                 numArray1(CInt(Me.TxtIFLineUnits.Text)) = CStr((CDbl(numArray1(CInt(Me.TxtIFLineUnits.Text))) + 1))
             End If
-        Else
-            GoTo ResetDataObject
         End If
         If Not IsDBNull(Me.TxtIFLineVATCode) And Me.TxtIFLineVATCode.Text <> "" Then
             If Not IsNumeric(Me.TxtIFLineVATCode.Text) Then
@@ -632,9 +631,14 @@ Partial Public Class FrmInvoiceStructure
                 num1 = (num1 + 1)
             End If
         Loop While num1 <= 400
+        GoTo ResetDataObject
+BadPosition:
+        strerror = "Column positions must be between 0 and 400 "
+        Resume ResetDataObject
 ' Every exit, whether pass or fail, lands here. FrmObteTra.oBankRecord is therefore set to Nothing
 ' on each call regardless of the outcome.
 ResetDataObject:
+        On Error GoTo 0
         FrmObteTra.oBankRecord = Nothing
         ' An empty string means the layout is valid. Any other value is the text to show the user.
         Return strerror
