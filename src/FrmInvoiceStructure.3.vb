@@ -12,7 +12,7 @@ Partial Public Class FrmInvoiceStructure
         Dim TextString As String
         Dim FullPath As String = FullPathIn
 
-        Dim Myfile As IO.StreamWriter
+        Dim Myfile As IO.StreamWriter = Nothing
 
         Try
             ' This StreamWriter constructor replaces any existing file at FullPath and creates it
@@ -384,6 +384,12 @@ Partial Public Class FrmInvoiceStructure
 
             Myfile.Close()
         Catch ex As Exception
+            If Myfile IsNot Nothing Then
+                Try
+                    Myfile.Close()
+                Catch
+                End Try
+            End If
             Dim ErrString As String
             ErrString = ""
             ErrString = ex.Message
