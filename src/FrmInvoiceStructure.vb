@@ -24,9 +24,9 @@ Partial Public Class FrmInvoiceStructure
 
         Matchstring = fValidateIFFields(Matchstring)
         ' Appending a backslash makes GetDirectoryName return the typed folder itself rather than
-        ' its parent. An empty box becomes "\", which yields Nothing, so the existence check
-        ' fails.
-        If FolderExists(System.IO.Path.GetDirectoryName(TxtDefaultLocation.Text + "\")) = False Then
+        ' its parent. A drive root or an empty box yields Nothing, so the typed text is checked
+        ' as it is, and an empty box fails the existence check.
+        If FolderExists(If(System.IO.Path.GetDirectoryName(TxtDefaultLocation.Text + "\"), TxtDefaultLocation.Text)) = False Then
             ' A validation message takes precedence, and the folder message is only shown when
             ' validation reported nothing.
             If Matchstring = "" Then
