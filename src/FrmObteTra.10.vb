@@ -55,10 +55,13 @@ Partial Public Class FrmObteTra
                 ' the same digits. Two failures within one second also get the same name.
                 strFailedFileName = TxtBoxFailedPath.Text & "\Logon Failures\Unable set data objects - connection to Sage failed " & Year(Date.Today) & Month(System.DateTime.Now) & System.DateTime.Now.Day & System.DateTime.Now.Hour & System.DateTime.Now.Minute & System.DateTime.Now.Second & ".CSV"
                 swFailedFile = New StreamWriter(strFailedFileName)
-                strStringToWrite = "Unable to connect to Sage 50"
-                swFailedFile.WriteLine(strStringToWrite)
-                swFailedFile.WriteLine(oSDO.LastError.text)
-                swFailedFile.Close()
+                Try
+                    strStringToWrite = "Unable to connect to Sage 50"
+                    swFailedFile.WriteLine(strStringToWrite)
+                    swFailedFile.WriteLine(oSDO.LastError.text)
+                Finally
+                    swFailedFile.Close()
+                End Try
                 swFailedFile.Dispose()
                 swFailedFile = Nothing
                 GoTo GetOutOfHere1
@@ -130,6 +133,7 @@ Partial Public Class FrmObteTra
                 strImportFromCustFileLine = ""
                 field = ""
                 lngDataRowIndex = 0
+                Array.Clear(strImportfromcustFileRow, 0, strImportfromcustFileRow.Length)
                 LblSummary.Text = "Summary : Validating Record " & Str(intX)
                 ' DoEvents repaints the label but also handles other queued UI events, so form
                 ' controls stay live while validation runs.
@@ -481,7 +485,7 @@ Partial Public Class FrmObteTra
                         SubWriteError("Payment due days must between 0 and 999 ", intX, frmCusValF.TxtCFPaymentDue.Text)
                     ElseIf Not IsNumeric(strImportfromcustFileRow(frmCusValF.TxtCFPaymentDue.Text)) Then
                         SubWriteError("Payment due days must be numeric   ", intX, frmCusValF.TxtCFPaymentDue.Text)
-                    ElseIf CInt(strImportfromcustFileRow(frmCusValF.TxtCFPaymentDue.Text)) > 999 Then
+                    ElseIf CInt(strImportfromcustFileRow(frmCusValF.TxtCFPaymentDue.Text)) > 999 Or CInt(strImportfromcustFileRow(frmCusValF.TxtCFPaymentDue.Text)) < 0 Then
                         SubWriteError("Payment due days must between 0 and 999   ", intX, frmCusValF.TxtCFPaymentDue.Text)
                     Else
                     End If
@@ -559,8 +563,8 @@ Partial Public Class FrmObteTra
                         SubWriteError("Tax Code cannot be larger than 4 characters   ", intX, frmCusValF.TxtCFDefaultTaxCode.Text)
                     Else
                         ' Two forms are accepted: a plain number from 0 to 99, or "T" or "t"
-                        ' followed by a numeric rest. For the T form only the rest being numeric
-                        ' is tested. strVatCode keeps that rest, e.g. "T20" gives "20".
+                        ' followed by a numeric rest. For the T form the rest must be a number
+                        ' from 0 to 99. strVatCode keeps that rest, e.g. "T20" gives "20".
                         If Mid(strImportfromcustFileRow(frmCusValF.TxtCFDefaultTaxCode.Text), 1, 1).ToUpper <> "T" Then
                             If IsNumeric(strImportfromcustFileRow(frmCusValF.TxtCFDefaultTaxCode.Text)) Then
                                 If CDbl(strImportfromcustFileRow(frmCusValF.TxtCFDefaultTaxCode.Text)) < 0 Or CDbl(strImportfromcustFileRow(frmCusValF.TxtCFDefaultTaxCode.Text)) > 99 Then
@@ -570,7 +574,7 @@ Partial Public Class FrmObteTra
                                 SubWriteError("Tax code must be valid Sage tax code T0-T99   ", intX, frmCusValF.TxtCFDefaultTaxCode.Text)
                             End If
 
-                        ElseIf Not IsNumeric(Mid(strImportfromcustFileRow(frmCusValF.TxtCFDefaultTaxCode.Text), 2, 3)) Then
+                        ElseIf Not IsNumeric(Mid(strImportfromcustFileRow(frmCusValF.TxtCFDefaultTaxCode.Text), 2, 3)) OrElse CDbl(Mid(strImportfromcustFileRow(frmCusValF.TxtCFDefaultTaxCode.Text), 2, 3)) < 0 OrElse CDbl(Mid(strImportfromcustFileRow(frmCusValF.TxtCFDefaultTaxCode.Text), 2, 3)) > 99 Then
 
                             SubWriteError("Tax Code must be a valid Sage tax code T0-T99   ", intX, frmCusValF.TxtCFDefaultTaxCode.Text)
                         Else
