@@ -191,8 +191,8 @@ Partial Public Class FrmObteTra
 
             oHeaderData = oWS.CreateObject("HeaderData")
         Catch ex As Exception
-            ' A failure to create the objects ends the method only while a batch is in progress.
-            ' In that case a failure file is also written.
+            ' A failure to create the objects ends the method. While a batch is in progress, a
+            ' failure file is also written.
             If bBatchInProgress Then
 
                 ''added a routine to notify of  any connection failures
@@ -221,6 +221,9 @@ Partial Public Class FrmObteTra
                 fileoutput = Nothing
                 Exit Sub
 
+            Else
+                SubWriteError("Cannot set data objects - connection to Sage failed " & ex.Message, "", "")
+                GoTo ExitSub
             End If
 
         End Try
