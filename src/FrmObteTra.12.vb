@@ -403,6 +403,7 @@ Partial Public Class FrmObteTra
                             ' cross-checks further down read them.
                             IsBankAccountNominal = False
                             IsBankAccount = False
+                            ImportToBankRecord = False
 
 
                             LblSummary.Text = "Summary : Validating Record " & Str(NumberOfRecords) & " Checking account"
@@ -454,8 +455,8 @@ Partial Public Class FrmObteTra
                                     Case "S" 'Perform Search on Sales Ledger record
 
 
-                                        ' Screenref is cleared here because the mapping scan uses
-                                        ' an empty Screenref as its condition to continue.
+                                        ' Screenref is cleared here so that it stays empty when no
+                                        ' record matches.
                                         Screenref = ""
 
                                         ' When bHexaFeatureActivated is False, the file value is
@@ -529,11 +530,9 @@ Partial Public Class FrmObteTra
                                                 If oSalesRecord.Count > 0 Then
                                                     Call oSalesRecord.MoveFirst
 
-                                                    ' The scan stops after the first matching record,
-                                                    ' because a match sets Screenref and the loop only
-                                                    ' continues while it is empty. And evaluates both
-                                                    ' sides, so MoveNext is still called once after the
-                                                    ' match.
+                                                    ' The scan visits every record so that TempCount
+                                                    ' counts all matches. Screenref keeps the
+                                                    ' ACCOUNT_REF of the last matching record.
                                                     Do
 
                                                         Select Case BFForm.ComboBoxAccountRefMapsTo.Text
@@ -573,11 +572,12 @@ Partial Public Class FrmObteTra
 
                                                             Case Else
                                                                 SubWriteError("Must map to analysis fields 1-3 or website  ", NumberOfRecords, "")
+                                                                Exit Do
 
                                                         End Select
 
 
-                                                    Loop While oSalesRecord.MoveNext And Screenref = ""
+                                                    Loop While oSalesRecord.MoveNext
 
                                                     ' Not found is reported only when the scan visited
                                                     ' records and none matched.
@@ -585,6 +585,12 @@ Partial Public Class FrmObteTra
 
                                                         SubWriteError("Sales record not found - mapping on " & BFForm.ComboBoxAccountRefMapsTo.Text, NumberOfRecords, "")
 
+                                                    Else
+                                                        oSalesRecord.Fields.Item("ACCOUNT_REF").Value = Screenref
+                                                        If oSalesRecord.Find(False) Then
+                                                            ImportToBankRecord = True
+                                                            BankCurrency = oSalesRecord.fields.item("CURRENCY").value
+                                                        End If
                                                     End If
 
 
@@ -712,6 +718,7 @@ Partial Public Class FrmObteTra
                                     ' J types check the nominal-code column here. The general
                                     ' nominal check below runs again for every row.
                                     Case "J" 'Validate nominal reference
+                                        ImportToBankRecord = True
 
                                         If String.IsNullOrEmpty(BFForm.TxtTFNominalCode.Text) = False Then
 
@@ -825,11 +832,10 @@ Partial Public Class FrmObteTra
                                 If IsValidDate(strArray(CInt(BFForm.TxtTFDate.Text) - 1)) = False Then
                                     DateIsValid = False
                                     If strArray(CInt(BFForm.TxtTFDate.Text) - 1).Length = 6 Then
-                                        If IsValidDate(Trim(strArray(CInt(BFForm.TxtTFDate.Text) - 1)).Substring(0, 2) & "/" & Trim(strArray(CInt(BFForm.TxtTFDate.Text) - 1)).Substring(2, 2) & "/" & Trim(strArray(CInt(BFForm.TxtTFDate.Text) - 1)).Substring(4, 2)) = True Then
-                                            SubWriteError("Date field contains invalid date   ", NumberOfRecords, BFForm.TxtTFDate.Text)
+                                        If IsValidDate(Trim(strArray(CInt(BFForm.TxtTFDate.Text) - 1)).Substring(0, 2) & "/" & Trim(strArray(CInt(BFForm.TxtTFDate.Text) - 1)).Substring(2, 2) & "/" & Trim(strArray(CInt(BFForm.TxtTFDate.Text) - 1)).Substring(4, 2)) = False Then
                                             DateIsValid = False
                                         Else
-                                            If Trim(strArray(CInt(BFForm.TxtTFDate.Text))).Length = 6 Or Trim(strArray(CInt(BFForm.TxtTFDate.Text))).Length = 8 Or Trim(strArray(CInt(BFForm.TxtTFDate.Text))).Length = 10 Then
+                                            If Trim(strArray(CInt(BFForm.TxtTFDate.Text) - 1)).Length = 6 Or Trim(strArray(CInt(BFForm.TxtTFDate.Text) - 1)).Length = 8 Or Trim(strArray(CInt(BFForm.TxtTFDate.Text) - 1)).Length = 10 Then
                                                 DateIsValid = True
                                             Else
                                                 DateIsValid = False
@@ -838,8 +844,7 @@ Partial Public Class FrmObteTra
                                         End If
                                     Else
                                         If strArray(CInt(BFForm.TxtTFDate.Text) - 1).Length = 8 Then
-                                            If IsValidDate(Trim(strArray(CInt(BFForm.TxtTFDate.Text) - 1)).Substring(0, 2) & "/" & Trim(strArray(CInt(BFForm.TxtTFDate.Text) - 1)).Substring(2, 2) & "/" & Trim(strArray(CInt(BFForm.TxtTFDate.Text) - 1)).Substring(4, 4)) = True Then
-                                                SubWriteError("Date field contains invalid date   ", NumberOfRecords, BFForm.TxtTFDate.Text)
+                                            If IsValidDate(Trim(strArray(CInt(BFForm.TxtTFDate.Text) - 1)).Substring(0, 2) & "/" & Trim(strArray(CInt(BFForm.TxtTFDate.Text) - 1)).Substring(2, 2) & "/" & Trim(strArray(CInt(BFForm.TxtTFDate.Text) - 1)).Substring(4, 4)) = False Then
                                                 DateIsValid = False
                                             Else
                                                 DateIsValid = True
@@ -933,6 +938,7 @@ Partial Public Class FrmObteTra
 
                             ' The reference position is required, but an empty reference is
                             ' allowed. The value may be up to 30 characters.
+                            strBatchReference = ""
                             If String.IsNullOrEmpty(BFForm.TxtTFTransactionReference.Text) = True Then
                                 SubWriteError("Must specify location of reference in file  ", NumberOfRecords, "")
                             ElseIf String.IsNullOrEmpty(strArray(CInt(BFForm.TxtTFTransactionReference.Text) - 1)) = True Then
@@ -1238,9 +1244,10 @@ Partial Public Class FrmObteTra
                                                 decTotalNetPI += CDec(strArray(CInt(BFForm.TxtTFNetAmount.Text) - 1))
                                             Else
                                                 ' PI alone wraps the conversion in Try. An empty
-                                                ' rate field, or any conversion failure including a
-                                                ' rate of 0, adds the unconverted amount instead of
-                                                ' ending the scan.
+                                                ' rate field adds the unconverted amount. A
+                                                ' conversion failure, such as a rate of 0, is
+                                                ' reported as an invalid rate and the unconverted
+                                                ' amount is added instead of ending the scan.
                                                 Try
                                                     If String.IsNullOrEmpty(strArray(CInt(BFForm.TxtTFExchangeRate.Text) - 1)) = True Then
                                                         decTotalNetPI += CDec(strArray(CInt(BFForm.TxtTFNetAmount.Text) - 1))
@@ -1250,6 +1257,7 @@ Partial Public Class FrmObteTra
                                                         decTotalNetPI += CDec(strArray(CInt(BFForm.TxtTFNetAmount.Text) - 1))
                                                     End If
                                                 Catch ex As Exception
+                                                    SubWriteError("Exchange Rate is invalid   ", NumberOfRecords, BFForm.TxtTFExchangeRate.Text)
                                                     decTotalNetPI += CDec(strArray(CInt(BFForm.TxtTFNetAmount.Text) - 1))
                                                 End Try
                                             End If
@@ -1398,7 +1406,7 @@ Partial Public Class FrmObteTra
                                             If VatScheme.ToString = "Standard" Or VatScheme.ToString = "FlatRateInvoiceBased" Then
 
                                                 Try
-                                                    If (strArray(CInt(BFForm.TxtTFTaxCode.Text)) = "T9" Or strArray(CInt(BFForm.TxtTFTaxCode.Text)) = "9") Then
+                                                    If (strArray(CInt(BFForm.TxtTFTaxCode.Text) - 1) = "T9" Or strArray(CInt(BFForm.TxtTFTaxCode.Text) - 1) = "9") Then
 
                                                     Else
                                                         SubWriteError("Tax code must be T9 for this transaction type   ", NumberOfRecords, BFForm.TxtTFTaxAmount.Text)
@@ -1689,8 +1697,8 @@ Partial Public Class FrmObteTra
                                 SubWriteError("Exchange Rate must be numeric   ", NumberOfRecords, BFForm.TxtTFExchangeRate.Text)
 
                             ElseIf ImportToBankRecord = True Then
-                                ' These rate rules apply only to accepted types whose account
-                                ' lookup succeeded.
+                                ' These rate rules apply only to journals and to accepted types
+                                ' whose account lookup succeeded.
                                 If IsPositiveValue = True Then
                                     ' Every accepted type except JC and JD starts with P, S, B, V
                                     ' or C, so only journals take this branch. For them any rate
@@ -1947,7 +1955,7 @@ Partial Public Class FrmObteTra
                             ' reference, compared trimmed and case-insensitive, and the same date
                             ' as BankBatchDate.
                             If IsPositiveValue = True And ImportToBankRecord = True Then
-                                If BFForm.ChkDuplicates.Checked = True Then
+                                If BFForm.ChkDuplicates.Checked = True And DateIsValid = True Then
 
                                     FoundDuplicate = False
                                     LblSummary.Text = "Summary : Validating Record " & Str(NumberOfRecords) & " Checking for duplicates "
@@ -1983,7 +1991,7 @@ Partial Public Class FrmObteTra
 
                                         Case "S"
 
-                                            oSalesRecord.Fields.Item("ACCOUNT_REF").Value = Trim(strArray(CInt(BFForm.TxtTFAccountREf.Text) - 1))
+                                            oSalesRecord.Fields.Item("ACCOUNT_REF").Value = Screenref
 
                                             If oSalesRecord.Find(False) Then
 
