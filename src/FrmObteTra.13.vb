@@ -383,15 +383,25 @@ Partial Public Class FrmObteTra
                     ' A change of grouping key starts a new order. The format counters here cover
                     ' only the lines of the order just finished, because the current record's
                     ' format is counted further down. The mixed-format error is raised against the
-                    ' first record of the new order, and only when both counts are non-zero and
-                    ' differ.
+                    ' first record of the new order, whenever both counts are non-zero.
                     If sWSF <> sOrderSystemReference Then
                         'it's a new order
                         If sLineProductByFile = 0 Or sLineOrderByFile = 0 Then
                         Else
-                            If sLineProductByFile <> sLineOrderByFile Then
+                            If sLineProductByFile > 0 And sLineOrderByFile > 0 Then
                                 SubWriteError("Order cannot be both product and service format  ", lngRecordNoCount, frmSalesOrderDups.TxtIFOrderOrProforma.Text)
                             End If
+                        End If
+                        If sLineOrderByFileLastOrder <> sLineOrderAccount Then
+                            SubWriteError("Cannot have different customer accounts on the same order  ", lngRecordNoCount, frmSalesOrderDups.TxtIFOrderOrProforma.Text)
+                        End If
+
+                        If sLineProductByFileLastOrder <> sLineDate Then
+                            SubWriteError("Cannot have different order dates on the same order  ", lngRecordNoCount, frmSalesOrderDups.TxtIFOrderOrProforma.Text)
+                        End If
+
+                        If sOrderTypeLastOrder <> sOrderType Then
+                            SubWriteError("Cannot have different order types on the same order  ", lngRecordNoCount, frmSalesOrderDups.TxtIFOrderOrProforma.Text)
                         End If
                         ' Clearing these makes the next record re-seed them through the
                         ' empty-value checks above.
@@ -550,8 +560,9 @@ Partial Public Class FrmObteTra
                                             bAccountOk = True
                                             ' iAccountCurrency survives into later records. When a
                                             ' later record's account is blank or not found, it
-                                            ' still holds the last found account's currency, and
-                                            ' the payment bank check compares against that.
+                                            ' still holds the last found account's currency, so
+                                            ' the payment bank check compares only when this
+                                            ' record's account was found.
                                             iAccountCurrency = oSalesRecord.fields.item("CURRENCY").value
                                             If iAccountCurrency <> iBaseCurrency Then
                                                 ' Currency records are read by currency number plus
@@ -1615,7 +1626,7 @@ Partial Public Class FrmObteTra
                                             ' Relies on iAccountCurrency from the account check
                                             ' above, so the account block must stay ahead of this
                                             ' one.
-                                            If iSystemCurrency <> iAccountCurrency Then
+                                            If bValidAccount = True And iSystemCurrency <> iAccountCurrency Then
                                                 SubWriteError("Payment bank Code currency is not the same as account currency   ", lngRecordNoCount, frmSalesOrderDups.TxtIFPaymentBankAccount.Text)
                                             End If
 
@@ -1995,7 +2006,7 @@ Partial Public Class FrmObteTra
 eof:
         If sLineProductByFile = 0 Or sLineOrderByFile = 0 Then
         Else
-            If sLineProductByFile <> sLineOrderByFile Then
+            If sLineProductByFile > 0 And sLineOrderByFile > 0 Then
                 SubWriteError("Order cannot be both product and service format  ", lngRecordNoCount, sLineOrderReference)
             End If
         End If
@@ -2027,6 +2038,10 @@ eof:
 
         If sOrderReference <> sLineOrderReference Then
             SubWriteError("Cannot have different order numbers on the same order  ", lngRecordNoCount, sLineOrderReference)
+        End If
+
+        If sOrderTypeLastOrder <> sOrderType Then
+            SubWriteError("Cannot have different order types on the same order  ", lngRecordNoCount, sOrderType)
         End If
 
         sOrderSystemReference = sWSF
