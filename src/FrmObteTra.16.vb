@@ -36,6 +36,8 @@ Partial Public Class FrmObteTra
         Dim CreditNote As Boolean = False
         Dim ProformaNote As Boolean = False
         Dim VarGrouping As String = ""
+        Dim PrevProductFormatCount As Long = 0
+        Dim PrevServiceFormatCount As Long = 0
         ' A new instance of the structure form supplies the column map. Each TxtIF text box holds
         ' the 1-based field number of its value in a row, and an empty box means the column is not
         ' in the file.
@@ -213,6 +215,7 @@ Partial Public Class FrmObteTra
 
                     'seperate lines into array
                     Endpoint = Len(Itm)
+                    Array.Clear(VarArray, 0, VarArray.Length)
                     ' Fields are stored from index 1 upward, so a mapped column number indexes
                     ' VarArray directly. For "A,,B" VarArray(1) is "A", VarArray(2) is "" and
                     ' VarArray(3) is "B", and TotalLines is 3. A row of more than 400 fields runs
@@ -282,6 +285,8 @@ Partial Public Class FrmObteTra
                     End If
 
                     'check format and return status
+                    PrevProductFormatCount = ProductFormatCount
+                    PrevServiceFormatCount = ServiceFormatCount
                     ServiceFormat = False
                     If IsDBNull(ImportFrom.TxtIFFormat.Text) Then
                         'do nothing all formats accepted
@@ -493,22 +498,23 @@ Partial Public Class FrmObteTra
                     If IsDBNull(ImportFrom.TxtIFLineUnitPrice.Text) Then
                         If ServiceFormat = True Or NonStockItem = True Then
                             SubWriteError("Must specify location of line unit price in file  ", dline, "")
-                        Else
-                            ' With no price column on a product row, the customer's price for the
-                            ' stock code comes from the Pricing object. It uses the customer and
-                            ' stock records positioned by the lookups above.
+                        ElseIf ALSoFar = True And ProductCode = True Then
+                            ' With no price column on a product row whose customer and product
+                            ' were found, the customer's price for the stock code comes from the
+                            ' Pricing object. It uses the customer and stock records positioned by
+                            ' the lookups above.
                             VarPrice = oCustPricing.customerunitprice(CStr(oSalesRecord("Account_Ref").Value), CStr(oStockRecord("STOCK_CODE").Value))
                         End If
                     ElseIf ImportFrom.TxtIFLineUnitPrice.Text = Nothing Then
                         If ServiceFormat = True Or NonStockItem = True Then
                             SubWriteError("Must specify location of line unit price in file  ", dline, "")
-                        Else
+                        ElseIf ALSoFar = True And ProductCode = True Then
                             VarPrice = oCustPricing.customerunitprice(CStr(oSalesRecord("Account_Ref").Value), CStr(oStockRecord("STOCK_CODE").Value))
                         End If
                     ElseIf Len(ImportFrom.TxtIFLineUnitPrice.Text) = 0 Then
                         If ServiceFormat = True Or NonStockItem = True Then
                             SubWriteError("Must specify location of line unit price in file  ", dline, "")
-                        Else
+                        ElseIf ALSoFar = True And ProductCode = True Then
                             VarPrice = oCustPricing.customerunitprice(CStr(oSalesRecord("Account_Ref").Value), CStr(oStockRecord("STOCK_CODE").Value))
                         End If
                     ElseIf Len(VarArray(ImportFrom.TxtIFLineUnitPrice.Text)) = 0 Then
@@ -519,7 +525,7 @@ Partial Public Class FrmObteTra
                             ' customer and the product were found on this row. Otherwise the
                             ' missing price is reported.
                             If ALSoFar = True And ProductCode = True Then
-                                VarPrice = oCustPricing.customerunitprice(CStr(oSalesRecord("Account_Ref")), CStr(oStockRecord("STOCK_CODE")))
+                                VarPrice = oCustPricing.customerunitprice(CStr(oSalesRecord("Account_Ref").Value), CStr(oStockRecord("STOCK_CODE").Value))
                             Else
                                 SubWriteError("Line unit price must be supplied  ", dline, ImportFrom.TxtIFLineUnitPrice.Text)
                             End If
@@ -612,7 +618,7 @@ Partial Public Class FrmObteTra
                     ElseIf Len(VarArray(ImportFrom.TxtIFCarriageNominalCode.Text)) = 0 Then
                     Else
                         If Len(Trim(VarArray(ImportFrom.TxtIFCarriageNominalCode.Text))) > 8 Then
-                            SubWriteError("Carriage nominal code cannot be larger than 8 characters   ", dline, ImportFrom.TxtIFAccountReference.Text)
+                            SubWriteError("Carriage nominal code cannot be larger than 8 characters   ", dline, ImportFrom.TxtIFCarriageNominalCode.Text)
                         Else
                             oNominalRecord.Fields.Item("account_ref").value = Trim(VarArray(ImportFrom.TxtIFCarriageNominalCode.Text))
 
@@ -694,7 +700,7 @@ Partial Public Class FrmObteTra
                                 Else
                                     ' CInt rounds to the nearest whole number, so 12.3 becomes 12
                                     ' and leaves a difference of 0.3, which is reported.
-                                    If CDec(VarArray(ImportFrom.TxtIFInvoiceNumber.Text)) - CInt(VarArray(ImportFrom.TxtIFInvoiceNumber.Text)) > 0 Then
+                                    If CDec(VarArray(ImportFrom.TxtIFInvoiceNumber.Text)) - CInt(VarArray(ImportFrom.TxtIFInvoiceNumber.Text)) <> 0 Then
                                         SubWriteError("Invoice number must be an integer  ", dline, ImportFrom.TxtIFInvoiceNumber.Text)
                                     Else
                                         If CDec(VarArray(ImportFrom.TxtIFInvoiceNumber.Text)) = 0 Then
@@ -969,7 +975,7 @@ Partial Public Class FrmObteTra
                     ElseIf Len(VarArray(ImportFrom.TxtIFGlobalNLCode.Text)) = 0 Then
                     Else
                         If Len(Trim(VarArray(ImportFrom.TxtIFGlobalNLCode.Text))) > 8 Then
-                            SubWriteError("Global nominal code cannot be larger than 8 characters   ", dline, ImportFrom.TxtIFAccountReference.Text)
+                            SubWriteError("Global nominal code cannot be larger than 8 characters   ", dline, ImportFrom.TxtIFGlobalNLCode.Text)
                         Else
                             oNominalRecord.Fields.Item("account_ref").value = Trim(VarArray(ImportFrom.TxtIFGlobalNLCode.Text))
 
@@ -1103,7 +1109,7 @@ Partial Public Class FrmObteTra
                         ElseIf Len(VarArray(ImportFrom.TxtIFPaymentBankAccount.Text)) = 0 Then
                         Else
                             If Len(Trim(VarArray(ImportFrom.TxtIFPaymentBankAccount.Text))) > 8 Then
-                                SubWriteError("Payment bank  code cannot be larger than 8 characters   ", dline, ImportFrom.TxtIFAccountReference.Text)
+                                SubWriteError("Payment bank  code cannot be larger than 8 characters   ", dline, ImportFrom.TxtIFPaymentBankAccount.Text)
                             Else
                                 oBankRecord.Fields.Item("account_ref").value = Trim(VarArray(ImportFrom.TxtIFPaymentBankAccount.Text))
 
@@ -1270,17 +1276,15 @@ Partial Public Class FrmObteTra
                         ARInvoiceNoSoFar = VarInvoiceNo
 
                     End If
-                    ' A change of key closes the previous group. Its format counts are tested
-                    ' first. A group is reported only when it has both product and service rows
-                    ' and the two counts differ.
+                    ' A change of key closes the previous group. Its format counts, taken before
+                    ' this row, are tested first. A group is reported when it has both product
+                    ' and service rows.
                     If VarGrouping <> ARSoFar Then
                         'first check order format valid
-                        If ProductFormatCount = 0 Or ServiceFormatCount = 0 Then
+                        If PrevProductFormatCount = 0 Or PrevServiceFormatCount = 0 Then
                             'do nothing
                         Else
-                            If ProductFormatCount <> ServiceFormatCount Then
-                                SubWriteError("Order cannot be both product and service format  ", dline, ImportFrom.TxtIFFormat.Text)
-                            End If
+                            SubWriteError("Order cannot be both product and service format  ", dline, ImportFrom.TxtIFFormat.Text)
                         End If
                         ' The stored values are cleared rather than set from this row. The next
                         ' row with the same key then seeds them through the checks above.
@@ -1289,8 +1293,8 @@ Partial Public Class FrmObteTra
                         ARInvoiceNoSoFar = ""
                         ARNumberSoFar = ""
                         ARSoFar = VarGrouping
-                        ProductFormatCount = 0
-                        ServiceFormatCount = 0
+                        ProductFormatCount = ProductFormatCount - PrevProductFormatCount
+                        ServiceFormatCount = ServiceFormatCount - PrevServiceFormatCount
                     Else
                         ' With an unchanged key, each row is compared with the values stored from
                         ' the previous row of the same group.
@@ -1465,7 +1469,7 @@ Partial Public Class FrmObteTra
                     Else
 
                         If Len(Trim(VarArray(ImportFrom.TxtIFLineNominalCode.Text))) > 8 Then
-                            SubWriteError("Line nominal code cannot be larger than 8 characters   ", dline, ImportFrom.TxtIFAccountReference.Text)
+                            SubWriteError("Line nominal code cannot be larger than 8 characters   ", dline, ImportFrom.TxtIFLineNominalCode.Text)
                         Else
                             oNominalRecord.Fields.Item("account_ref").value = Trim(VarArray(ImportFrom.TxtIFLineNominalCode.Text))
                             If oNominalRecord.Find(False) Then
@@ -1562,9 +1566,7 @@ CheckTotals:
         If ProductFormatCount = 0 Or ServiceFormatCount = 0 Then
             'do nothing
         Else
-            If ProductFormatCount <> ServiceFormatCount Then
-                SubWriteError("Invoice cannot be both product and service format  ", dline, ARLineNumber)
-            End If
+            SubWriteError("Invoice cannot be both product and service format  ", dline, ARLineNumber)
         End If
         If ARaccrefSoFar = "" Then
             ARaccrefSoFar = VarAccountRef
