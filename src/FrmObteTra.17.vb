@@ -190,6 +190,7 @@ Partial Public Class FrmObteTra
                 strLine = ""
                 strField = ""
                 intNo = 0
+                Array.Clear(s, 0, s.Length)
                 '30/07/10 added summary update
                 LblSummary.Text = "Summary : Validating Record " & Str(i)
 
@@ -284,6 +285,7 @@ Partial Public Class FrmObteTra
                     bTransactionExists = False
                     bAccountRefOK = False
                     bBankAccOK = False
+                    bCustomerOK = False
 
 
                     If IsDBNull(FrmCustomerMapping.TxtDFAccountRef.Text) Then
@@ -317,6 +319,7 @@ Partial Public Class FrmObteTra
                             ' check further down.
                             If oSalesRecord.Find(False) Then
                                 bCustomerOK = True
+                                bAccountRefOK = True
                                 iCurrency = oSalesRecord.fields.item("CURRENCY").value
                             Else
                                 SubWriteError("Customer Account Ref does not exist in Sage 50   ", i, (FrmCustomerMapping.TxtDFAccountRef.Text))
@@ -452,7 +455,7 @@ Partial Public Class FrmObteTra
 
                     End If
 
-                    If Not iCurrency = iBankCurrency Then
+                    If bAccountRefOK And bBankAccOK And Not iCurrency = iBankCurrency Then
                         SubWriteError("Bank Account Currency does not match customer currency in Sage 50   ", i, "")
                     End If
 
