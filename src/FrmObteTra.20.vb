@@ -199,6 +199,8 @@ Partial Public Class FrmObteTra
                 strLine = ""
                 strCell = ""
                 intCol = 0
+                blnFound = False
+                Array.Clear(strFields, 0, strFields.Length)
                 ' DoEvents lets the form repaint and handle input while a long file is validated.
                 ' Any UI event can therefore run before this loop finishes.
                 LblSummary.Text = "Summary : Validating Record " & Str(iLineCount)
@@ -254,8 +256,8 @@ Partial Public Class FrmObteTra
                         SubWriteError("Stock code  cannot be larger than 30 characters   ", iLineCount, frmX.TxtSFProductCode.Text)
                     Else
                         ' The lookup result is kept in blnFound for the opening stock check
-                        ' further down. blnFound is only assigned here, when the code is present
-                        ' and within 30 characters.
+                        ' further down. blnFound is cleared for each row and set here only when
+                        ' the code is present and within 30 characters.
                         oStockRecord.Fields.Item("STOCK_CODE").Value = Trim(strFields(frmX.TxtSFProductCode.Text))
                         If oStockRecord.Find(False) Then
                             blnFound = True
@@ -425,7 +427,7 @@ Partial Public Class FrmObteTra
                             ' A non-numeric tax code must be "T" followed by a number. For
                             ' example, "T1" passes. "T" alone leaves an empty remainder, which
                             ' IsNumeric rejects. "X1" fails the first-letter test.
-                            If Trim(strFields(frmX.txtSFTaxCode.Text)).Substring(0, 1) = "T" Then
+                            If Mid(Trim(strFields(frmX.txtSFTaxCode.Text)), 1, 1) = "T" Then
                                 If (IsNumeric(Trim(strFields(frmX.txtSFTaxCode.Text)).Substring(1, Trim(strFields(frmX.txtSFTaxCode.Text)).Length - 1)) = False) Then
                                     SubWriteError("Tax code must be numeric or start with a T followed by numeric  ", iLineCount, frmX.txtSFTaxCode.Text)
                                 End If
