@@ -213,6 +213,7 @@ Partial Public Class FrmObteTra
                 strdataitem = ""
                 ' Restarting at 0 makes the first field of the row land at index 1.
                 lngColCount = 0
+                Array.Clear(strDataArray, 0, strDataArray.Length)
 
 
                 ' Str puts a leading space before a positive number, so Str(5) is " 5". DoEvents
