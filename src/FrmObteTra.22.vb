@@ -293,6 +293,7 @@ Partial Public Class FrmObteTra
                     If Len(sSourceData) > 0 Then
                         sSourceData = ParseCommasInQuotes(sSourceData)
                     End If
+                    Array.Clear(aTextArray, 0, aTextArray.Length)
 
                     ' This split does no quote handling of its own. Each comma ends a field, and
                     ' fields are stored from index 1. For example, "A1,S,,5" gives 1="A1", 2="S",
@@ -407,7 +408,7 @@ Partial Public Class FrmObteTra
                                     ' use the trimmed, upper-cased value.
                                     If Len(aTextArray(CInt(oSourceFile.TxtNFScheme.Text))) > 30 Then
                                         'Code is more that 30 characters
-                                        SubWriteError("Scheme Product Code cannot be larger than 30 characters   ", iLineNo, oSourceFile.TxtNFAccountRef.Text)
+                                        SubWriteError("Scheme Product Code cannot be larger than 30 characters   ", iLineNo, oSourceFile.TxtNFScheme.Text)
                                     Else
 
                                         '------------------------------------------------------------------
@@ -415,7 +416,7 @@ Partial Public Class FrmObteTra
                                         ' Searches for the code or description in the nCall mapping
                                         ' table and uses the mapped Stock Code
                                         '------------------------------------------------------------------
-                                        If Mid(Strfeatures, 1, 2) = "01" Or Mid(Strfeatures, 3, 4) = "01" Then
+                                        If Mid(Strfeatures, 1, 2) = "01" Or Mid(Strfeatures, 3, 2) = "01" Then
                                             dtnCallMapping.DefaultView.RowFilter = Nothing
 
                                             ' The filter matches the trimmed, upper-cased scheme.
@@ -880,7 +881,7 @@ Partial Public Class FrmObteTra
                     End If
                     ' The price checks for calls answered run only outside the mapping branch. The
                     ' checks for the other categories below run in both branches.
-                    If Mid(Strfeatures, 1, 2) <> "01" And Mid(Strfeatures, 3, 4) <> "01" Then
+                    If Mid(Strfeatures, 1, 2) <> "01" And Mid(Strfeatures, 3, 2) <> "01" Then
                         ' A nonzero charged count needs a price: either the cost per call or the
                         ' total must be nonzero. Charged 5 with both at 0 is reported, while
                         ' charged 5 with a cost of 0.40 is not. A negative charged count is also
@@ -1806,7 +1807,7 @@ Partial Public Class FrmObteTra
                                         For Each obj As Object In dtnCallMapping.DefaultView
                                             Try
 
-                                                If obj(4) = UCase(strNCallCodeorDesc) Then
+                                                If obj(4) = UCase(Trim(strNCallCodeorDesc)) Then
                                                     blnIsLineVat = True
 
                                                 End If
@@ -1946,7 +1947,7 @@ exittheend:
                 If drv.Item(0) <> strPrevPONumber Or drv.Item(2) <> strRRP Then
                     ' The context shows the previous row's account and date, which is what the
                     ' blank row failed to match.
-                    SubWriteError("Blank scheme - client not found  ", drv.Item(16), strPrevPONumber & ":" & strRRP)
+                    SubWriteError("Blank scheme - client not found  ", drv.Item(17), strPrevPONumber & ":" & strRRP)
                 End If
             End If
             ' The previous values are updated for every row, blank or not, so a blank row can
