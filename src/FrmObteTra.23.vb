@@ -60,7 +60,7 @@ Partial Public Class FrmObteTra
             If (ChkBoxNCALL.Checked) Then
                 ' A "01" feature code selects the jalmetor import instead of NCALL. Mid returns ""
                 ' when the start is past the end, so a short Strfeatures falls through to NCALL.
-                If (Mid(Strfeatures, 1, 2) = "01" Or Mid(Strfeatures, 3, 4) = "01") Then
+                If (Mid(Strfeatures, 1, 2) = "01" Or Mid(Strfeatures, 3, 2) = "01") Then
                     fimportpa4youFile()
                 Else
                     fimportNCALLFile()
