@@ -201,6 +201,7 @@ Partial Public Class FrmObteTra
                 varLineNo = varLineNo + 1
                 txtLine = ""
                 txtValue = ""
+                Array.Clear(strArrTmp, 0, strArrTmp.Length)
                 i = 0
                 PrgBar.Value = varLineNo
                 PrgBar.Refresh()
