@@ -154,8 +154,8 @@ Partial Public Class FrmObteTra
         Dim opStreamRead As StreamReader
         ' This first pass only counts physical lines, to size the progress bar. Fields are parsed
         ' in the second pass below.
-        opStreamRead = New StreamReader(TxtFileToImport.Text, System.Text.Encoding.Default)
         Try
+            opStreamRead = New StreamReader(TxtFileToImport.Text, System.Text.Encoding.Default)
             While Not opStreamRead.EndOfStream
                 lngNoOfFileRecords = lngNoOfFileRecords + 1
                 strLine = opStreamRead.ReadLine
@@ -608,13 +608,17 @@ SalesSplitLine:
                                     oSplitData.Fields.Item("DEPT_NUMBER").Value = valuesBelvelia(CInt(BelveliaImportSetUp.TxtTFDepartment.Text) - 1)
                                 End If
                             End If
-                            oSplitData.fields.item("DETAILS").value = valuesBelvelia(CInt(BelveliaImportSetUp.TxtTFDetails.Text) - 1)
+                            oSplitData.fields.item("DETAILS").value = ""
+
+                            If String.IsNullOrEmpty(BelveliaImportSetUp.TxtTFDetails.Text) Then
+
+                            ElseIf Len(valuesBelvelia(CInt(BelveliaImportSetUp.TxtTFDetails.Text) - 1)) = 0 Then
+
+                            Else
+                                oSplitData.fields.item("DETAILS").value = valuesBelvelia(CInt(BelveliaImportSetUp.TxtTFDetails.Text) - 1)
+                            End If
 
                             oSplitData.Fields.Item("TAX_CODE").Value = CShort(Mid(valuesBelvelia(CInt(BelveliaImportSetUp.TxtTFTaxCode.Text) - 1), 2, 3))
-                            oSplitData.Fields.Item("NET_AMOUNT").Value = CDbl(valuesBelvelia(CInt(BelveliaImportSetUp.TxtTFNetAmount.Text) - 1))
-
-                            decTotalNetAttributedToAllocation = decTotalNetAttributedToAllocation + CDec(valuesBelvelia(CInt(BelveliaImportSetUp.TxtTFNetAmount.Text) - 1))
-
                             If oSalesRecord.fields.item("CURRENCY").value = intCurrencyCode Then
                                 oSplitData.Fields.Item("NET_AMOUNT").Value = CDbl(valuesBelvelia(CInt(BelveliaImportSetUp.TxtTFNetAmount.Text) - 1))
 
@@ -1109,7 +1113,7 @@ NextImportLine:
             End If
             If lngSR > 0 Or lngSFailedAllocation > 0 Then
                 If bRegisteredForRB Then
-                    SubWriteImport("Customer Receipt and allocations Posted  " & lngSR, "Allocations failed " & lngPFailedAllocation, "")
+                    SubWriteImport("Customer Receipt and allocations Posted  " & lngSR, "Allocations failed " & lngSFailedAllocation, "")
                 End If
             End If
             If lngBR > 0 Then
