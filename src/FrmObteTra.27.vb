@@ -249,6 +249,7 @@ Partial Public Class FrmObteTra
                         CurrentLine = ParseCommasInQuotes(CurrentLine)
                     End If
                     ' For each record - extract the data items (comma separated)
+                    Array.Clear(DataArray, 0, DataArray.Length)
                     For MyCounter = 1 To CInt(Len(CurrentLine))
                         If Mid(CurrentLine, MyCounter, 1) = Chr(44) Then
                             Col = Col + 1
@@ -331,8 +332,8 @@ Partial Public Class FrmObteTra
 
                     'concatenate on 30 + 30 etc.
                     ' if the fields are empty - skip to next column
-                    If LastOrderNumber60Character <> Line60Character Then
-                        If LastOrderNumber60Character <> "" Then
+                    If LastOrderNumber60Character <> Line60Character Or Line60Character = "" Then
+                        If HeaderPosted = True Then
 
                             Try
                                 ' This posts the previous order, not the one for the current row.
@@ -365,10 +366,10 @@ Partial Public Class FrmObteTra
                         HeaderPosted = False
 
                     Else
-                        ' When the previous key is blank, an equal key means this row and the last
-                        ' both have an empty key. Such a row never continues an order: it falls
-                        ' through and builds a fresh header. A non-blank equal key jumps to
-                        ' AddLinesToPo, so the row's header columns are not read at all.
+                        ' A row with an empty key is handled above: the previous order is posted
+                        ' and the row builds a fresh header, so it never continues an order. A
+                        ' non-blank equal key jumps to AddLinesToPo, so the row's header columns
+                        ' are not read at all.
                         If LastOrderNumber60Character = "" Then
                         Else
                             GoTo AddLinesToPo
@@ -1140,8 +1141,9 @@ AddLinesToPo:
                     oPOPItem = oPOPPost.Items.Add
 
                     ' HeaderPosted means the current order has at least one line and still needs
-                    ' posting. It is reset when a new key starts an order and checked once after
-                    ' the loop, so that the last order is posted.
+                    ' posting. It is checked, to post the previous order, and reset when a new or
+                    ' blank key starts an order, and checked once after the loop, so that the last
+                    ' order is posted.
                     HeaderPosted = True
 
                     If IsDBNull(FrmPurchaseOrder.TxtIFLineQuantity.Text) Then
