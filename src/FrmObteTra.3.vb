@@ -621,13 +621,16 @@ Partial Public Class FrmObteTra
         ' checked in both positions. With code 01, PACFG.CII (saved by the JalmeTor form) is read
         ' when it exists; its first two lines are heading lines and the default location.
         If (Mid(Strfeatures, 1, 2) = "01" Or Mid(Strfeatures, 3, 2) = "01") And FileExists(System.IO.Path.GetDirectoryName(Application.ExecutablePath) & "\config\PACFG.CII") Then
-            pa4youfullpath = System.IO.Path.GetDirectoryName(Application.ExecutablePath) & "\config\PACFG.CII"
-            objStreamReader = New StreamReader(pa4youfullpath)
-            JalmeTorTxtNoOfHeadingLines = objStreamReader.ReadLine
-            jalmetorTxtDefaultLocation = objStreamReader.ReadLine
-            objStreamReader.Close()
-            objStreamReader = Nothing
-            fLoadUpJalmeTor()
+            Try
+                pa4youfullpath = System.IO.Path.GetDirectoryName(Application.ExecutablePath) & "\config\PACFG.CII"
+                objStreamReader = New StreamReader(pa4youfullpath)
+                JalmeTorTxtNoOfHeadingLines = objStreamReader.ReadLine
+                jalmetorTxtDefaultLocation = objStreamReader.ReadLine
+                objStreamReader.Close()
+                objStreamReader = Nothing
+                fLoadUpJalmeTor()
+            Catch ex As Exception
+            End Try
         End If
         '*** check for Draroria, Draroria and Hexa access
 
