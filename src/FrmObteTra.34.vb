@@ -240,8 +240,8 @@ Partial Public Class FrmObteTra
             If FileExists("c:\documents and settings\all users\application data\sage\accounts\2013\company") = True Then
                 TxtPathToCompanyFile.Text = "c:\documents and settings\all users\application data\sage\accounts\2013"
             End If
-            If FileExists("c:\documents and settings\all users\application data\sage\accounts\20\company") = True Then
-                TxtPathToCompanyFile.Text = "c:\documents and settings\all users\application data\sage\accounts\20"
+            If FileExists("c:\documents and settings\all users\application data\sage\accounts\2014\company") = True Then
+                TxtPathToCompanyFile.Text = "c:\documents and settings\all users\application data\sage\accounts\2014"
             End If
             If FileExists("c:\documents and settings\all users\application data\sage\accounts\2015\company") = True Then
                 TxtPathToCompanyFile.Text = "c:\documents and settings\all users\application data\sage\accounts\2015"
@@ -286,8 +286,8 @@ Partial Public Class FrmObteTra
             If FileExists("C:\programdata\sage\accounts\2013\company") = True Then
                 TxtPathToCompanyFile.Text = "C:\programdata\sage\accounts\2013"
             End If
-            If FileExists("C:\programdata\sage\accounts\20\company") = True Then
-                TxtPathToCompanyFile.Text = "C:\programdata\sage\accounts\20"
+            If FileExists("C:\programdata\sage\accounts\2014\company") = True Then
+                TxtPathToCompanyFile.Text = "C:\programdata\sage\accounts\2014"
             End If
             If FileExists("C:\programdata\sage\accounts\2015\company") = True Then
                 TxtPathToCompanyFile.Text = "C:\programdata\sage\accounts\2015"
@@ -461,11 +461,13 @@ Partial Public Class FrmObteTra
         Dim oInfo As New System.IO.DirectoryInfo(FolderPath)
         oInfo.Create()
         oInfo = Nothing
+        Return True
     End Function
     Public Function MakeFile(ByVal FileFullPath As String) As Boolean
         Dim oFInfo As New System.IO.FileInfo(FileFullPath)
         oFInfo.CreateText().Close()
         oFInfo = Nothing
+        Return True
     End Function
     ''' <summary>
     ''' FileInfo.Exists is False for a directory, so each "company" check only matches a file. A
