@@ -191,13 +191,13 @@ Partial Public Class FrmObteTra
                         rownCallMapping(3) = nodes1(i1).ChildNodes.Item(3).InnerText.Trim
                         rownCallMapping(4) = UCase(nodes1(i1).ChildNodes.Item(4).InnerText.Trim)
 
+                        ' The row is added only when all of its fields were read, so a short
+                        ' element is skipped.
+                        dtnCallMapping.Rows.Add(rownCallMapping)
                     Catch ex As Exception
                         ' not right
                     End Try
 
-                    ' The row is added even if reading one of its fields failed, so a short
-                    ' element leaves a partly filled row in the table.
-                    dtnCallMapping.Rows.Add(rownCallMapping)
                 Next
             Catch ex As Exception
 
@@ -224,10 +224,10 @@ Partial Public Class FrmObteTra
                         rowSchemeSageMapping(2) = nodes2(i2).ChildNodes.Item(2).InnerText.Trim
                         rowSchemeSageMapping(3) = UCase(nodes2(i2).ChildNodes.Item(3).InnerText.Trim)
 
+                        dtSchemeSageMapping.Rows.Add(rowSchemeSageMapping)
                     Catch ex As Exception
                     End Try
 
-                    dtSchemeSageMapping.Rows.Add(rowSchemeSageMapping)
 
                 Next
             Catch ex As Exception
@@ -378,10 +378,10 @@ Partial Public Class FrmObteTra
         If StrSageVersion = "" Then Exit Sub
         Dim strIdSdoEng As String
         Try
-            ' The ProgID takes the first two characters of the detected version. For example,
+            ' The ProgID takes the part of the detected version before the dot. For example,
             ' "27.0" gives "SDOEngine.27", so the engine registered for that data version is the
             ' one created.
-            strIdSdoEng = "SDOEngine." & StrSageVersion.Substring(0, 2)
+            strIdSdoEng = "SDOEngine." & StrSageVersion.Split("."c)(0)
 
             CLSIDFromProgID(strIdSdoEng, oguid)
             Const CLSCTX_INPROC_SERVER As Long = &H1
@@ -466,7 +466,7 @@ Partial Public Class FrmObteTra
 
 
                     Dim filearraySetup(1) As Byte
-                    Dim FileSetup As FileStream = System.IO.File.Open(linefromfile & "\ACCDATA\setup.dta", FileMode.Open)
+                    Dim FileSetup As FileStream = System.IO.File.Open(linefromfile & "\ACCDATA\setup.dta", FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
                     FileSetup.Read(filearraySetup, 0, 2)
                     ' The version string is built from the first two bytes of setup.dta, joined
                     ' with a dot. For example, bytes 27 and 0 give "27.0". CreateEngine later
@@ -500,11 +500,10 @@ Partial Public Class FrmObteTra
                 Do
                     If arraysageversion(k) <> StrSageVersion Then
 
-                        ' This is a string comparison, not a numeric one, so the highest value in
-                        ' ordinal order wins. For example, "27.0" beats "26.1". StrSageVersion
-                        ' ends up as that highest value, not as the version of the selected
-                        ' company.
-                        If arraysageversion(k) > StrSageVersion Then
+                        ' This is a numeric version comparison, so the highest version wins. For
+                        ' example, "10.0" beats "9.0". StrSageVersion ends up as that highest
+                        ' value, not as the version of the selected company.
+                        If arraysageversion(k) <> "" AndAlso (StrSageVersion = "" OrElse New Version(arraysageversion(k)) > New Version(StrSageVersion)) Then
                             StrSageVersion = arraysageversion(k)
                             bMultipleVersions = True
                         End If
@@ -512,16 +511,6 @@ Partial Public Class FrmObteTra
                     k = k + 1
 
                 Loop Until k > 399
-                If bMultipleVersions Then
-                    ' A message box is shown only for interactive use. During a batch run, loading
-                    ' or first run the same text goes to the error log, so nothing waits on the
-                    ' user.
-                    If bBatchInProgress = False And bloading = False And bFirstRun = False Then
-                        MsgBox("Multiple versions of Sage data found, selecting latest " & StrSageVersion, MsgBoxStyle.OkOnly, "Select version")
-                    Else
-                        SubWriteError("Multiple versions of Sage data found, selecting latest " & StrSageVersion, "", "")
-                    End If
-                End If
             Catch ex As Exception
 
                 If bBatchInProgress = False Then
@@ -531,6 +520,19 @@ Partial Public Class FrmObteTra
                 End If
             End Try
         Loop
+        reading.Close()
+
+        bMultipleVersions = arraysageversion(1) <> ""
+        If bMultipleVersions Then
+            ' A message box is shown only for interactive use. During a batch run, loading
+            ' or first run the same text goes to the error log, so nothing waits on the
+            ' user.
+            If bBatchInProgress = False And bloading = False And bFirstRun = False Then
+                MsgBox("Multiple versions of Sage data found, selecting latest " & StrSageVersion, MsgBoxStyle.OkOnly, "Select version")
+            Else
+                SubWriteError("Multiple versions of Sage data found, selecting latest " & StrSageVersion, "", "")
+            End If
+        End If
 
         If strPath = "" Then strPath = StrSageVersion
 
