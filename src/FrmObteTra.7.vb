@@ -593,6 +593,7 @@ Partial Public Class FrmObteTra
                 BtnExportToFile.Enabled = False
                 BtnExportToFile.Visible = False
                 BtnExportToFile.Visible = False
+                Try
                 SwConfig = New StreamWriter(StrCfgFile)
                 SwConfig.WriteLine(TxtPathToCompanyFile.Text)
                 SwConfig.WriteLine(StrSelectedCompany)
@@ -615,6 +616,10 @@ Partial Public Class FrmObteTra
                 SwConfig.WriteLine(TxtBoxStockFolder.Text)
                 SwConfig.Close()
                 MsgBox("Settings Saved", MsgBoxStyle.OkOnly, "Batch Import - Save Settings")
+                Catch ex As Exception
+                    If SwConfig IsNot Nothing Then SwConfig.Close()
+                    MsgBox("Unable to save settings to " & StrCfgFile, MsgBoxStyle.OkOnly, "Batch Import - Save Settings")
+                End Try
         End Select
         SwConfig = Nothing
     End Sub
