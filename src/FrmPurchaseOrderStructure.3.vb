@@ -30,6 +30,7 @@ Partial Public Class FrmPurchaseOrderStructure
         ' Every failure below sets a message and jumps straight to fExit, which means the first
         ' failing field in this order is the one reported.
         strerror = ""
+        On Error GoTo fBadPosition
 
         'Now first validate the header fields
 
@@ -698,7 +699,6 @@ Partial Public Class FrmPurchaseOrderStructure
             End If
 
         Else
-            GoTo fExit
         End If
         'VAT Code
         If Not IsDBNull(TxtIFLineVATCode) And (TxtIFLineVATCode.Text <> "") Then
@@ -860,7 +860,12 @@ Partial Public Class FrmPurchaseOrderStructure
                 Exit For
             End If
         Next fldx
+        GoTo fExit
+fBadPosition:
+        strerror = "Column locations must be between 0 and 400 "
+        Resume fExit
 fExit:
+        On Error GoTo 0
         ' This runs on every exit, whether validation passed or failed, so any check that jumps to
         ' fExit still clears FrmObteTra.oBankRecord. Reaching it through My.Forms creates that
         ' form's default instance if none exists yet.

@@ -48,9 +48,9 @@ Public Class LayoutTests
         TakeMessages()
         Try
             OpenLayout(form, button, formName, Sub(layout)
-                                                   ' A new layout: every column box cleared, then the required ones and this box set.
+                                                   ' A new layout: every box cleared, then the required ones and this box set.
                                                    Dim walk As Func(Of Control, IEnumerable(Of Control)) = Function(c) c.Controls.Cast(Of Control)().SelectMany(Function(child) {child}.Concat(walk(child)))
-                                                   For Each column In walk(layout).OfType(Of TextBox)().Where(Function(t) IsNumeric(t.Text))
+                                                   For Each column In walk(layout).OfType(Of TextBox)()
                                                        column.Text = ""
                                                    Next
                                                    If box <> "TxtNoOfHeadingLines" Then SetText(layout, "TxtNoOfHeadingLines", "1")
