@@ -472,7 +472,8 @@ Partial Public Class FrmPurchaseOrderStructure
 
 
         Catch ex As Exception
-
+            ' A batch runs unattended, so no message box waits on the user there.
+            If FrmObteTra.bBatchInProgress = False Then MsgBox("Unable to load settings " & Strpath, MsgBoxStyle.OkOnly, "Load structure")
         End Try
     End Sub
 
@@ -529,7 +530,7 @@ Partial Public Class FrmPurchaseOrderStructure
 
             Catch ex As Exception
                 ' If the blank file can't be written, loading still goes ahead. fLoadfields then
-                ' swallows its own error, and the boxes keep their designer values.
+                ' reports its own error outside a batch, and the boxes keep their designer values.
                 MsgBox("Unable to update settings " & strPath, MsgBoxStyle.OkOnly, " Update Settings")
             End Try
         End If
