@@ -41,7 +41,7 @@ Partial Public Class FrmPurchaseOrderStructure
         If FolderExists(Path.GetDirectoryName(TxtDefaultLocation.Text & "\")) = False Then
             ' A validation message from the field checks wins, so only the first problem found is
             ' shown.
-            If RetMessage = "" Then RetMessage = "Default folder does not exist"
+            If RetMessage = "" Or RetMessage = "Found Criteria" Then RetMessage = "Default folder does not exist"
         End If
 
         ' "Found Criteria" counts as a pass here, so it is neither shown nor blocks the save.
