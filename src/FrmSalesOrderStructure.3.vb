@@ -9,7 +9,7 @@ Partial Public Class FrmSalesOrderStructure
         Dim fStrout As String
         Dim errstr As String
 
-        Dim file As System.IO.StreamWriter
+        Dim file As System.IO.StreamWriter = Nothing
         Dim FullPath As String = FullPathIn
         Try
             ' This constructor creates the file or truncates an existing one, so every save
@@ -236,6 +236,13 @@ Partial Public Class FrmSalesOrderStructure
             errstr = ""
             errstr = ex.Message
             MsgBox("Unable to update settings " & FullPath, MsgBoxStyle.OkOnly, "Update settings")
+        Finally
+            If file IsNot Nothing Then
+                Try
+                    file.Close()
+                Catch
+                End Try
+            End If
         End Try
 
 
@@ -249,7 +256,7 @@ Partial Public Class FrmSalesOrderStructure
     ''' them. An empty path shows a message and changes nothing.
     ''' </summary>
     Private Sub fLoadfields(Strpathin)
-        Dim file As System.IO.StreamReader
+        Dim file As System.IO.StreamReader = Nothing
         Dim FullPath As String = Strpathin
         If FullPath = "" Then
             MsgBox("Must supply a valid path", MsgBoxStyle.OkOnly, "Load structure")
@@ -352,6 +359,8 @@ Partial Public Class FrmSalesOrderStructure
 
         Catch ex As Exception
 
+        Finally
+            If file IsNot Nothing Then file.Close()
         End Try
 
     End Sub
