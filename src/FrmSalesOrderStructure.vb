@@ -30,6 +30,7 @@ Partial Public Class FrmSalesOrderStructure
     '***************  code pulled from http://www.codeproject.com/Articles/6779/How-To-Validate-a-Directory-or-a-File-in-VB-NET *******************
     '*****************************************************************************************************
     Public Function FolderExists(ByVal FolderPath As String) As Boolean
+        If String.IsNullOrEmpty(FolderPath) Then Return False
         Dim f As New IO.DirectoryInfo(FolderPath)
         Return f.Exists
     End Function
@@ -47,7 +48,7 @@ Partial Public Class FrmSalesOrderStructure
         ValidationMessage = fValidateIFFields(ValidationMessage)
 
         'check that the entered default folder is valid
-        If FolderExists(Path.GetDirectoryName(TxtDefaultLocation.Text & "\")) = False Then
+        If TxtDefaultLocation.Text = "" OrElse FolderExists(If(Path.GetDirectoryName(TxtDefaultLocation.Text & "\"), TxtDefaultLocation.Text)) = False Then
             ' The check above appends "\" before GetDirectoryName, so "C:\Imports" and
             ' "C:\Imports\" both test C:\Imports. A missing folder is reported only when field
             ' validation gave no message, so field errors take precedence.
