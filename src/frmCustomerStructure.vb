@@ -51,8 +51,8 @@ Public Class frmCustomerStructure
         Dim strnewvalue As String
         Try
             ' The StreamWriter creates the file or overwrites it. If the config folder is missing
-            ' or the file cannot be opened, the exception lands in the Catch below and only a
-            ' message is shown.
+            ' or the file cannot be opened, the exception lands in the Catch below, a message is
+            ' shown and False is returned.
             objReader = New System.IO.StreamWriter(FullPath)
 
             ' One line is written per field, in a fixed order that fLoadfields reads back by
@@ -360,12 +360,14 @@ Public Class frmCustomerStructure
             objReader.WriteLine(strnewvalue)
 
             objReader.Close()
+            Return True
 
 
         Catch ex As Exception
             strvalue = ""
             strvalue = ex.Message
             MsgBox("Unable to update settings " & FullPath, MsgBoxStyle.OkOnly, "Update settings")
+            Return False
         End Try
 
     End Function
@@ -401,6 +403,7 @@ Public Class frmCustomerStructure
             strerror = "No of heading lines must be numeric"
             Return strerror
         End If
+        Try
         ' Column fields may be left blank. A blank field takes no column and is left out of the
         ' duplicate check.
         If TxtCFAccountName.Text <> "" And Not IsDBNull(TxtCFAccountName.Text) Then
@@ -524,6 +527,14 @@ Public Class frmCustomerStructure
                 Return strerror
             End If
             loopcount(CInt(TxtCFBankName.Text)) = loopcount(CInt(TxtCFBankName.Text)) + 1
+        End If
+
+        If TxtCFBankAccountName.Text <> "" And Not IsDBNull(TxtCFBankAccountName.Text) Then
+            If Not IsNumeric(TxtCFBankAccountName.Text) Then
+                strerror = "Bank account name location must either be blank or numeric"
+                Return strerror
+            End If
+            loopcount(CInt(TxtCFBankAccountName.Text)) = loopcount(CInt(TxtCFBankAccountName.Text)) + 1
         End If
 
         If TxtCFBankRollNumber.Text <> "" And Not IsDBNull(TxtCFBankRollNumber.Text) Then
@@ -770,6 +781,13 @@ Public Class frmCustomerStructure
             End If
             loopcount(CInt(TxtCFWebsite.Text)) = loopcount(CInt(TxtCFWebsite.Text)) + 1
         End If
+        Catch ex As IndexOutOfRangeException
+            strerror = "Column locations must be between 0 and 400"
+            Return strerror
+        Catch ex As OverflowException
+            strerror = "Column locations must be between 0 and 400"
+            Return strerror
+        End Try
 
         ' Only slots 1 to 400 are examined, so fields set to column 0 are never reported as
         ' sharing a column. The lowest reused column is the one reported: if columns 3 and 7 are
@@ -826,11 +844,10 @@ Public Class frmCustomerStructure
 
         Dim Strerror = ""
         Strerror = fValidateCFFields(Strerror)
-        ' Appending a backslash before GetDirectoryName returns a plain folder path unchanged. For
-        ' example, "C:\Imports" becomes "C:\Imports\" and then "C:\Imports" again. A field
-        ' validation error takes priority, so the missing folder is reported only when the fields
-        ' pass.
-        If Not FolderExists(System.IO.Path.GetDirectoryName(TxtDefaultLocation.Text & "\")) Then
+        ' Directory.Exists accepts a folder path with or without a trailing backslash, and returns
+        ' False for a blank one. A field validation error takes priority, so the missing folder is
+        ' reported only when the fields pass.
+        If Not System.IO.Directory.Exists(TxtDefaultLocation.Text) Then
             If Strerror = "" Then
                 Strerror = "Default folder does not exist"
             End If
@@ -847,8 +864,9 @@ Public Class frmCustomerStructure
             fullpath = System.IO.Path.GetDirectoryName(Application.ExecutablePath) & _
                "\config\CFCFG.CII"
 
-            fStoreTofile("", fullpath)
-            Me.Close()
+            If fStoreTofile("", fullpath) Then
+                Me.Close()
+            End If
         End If
     End Sub
     Private Sub frmCustomerStructure_Load(sender As Object, e As EventArgs) Handles MyBase.Load
@@ -999,7 +1017,7 @@ Public Class frmCustomerStructure
 
                 objReader = New System.IO.StreamWriter(Strfilepath)
                 Dim i As Integer
-                For i = 1 To 47 ' Blank column positions; the heading line count and default folder follow
+                For i = 1 To 46 ' Blank column positions; the heading line count and default folder follow
                     objReader.WriteLine("")
                 Next i
                 objReader.WriteLine("0")
