@@ -42,10 +42,10 @@ Public Class frmJalmeTor
         Dim sr As System.IO.StreamReader
         strpathin = ""
         strpathin = System.IO.Path.GetDirectoryName(Application.ExecutablePath)
-        FrmObteTra.OpenImportFile.FileName = "*.MAP"
+        FrmObteTra.OpenImportFile.FileName = "*.FSTR"
         FrmObteTra.OpenImportFile.Title = "Please Select a File"
         FrmObteTra.OpenImportFile.InitialDirectory = strpathin & "\config\"
-        FrmObteTra.OpenImportFile.Filter = "Criteria files (*.MAP)|*.MAP"
+        FrmObteTra.OpenImportFile.Filter = "Settings files (*.FSTR)|*.FSTR|Criteria files (*.MAP)|*.MAP"
         If FrmObteTra.OpenImportFile.ShowDialog = DialogResult.OK Then
             strpathin = FrmObteTra.OpenImportFile.FileName.ToString
 
@@ -618,10 +618,11 @@ errorhand:
         xwPA.Formatting = Formatting.Indented
         xwPA.Indentation = 2
         xwPA.WriteStartElement("nCallMapping")
-        ' The loop covers every grid row, including the editable blank last row. WriteString
+        ' The loop covers every grid row except the editable blank last row. WriteString
         ' writes nothing for an empty or Nothing cell, so such cells become empty elements.
         If Me.DataGridViewSagenCallMapping.Rows.Count > 0 Then
             For k = 0 To Me.DataGridViewSagenCallMapping.Rows.Count - 1
+                If Me.DataGridViewSagenCallMapping.Rows(k).IsNewRow Then Continue For
                 xwPA.WriteStartElement("tblProductNcall")
                 xwPA.WriteStartElement("Autocode")
                 xwPA.WriteString(Me.DataGridViewSagenCallMapping.Rows(k).Cells(0).Value)
