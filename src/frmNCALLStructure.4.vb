@@ -529,14 +529,14 @@ Partial Public Class frmNCALLStructure
         ' parent. For example, "C:\Data" becomes "C:\Data\" and yields "C:\Data"; without the
         ' backslash the result would be "C:\".
         If Not (FolderExists(System.IO.Path.GetDirectoryName(TxtDefaultLocation.Text & "\"))) Then
-            If strmessage = "" Then
+            If strmessage = "" Or strmessage = "Found Criteria" Then
                 strmessage = "Default folder does not exist"
             End If
 
         End If
         ' An empty result and "Found Criteria" both count as passing validation, and any other
-        ' text blocks the save. The folder message is used only when validation returned nothing,
-        ' so a validation message is shown in its place.
+        ' text blocks the save. The folder message is used only when validation passed, so a
+        ' validation message is shown in its place.
         If strmessage <> "" And strmessage <> "Found Criteria" Then
             MsgBox(strmessage, , "Validate before saving")
         Else
