@@ -183,6 +183,8 @@ Partial Public Class FrmObteTra
                 strRecord = ""
                 strField = ""
                 intHold = 0
+                Array.Clear(strHold, 1, 400)
+                bCustomerFound = False
                 'UPDATE LABEL AND PROGRESS BAR
                 LblSummary.Text = "Summary : Validating Record " & Str(intCnt)
                 ' DoEvents lets the form repaint the label and bar during a long file. It also
