@@ -142,6 +142,9 @@ Partial Public Class FrmObteTra
 
         Catch ex As Exception
 
+            srStreamReader.Close()
+            SubWriteError("Unable to read file   " & TxtFileToImport.Text & "   " & ex.Message, "", "")
+            GoTo OutOfHere1
         End Try
 
         ' An empty file is logged but not treated as fatal. The second pass simply finds no
@@ -182,6 +185,7 @@ Partial Public Class FrmObteTra
                 strInputLine = ""
                 strPriceListRecord = ""
                 intFieldCount = 0
+                Array.Clear(strArray, 0, strArray.Length)
 
                 LblSummary.Text = "Summary : Validating Record " & Str(intCount)
                 System.Windows.Forms.Application.DoEvents()
