@@ -165,6 +165,7 @@ Partial Public Class FrmObteTra
                 RawFileLine = ""
                 LokTest = ""
                 LineArrayIndex = 0
+                Array.Clear(LineFromFile, 0, LineFromFile.Length)
 
                 'move through the raw file line 
                 'while filling the line array with raw file line
