@@ -114,8 +114,9 @@ Partial Public Class FrmObteTra
                 objWriter = Nothing
                 Exit Sub
             Else
-                ' Outside batch mode the error is only logged; no failure file is written.
+                ' Outside batch mode the error is logged and the routine stops; no failure file is written.
                 SubWriteError("Cannot set data objects - connection to Sage failed", count, "")
+                GoTo CLOSE_EXIT
             End If
         End Try
 
@@ -181,6 +182,7 @@ Partial Public Class FrmObteTra
                     'extract Fields
                     If Len(InRecord) > 0 Then InRecord = ParseCommasInQuotes(InRecord)
                     FieldCount = Len(InRecord)
+                    Array.Clear(Fields, 0, Fields.Length)
                     ' Fields is 1-based and Fields(0) is never set. "A,B," gives Fields(1)="A",
                     ' Fields(2)="B" and Fields(3)="".
                     For inLine = 1 To FieldCount
@@ -222,18 +224,20 @@ Partial Public Class FrmObteTra
                             bStockFound = True
                             dblCurrencyCode = oSalesRecord.fields.item("CURRENCY").value
                             oSalesRecord.Edit()
-                            ' PRICE_LIST_REF takes the trimmed field as read, not the upper-cased,
-                            ' padded value used for the lookup.
-                            oSalesRecord.Fields.Item("PRICE_LIST_REF").Value = Trim((Fields(oPriceListStructure.TxtPLPriceListCode.Text)))
+                            ' PRICE_LIST_REF takes the trimmed, upper-cased field, without the
+                            ' padding used for the lookup.
+                            oSalesRecord.Fields.Item("PRICE_LIST_REF").Value = UCase(Trim((Fields(oPriceListStructure.TxtPLPriceListCode.Text))))
                             Try
                                 ' Success is logged only when Update returns True. An exception
-                                ' here is swallowed, so one failed row does not stop the remaining
+                                ' here is logged, so one failed row does not stop the remaining
                                 ' rows.
                                 If oSalesRecord.Update() Then
                                     SubWriteImport("Linked ok", Fields(oPriceListStructure.TxtPLPriceListCode.Text), Fields(oPriceListStructure.TxtPLCustomerCode.Text))
+                                Else
+                                    SubWriteImport("Link failed", Fields(oPriceListStructure.TxtPLPriceListCode.Text), Fields(oPriceListStructure.TxtPLCustomerCode.Text))
                                 End If
                             Catch ex As Exception
-
+                                SubWriteImport("Link failed - " & ex.Message, Fields(oPriceListStructure.TxtPLPriceListCode.Text), Fields(oPriceListStructure.TxtPLCustomerCode.Text))
                             End Try
 
                         End If
