@@ -237,6 +237,7 @@ Partial Public Class FrmObteTra
     Private Sub BtnCustomerStructure_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnCustomerStructure.Click
         Dim frmCustomerStructure As New frmCustomerStructure
         frmCustomerStructure.ShowDialog()
+        frmCustomerStructure.Dispose()
     End Sub
 
     Private Sub ChkBoxSupplier_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) _
@@ -451,6 +452,7 @@ Partial Public Class FrmObteTra
             frmTransTotals.decJD = decJDTotal
 
             frmTransTotals.ShowDialog()
+            frmTransTotals.Dispose()
 
 
         End If
