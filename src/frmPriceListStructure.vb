@@ -169,6 +169,7 @@ Public Class frmPriceListStructure
     End Sub
 
     Public Function FolderExists(ByVal FolderPath As String) As Boolean
+        If String.IsNullOrEmpty(FolderPath) Then Return False
         Dim dirInfoVar As New IO.DirectoryInfo(FolderPath)
         'Returns true if folder exists
         '
