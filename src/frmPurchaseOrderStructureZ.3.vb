@@ -12,6 +12,7 @@ Partial Public Class frmPurchaseOrderStructureZ
         ' each non-blank position passes its numeric check and is read by the duplicate loop at
         ' the end.
         Dim curFieldCount(90) As String
+        On Error GoTo badpos
 
         ' Starts every position at zero so that only positions named on this pass are counted.
         ' Slot 0 is left unset.
@@ -682,15 +683,20 @@ Partial Public Class frmPurchaseOrderStructureZ
         ' first position, in ascending order, whose count is above one, and stops there so only
         ' one message is returned. Example: PO No = 4 and Courier = 4 make curFieldCount(4) = 2,
         ' giving "4 has been assigned to more than one field".
-        For intCount = 1 To 50
+        For intCount = 1 To 90
             If curFieldCount(intCount) > 1 Then
                 strerror = intCount & " has been assigned to more than one field"
                 Exit For
             End If
         Next
+        GoTo errend
+badpos:
+        strerror = "A field location is outside the range of columns allowed "
+        Resume errend
 ' Every failure jumps here. Failures therefore skip the duplicate check and go straight to the
 ' common exit steps.
 errend:
+        On Error GoTo 0
 
         ' Reached on every path, success or failure, because all failures jump to errend and
         ' success falls through to it.
