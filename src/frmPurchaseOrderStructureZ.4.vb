@@ -234,6 +234,12 @@ Partial Public Class frmPurchaseOrderStructureZ
             ' Error. Can't save data. Inform the user.
             Errstr = ""
             Errstr = myException.Message
+            If MyWriter IsNot Nothing Then
+                Try
+                    MyWriter.Close()
+                Catch
+                End Try
+            End If
             MsgBox("Unable to update settings " & StrPath, MsgBoxStyle.OkOnly, "Update settings")
         End Try
     End Function
