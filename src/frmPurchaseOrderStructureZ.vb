@@ -35,6 +35,9 @@ Partial Public Class frmPurchaseOrderStructureZ
         'Date Updated: 2/11/2016
         'Revision: 2016.00
         '*******************************************************************
+        If String.IsNullOrEmpty(FolderPath) Then
+            Return False
+        End If
         Dim DirectoryInfo As New IO.DirectoryInfo(FolderPath)
         Return DirectoryInfo.Exists
     End Function
@@ -56,7 +59,7 @@ Partial Public Class frmPurchaseOrderStructureZ
         ' The trailing backslash makes GetDirectoryName return the typed folder itself rather than
         ' its parent. For example, "C:\Imports" becomes "C:\Imports\", which yields "C:\Imports".
         ' Without it the result would be "C:\".
-        If Not FolderExists(System.IO.Path.GetDirectoryName(Me.TxtDefaultLocation.Text & "\")) Then
+        If Not FolderExists(If(System.IO.Path.GetDirectoryName(Me.TxtDefaultLocation.Text & "\"), Me.TxtDefaultLocation.Text)) Then
             ' A message from the field validation takes priority, so the missing-folder message
             ' appears only when no other problem was reported.
             If Value = "" Then
