@@ -22,6 +22,7 @@ Partial Public Class FrmSalesOrderStructure
         ' Cleared first so that a run reaching End_Function without any failure returns an empty
         ' string, which this function uses to mean the layout passed.
         strerror = ""
+        On Error GoTo Bad_Position
         ' The number of heading lines is a count of rows, not a column, so it is never added to
         ' the tally and may equal any column position without being reported. A TextBox's Text is
         ' a String, so a blank entry is caught by the empty-string test that follows.
@@ -554,7 +555,7 @@ Partial Public Class FrmSalesOrderStructure
             End If
             intValidate(TxtIFLineUnits.Text) = intValidate(TxtIFLineUnits.Text) + 1
         Else
-            GoTo End_Function
+
         End If
         If Not IsDBNull(TxtIFLineVATCode) And TxtIFLineVATCode.Text <> "" Then
             If Not IsNumeric(TxtIFLineVATCode.Text) Then
@@ -704,6 +705,9 @@ Partial Public Class FrmSalesOrderStructure
                 Exit For
             End If
         Next
+        GoTo End_Function
+Bad_Position:
+        strerror = "Column positions must be between 1 and 400 "
 ' Every exit path lands here, whether validation passed, failed on a field, or stopped at a
 ' duplicate.
 End_Function:
