@@ -32,7 +32,7 @@ Partial Public Class frmStockStructure
 
             Try
                 oWriter = New System.IO.StreamWriter(strStockStructure)
-                For icnt = 1 To 47
+                For icnt = 1 To 54
                     oWriter.WriteLine("")
                 Next
                 oWriter.WriteLine("0")
