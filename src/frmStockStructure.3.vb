@@ -18,7 +18,7 @@ Partial Public Class frmStockStructure
         Dim StrError As String
 
         Dim strFullPath As String
-        Dim objfile As System.IO.StreamWriter
+        Dim objfile As System.IO.StreamWriter = Nothing
         strFullPath = FullPathIn
 
         Try
@@ -305,6 +305,13 @@ Partial Public Class frmStockStructure
             StrError = ""
             StrError = e.Message
             MsgBox("Unable to update settings " & strFullPath, , "Update settings")
+        Finally
+            If objfile IsNot Nothing Then
+                Try
+                    objfile.Close()
+                Catch
+                End Try
+            End If
         End Try
 
     End Function
