@@ -285,6 +285,7 @@ Public Class frmSupplierStructure
             NewArray(CountVar) = 0
         Next
 
+        Try
         strerror = ""
         If IsDBNull(TxtNoOfHeadingLines.Text) Then
             strerror = "Must specify number of heading lines"
@@ -353,6 +354,15 @@ Public Class frmSupplierStructure
                 Return strerror
             Else
                 NewArray(CInt(TxtSFBankAccountNumber.Text)) = NewArray(CInt(TxtSFBankAccountNumber.Text)) + 1
+            End If
+        End If
+        '------------------------
+        If TxtSFBankAccountName.Text <> "" And Not IsDBNull(TxtSFBankAccountName.Text) Then
+            If Not IsNumeric(TxtSFBankAccountName.Text) Then
+                strerror = "Bank Account Name location must either be blank or numeric"
+                Return strerror
+            Else
+                NewArray(CInt(TxtSFBankAccountName.Text)) = NewArray(CInt(TxtSFBankAccountName.Text)) + 1
             End If
         End If
         '-----------------------
@@ -729,6 +739,13 @@ Public Class frmSupplierStructure
                 Return strerror
             End If
         Next
+        Catch ex As IndexOutOfRangeException
+            strerror = "Column locations must not be negative or above 400"
+            Return strerror
+        Catch ex As OverflowException
+            strerror = "Column locations must not be negative or above 400"
+            Return strerror
+        End Try
 
         Return strerror
     End Function
@@ -767,6 +784,7 @@ Public Class frmSupplierStructure
     ''' DirectoryInfo.Exists is False both for a missing path and for a path that names a file.
     ''' </summary>
     Public Function FolderExists(ByVal FolderPath As String) As Boolean
+        If String.IsNullOrEmpty(FolderPath) Then Return False
         Dim fldr As New System.IO.DirectoryInfo(FolderPath)
         Return fldr.Exists
     End Function
@@ -783,7 +801,7 @@ Public Class frmSupplierStructure
         ' The trailing "\" makes GetDirectoryName keep the last folder. Example: "C:\Imports"
         ' becomes "C:\Imports\", and GetDirectoryName returns "C:\Imports". Without the "\" it
         ' would return "C:\" and check the parent folder instead.
-        If Not FolderExists(System.IO.Path.GetDirectoryName(TxtDefaultLocation.Text & "\")) Then
+        If Not FolderExists(If(System.IO.Path.GetDirectoryName(TxtDefaultLocation.Text & "\"), TxtDefaultLocation.Text)) Then
             ' Field validation messages take precedence; the folder message only appears when
             ' every field is valid.
             If Strerror = "" Then
@@ -954,7 +972,7 @@ Public Class frmSupplierStructure
             ' ahead below.
             Try
                 FWriter = New System.IO.StreamWriter(strpath)
-                For Countvar As Integer = 1 To 47
+                For Countvar As Integer = 1 To 46
                     FWriter.WriteLine("")
                 Next
                 FWriter.WriteLine("0")
