@@ -203,6 +203,7 @@ Partial Public Class FrmObteTra
                 sCurrentRow = ""
                 sField = ""
                 iFieldCount = 0
+                Array.Clear(sFieldArray, 0, sFieldArray.Length)
                 'get the next record
 
                 LblSummary.Text = "Summary : Validating Record " & Str(lngRecordNoCount)

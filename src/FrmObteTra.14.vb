@@ -157,6 +157,7 @@ Partial Public Class FrmObteTra
                 LineIN = ""
                 DataString = ""
                 Fieldloop = 0
+                Array.Clear(LineString, 0, LineString.Length)
                 PrgBar.Value = LinesIn
                 PrgBar.Refresh()
                 System.Windows.Forms.Application.DoEvents()
@@ -174,8 +175,8 @@ Partial Public Class FrmObteTra
                     '*******************************************************
                     For b As Integer = 1 To Len(LineIN)
                         ' Fields are 1-based: "A,,C" puts A in LineString(1), an empty string in
-                        ' LineString(2) and C in LineString(3). LineString is not cleared between
-                        ' rows, so slots past this row's last field keep values from earlier rows.
+                        ' LineString(2) and C in LineString(3). LineString is cleared for each
+                        ' row, so slots past this row's last field are empty.
                         ' A line with more than 400 commas runs past the array and ends the whole
                         ' run through the outer Catch.
                         If Mid(LineIN, b, 1) = "," Then

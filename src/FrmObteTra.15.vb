@@ -14,9 +14,8 @@ Partial Public Class FrmObteTra
         Dim intNLines As Integer
         ' Holds the fields of the current record at indexes 1 to intNLines; index 0 is never
         ' written. A record with more than 400 separators overflows the array, and the exception
-        ' lands in the outer Catch, which stops validation of the rest of the file. Slots above
-        ' intNLines are not cleared between records, so they keep values from an earlier, longer
-        ' record.
+        ' lands in the outer Catch, which stops validation of the rest of the file. The array is
+        ' cleared for each record, so slots above intNLines are empty.
         Dim strArrayLineItems(400) As String
         Dim strLineInput As String
         Dim fsFileToImport As StreamReader
@@ -171,6 +170,7 @@ Partial Public Class FrmObteTra
                 strLineInput = ""
                 strElement = ""
                 intNLines = 0
+                Array.Clear(strArrayLineItems, 0, strArrayLineItems.Length)
                 ' DoEvents repaints the label and progress bar during a long file. It also lets
                 ' other form events run while validation is in progress.
                 LblSummary.Text = "Summary : Validating Record " & Str(intRecordNoToProcess)

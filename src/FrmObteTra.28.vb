@@ -18,8 +18,8 @@ Partial Public Class FrmObteTra
         Dim strFileLine As String
         ' Fields are stored from index 1, so column number 1 is the first field; index 0 is never
         ' filled. A line with more than 400 fields throws on assignment and ends the import. The
-        ' array is not cleared between lines, so slots past the last field of the current line
-        ' keep whatever an earlier, longer line left there.
+        ' array is cleared for each line, so slots past the last field of the current line are
+        ' empty.
         Dim strAryLine(400) As String
         Dim strText As String
         Dim InLine As System.IO.StreamReader
@@ -266,6 +266,7 @@ AddNextOrder:
                 strFileLine = ""
                 strText = ""
                 intRow = 0
+                Array.Clear(strAryLine, 0, strAryLine.Length)
                 PrgBar.Value = ln
                 PrgBar.Refresh()
                 ' DoEvents lets the form repaint and handle input between lines, so other form

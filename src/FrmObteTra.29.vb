@@ -220,6 +220,7 @@ jump4:
                 Dim splitfield As String = ""
 
                 iRecordsinFile = 0
+                Array.Clear(inputrecord, 0, inputrecord.Length)
 
                 PrgBar.Value = irow
                 PrgBar.Refresh()
@@ -250,8 +251,8 @@ jump4:
                         End If
                     Next
                     ' The last field has no closing comma, so it is stored after the loop.
-                    ' inputrecord is not cleared between rows, so when a row has fewer fields than
-                    ' the one before, the higher indexes still hold the earlier row's values.
+                    ' inputrecord is cleared for each row, so the indexes past a short row's last
+                    ' field are empty.
                     iRecordsinFile = iRecordsinFile + 1
                     inputrecord(iRecordsinFile) = splitfield
 

@@ -195,6 +195,7 @@ Partial Public Class FrmObteTra
                 strNextLine = ""
                 strField = ""
                 intFieldCounter = 0
+                Array.Clear(strFields, 0, strFields.Length)
                 ' Str puts a leading space before a positive number, which separates it from the
                 ' word Record.
                 LblSummary.Text = "Summary : " & "Validating Record " & Str(lngLineNo)

@@ -19,8 +19,8 @@ Partial Public Class FrmObteTra
     Sub fimportPriceListFile()
         Dim ImportFileStreamReader As StreamReader
         ' Fields are stored from index 1, so index 0 stays unused and a line can hold up to 400
-        ' fields. The array is not cleared between lines, so a short line still sees fields left
-        ' over from an earlier, longer line.
+        ' fields. The array is cleared for each line, so a short line sees no fields left over
+        ' from an earlier, longer line.
         Dim StrLineValues(400) As String
         Dim intValue As Integer
         Dim strInputLine As String
@@ -166,6 +166,7 @@ Partial Public Class FrmObteTra
                 strInputLine = ""
                 strTextFieldValue = ""
                 intValue = 0
+                Array.Clear(StrLineValues, 0, StrLineValues.Length)
                 LblSummary.Text = "Summary : Importing Record " & Str(intLineCount)
                 Application.DoEvents()
                 ' Both passes count the same lines, so Value stays within Maximum. If the file

@@ -113,6 +113,7 @@ Partial Public Class FrmObteTra
                 rowread = ""
                 tmpstring = ""
                 fieldscount = 0
+                Array.Clear(Fields, 0, Fields.Length)
 
                 ' The label shows the physical line number, and DoEvents lets it repaint during a
                 ' long file.
