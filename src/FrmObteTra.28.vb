@@ -387,12 +387,13 @@ AddNextOrder:
 
                     ' Orders are grouped only by adjacency, so the file must be sorted by the
                     ' grouping columns. A key that comes back after a different key starts a
-                    ' second order rather than joining the first.
-                    If strLastAccRef <> strOrderNo Then
+                    ' second order rather than joining the first. A line with an empty key is
+                    ' always an order of its own.
+                    If strLastAccRef <> strOrderNo Or strOrderNo = "" Then
 
-                        ' An empty previous key means no order has been built yet, so there is
+                        ' Until a line has been added no order has been built, so there is
                         ' nothing to update on the first line.
-                        If strLastAccRef <> "" Then
+                        If blnLineFields = True Then
 
                             Try
 
