@@ -328,7 +328,7 @@ Partial Public Class FrmObteTra
                                 bStockFound = True
                                 intCurrentCurrency = oSalesRecord.fields.item("CURRENCY").value
                                 oSalesRecord.Edit()
-                                oSalesRecord.Fields.Item("PRICE_LIST_REF").Value = Trim(StrLineValues(frmPriceListStructure.TxtPLPriceListCode.Text))
+                                oSalesRecord.Fields.Item("PRICE_LIST_REF").Value = UCase(Trim(StrLineValues(frmPriceListStructure.TxtPLPriceListCode.Text)))
                                 Try
                                     ' The result of the account update is not logged either way.
                                     If oSalesRecord.Update() Then
