@@ -442,10 +442,10 @@ errorhand:
                         rownCallMapping(2) = objxmlnode(lcntr).ChildNodes.Item(2).InnerText.Trim
                         rownCallMapping(3) = objxmlnode(lcntr).ChildNodes.Item(3).InnerText.Trim
                         rownCallMapping(4) = objxmlnode(lcntr).ChildNodes.Item(4).InnerText.Trim
+                        dtnCallMapping.Rows.Add(rownCallMapping)
 
                     Catch ex As Exception
                     End Try
-                    dtnCallMapping.Rows.Add(rownCallMapping)
                 Next lcntr
 
 
@@ -476,10 +476,10 @@ errorhand:
                         rowSchemeSageMapping(1) = objxmlnode1(lcntr).ChildNodes.Item(1).InnerText.Trim
                         rowSchemeSageMapping(2) = objxmlnode1(lcntr).ChildNodes.Item(2).InnerText.Trim
                         rowSchemeSageMapping(3) = objxmlnode1(lcntr).ChildNodes.Item(3).InnerText.Trim
+                        dtSchemeSageMapping.Rows.Add(rowSchemeSageMapping)
 
                     Catch ex As Exception
                     End Try
-                    dtSchemeSageMapping.Rows.Add(rowSchemeSageMapping)
                 Next lcntr
             Catch ex As Exception
                 ' Unlike the first file, a failure reading the scheme file is reported.
