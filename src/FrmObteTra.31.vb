@@ -135,7 +135,9 @@ Partial Public Class FrmObteTra
             End While
             ImportFileStreamReader.Close()
         Catch ex As Exception
-
+            ImportFileStreamReader.Close()
+            SubWriteError("Unable to read file   " & TxtFileToImport.Text & "   " & ex.Message, "", "")
+            GoTo ExitWithNoImport
         End Try
         ' An empty file is logged but not stopped. Maximum becomes 0 and the import loop does not
         ' run.
@@ -365,7 +367,7 @@ Partial Public Class FrmObteTra
 
         End Try
         PrgBar.Visible = False
-' Also reached when the file cannot be opened.
+' Also reached when the file cannot be opened or counted.
 ExitWithNoImport:
         frmPriceListStructure.Close()
         ' Clears the COM references held in form fields, so the next import creates fresh objects.

@@ -137,12 +137,12 @@ Partial Public Class FrmObteTra
                 strRecord = srPricingFile.ReadLine()
                 lngRowCnt = lngRowCnt + 1
             Loop
-            ' Any read error here is swallowed, and lngRowCnt keeps the lines counted up to that
-            ' point.
             srPricingFile.Close()
 
         Catch ex As Exception
-
+            srPricingFile.Close()
+            SubWriteError("Unable to read file   " & TxtFileToImport.Text & "   " & ex.Message, "", "")
+            GoTo CloseandExit
         End Try
 
 
@@ -410,7 +410,7 @@ Partial Public Class FrmObteTra
 
 
         PrgBar.Visible = False
-' A failure opening the file jumps here, which skips hiding the progress bar.
+' A failure opening or counting the file jumps here, which skips hiding the progress bar.
 CloseandExit:
 
         ' Both the open-failure path and the normal path reach this point, so the pricing form is

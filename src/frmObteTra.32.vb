@@ -138,6 +138,9 @@ Partial Public Class FrmObteTra
             Loop
             ReadFile.Close()
         Catch ex As Exception
+            ReadFile.Close()
+            SubWriteError("Unable to read file   " & TxtFileToImport.Text & "   " & ex.Message, "", "")
+            GoTo CLOSE_EXIT
         End Try
 
         If dblTotalNumberOfRecords = 0 Then
