@@ -149,6 +149,7 @@ Partial Public Class FrmObteTra
     Private Sub BtnJalmeTor_Click(sender As Object, e As EventArgs) Handles BtnJalmeTor.Click
         Dim f As New frmJalmeTor
         f.ShowDialog()
+        f.Dispose()
 
 
     End Sub
@@ -256,6 +257,7 @@ Partial Public Class FrmObteTra
     Private Sub BtnBelvelia_Click(sender As Object, e As EventArgs) Handles BtnBelvelia.Click
         Dim f As New frmBelvelia
         f.ShowDialog()
+        f.Dispose()
     End Sub
 
     Private Sub Button1_Click_1(sender As Object, e As EventArgs) Handles Button1.Click
@@ -266,11 +268,13 @@ Partial Public Class FrmObteTra
     Private Sub BtnBOM_Click(sender As Object, e As EventArgs) Handles BtnBOMStructure.Click
         Dim f As New frmBOMStructure
         f.ShowDialog()
+        f.Dispose()
     End Sub
 
     Private Sub BtnPriceList_Click(sender As Object, e As EventArgs) Handles BtnPriceList.Click
         Dim f As New frmPriceListStructure
         f.ShowDialog()
+        f.Dispose()
     End Sub
 
     Private Sub ChkBoxBelvelia_CheckedChanged(sender As Object, e As EventArgs) Handles ChkBoxBelvelia.CheckedChanged
@@ -627,6 +631,7 @@ Partial Public Class FrmObteTra
     Private Sub BtnStockStructure_Click(sender As Object, e As EventArgs) Handles BtnStockStructure.Click
         Dim f As New frmStockStructure
         f.ShowDialog()
+        f.Dispose()
     End Sub
 
     Private Sub ChkBoxStock_CheckedChanged(sender As Object, e As EventArgs) Handles ChkBoxStock.CheckedChanged

@@ -11,6 +11,7 @@ Partial Public Class FrmObteTra
     Private Sub BtnSupplierStructure_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnSupplierStructure.Click
         Dim frm As New frmSupplierStructure
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     ''' <summary>
@@ -22,6 +23,7 @@ Partial Public Class FrmObteTra
         frm.bREgisteredforRB = bRegisteredForRB
         frm.bHexaFeatureActivated = bHexaFeatureActivated
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     ''' <summary>

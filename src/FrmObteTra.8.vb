@@ -178,6 +178,7 @@ Partial Public Class FrmObteTra
         Dim directDebitStructureForm As New FrmDirectDebitStructure
         ' The structure form is modal, so this handler waits until it closes.
         directDebitStructureForm.ShowDialog()
+        directDebitStructureForm.Dispose()
 
     End Sub
 
@@ -188,6 +189,7 @@ Partial Public Class FrmObteTra
     Private Sub BtnNCALLStructure_Click(sender As Object, e As EventArgs) Handles BtnNCALLStructure.Click
         Dim ncallStructureForm As New frmNCALLStructure
         ncallStructureForm.ShowDialog()
+        ncallStructureForm.Dispose()
 
     End Sub
 
@@ -519,6 +521,7 @@ Partial Public Class FrmObteTra
                     ' shown when no batch is running.
                     If bBatchRunning = False Then
                         v_FrmTransTotals.ShowDialog()
+                        v_FrmTransTotals.Dispose()
                     End If
                 End If
 
@@ -537,6 +540,7 @@ Partial Public Class FrmObteTra
                     ' As with the transaction totals, nothing is shown during a batch run.
                     If bBatchRunning = False Then
                         v_FrmDirectDebitTotals.ShowDialog()
+                        v_FrmDirectDebitTotals.Dispose()
                     End If
                 End If
             End If

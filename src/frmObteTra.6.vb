@@ -398,6 +398,7 @@ Partial Public Class FrmObteTra
             frmDirectDebitTotals.decIndemnityClaimedAllocated = decTotalIndemnityClaimedAllocated
             frmDirectDebitTotals.decIndemnityClaimedUnAllocated = decTotalIndemnityClaimedUnAllocated
             frmDirectDebitTotals.ShowDialog()
+            frmDirectDebitTotals.Dispose()
         End If
         If ChKBoxTransimport.Checked = True Then
             Dim frmTransTotals As New FrmTransTotals
@@ -462,11 +463,13 @@ Partial Public Class FrmObteTra
     Private Sub BtnInvoiceStructure_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnInvoiceStructure.Click
         Dim FrmInvoiceStructure As New FrmInvoiceStructure
         FrmInvoiceStructure.ShowDialog()
+        FrmInvoiceStructure.Dispose()
     End Sub
 
     Private Sub BtnSalesOrderStructure_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnSalesOrderStructure.Click
         Dim FrmSalesOrderStructure As New FrmSalesOrderStructure
         FrmSalesOrderStructure.ShowDialog()
+        FrmSalesOrderStructure.Dispose()
     End Sub
 
 
@@ -478,9 +481,11 @@ Partial Public Class FrmObteTra
         If bZtech = False Then
             Dim FrmPurchaseOrderStructure As New FrmPurchaseOrderStructure
             FrmPurchaseOrderStructure.ShowDialog()
+            FrmPurchaseOrderStructure.Dispose()
         Else
             Dim FrmPurchaseOrderStructureZ As New frmPurchaseOrderStructureZ
             FrmPurchaseOrderStructureZ.ShowDialog()
+            FrmPurchaseOrderStructureZ.Dispose()
 
         End If
     End Sub
