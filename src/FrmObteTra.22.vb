@@ -287,7 +287,7 @@ Partial Public Class FrmObteTra
 
 
                 ' Only the field checks sit inside this block. The billing-extras check and the
-                ' row copy further down run for every line, empty ones included.
+                ' row copy further down skip empty lines.
                 If Len(sSourceData) > 0 Then
 
                     If Len(sSourceData) > 0 Then
@@ -1737,11 +1737,12 @@ Partial Public Class FrmObteTra
 
                 End If
 
-                ' This check runs in the mapping branch and outside the non-empty block above. The
-                ' field is split on ";" and each code must exist in dtnCallMapping. For example,
-                ' "A; b;C" checks "A", "B" and "C". An empty part, as in "A;;B" or a trailing ";",
-                ' is looked up as "" and is reported unless the table holds an empty code.
-                If Mid(Strfeatures, 1, 2) = "01" Or Mid(Strfeatures, 3, 2) = "01" Then
+                ' This check runs in the mapping branch for non-empty lines, after the block
+                ' above. The field is split on ";" and each code must exist in dtnCallMapping.
+                ' For example, "A; b;C" checks "A", "B" and "C". An empty part, as in "A;;B" or a
+                ' trailing ";", is looked up as "" and is reported unless the table holds an
+                ' empty code.
+                If (Mid(Strfeatures, 1, 2) = "01" Or Mid(Strfeatures, 3, 2) = "01") And Len(sSourceData) > 0 Then
                     If IsDBNull(oSourceFile.TxtNFBillingExtras.Text) Then
 
 
@@ -1837,7 +1838,7 @@ Partial Public Class FrmObteTra
                 ' must hold an integer. A blank or non-numeric position makes CInt throw, and the
                 ' Catch further down drops the row with no error logged. A dropped row is also
                 ' left out of the blank-scheme check at the end.
-                If Mid(Strfeatures, 1, 2) = "01" Or Mid(Strfeatures, 3, 2) = "01" Then
+                If (Mid(Strfeatures, 1, 2) = "01" Or Mid(Strfeatures, 3, 2) = "01") And Len(sSourceData) > 0 Then
                     Try
                         rowJalmeTorImport = dtJalmeTorImport.NewRow()
                         rowJalmeTorImport.Item(0) = aTextArray(CInt(oSourceFile.TxtNFAccountRef.Text))
