@@ -741,24 +741,24 @@ Partial Public Class FrmObteTra
                         ' reported, and other lines take the customer price from Sage pricing.
                         If bLineProductFormat = True Or bServiceLine = True Then
                             SubWriteError("Must specify location of line unit price in file  ", lngRecordNoCount)
-                        Else
-                            ' oSalesRecord and oStockRecord hold whatever was last placed in their
-                            ' key fields. That value can come from an earlier record when this
-                            ' record's account or product was blank, special or not found.
+                        ElseIf bValidAccount = True And bProductLine = True Then
+                            ' The price is looked up only when this record's account and stock
+                            ' product were both found, so that oSalesRecord and oStockRecord hold
+                            ' them and not the records of an earlier line.
                             dTotalNetLine = oCustPricing.customerunitprice(CStr(oSalesRecord("Account_Ref").Value), CStr(oStockRecord("STOCK_CODE").Value))
                         End If
                     Else
                         If frmSalesOrderDups.TxtIFLineUnitPrice.Text = vbNullString Then
                             If bLineProductFormat = True Or bServiceLine = True Then
                                 SubWriteError("Must specify location of line unit price in file  ", lngRecordNoCount)
-                            Else
+                            ElseIf bValidAccount = True And bProductLine = True Then
                                 dTotalNetLine = oCustPricing.customerunitprice(CStr(oSalesRecord("Account_Ref").Value), CStr(oStockRecord("STOCK_CODE").Value))
                             End If
                         Else
                             If Len(frmSalesOrderDups.TxtIFLineUnitPrice.Text) = 0 Then
                                 If bLineProductFormat = True Or bServiceLine = True Then
                                     SubWriteError("Must specify location of line unit price in file  ", lngRecordNoCount)
-                                Else
+                                ElseIf bValidAccount = True And bProductLine = True Then
                                     dTotalNetLine = oCustPricing.customerunitprice(CStr(oSalesRecord("Account_Ref").Value), CStr(oStockRecord("STOCK_CODE").Value))
                                 End If
                             Else

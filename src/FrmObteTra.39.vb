@@ -319,7 +319,7 @@ Partial Public Class FrmObteTra
                 '''''
                 strText = Trim(fSOColumn(strAryLine, frm2.TxtIFLineUnitPrice))
                 If strText = "" Then
-                    dblUnitPrice = Math.Round(CDec(oCustPricing.customerunitprice(CStr(oSalesRecord("Account_Ref").value), CStr(oStockRecord("STOCK_CODE").value))), intUnitDP)
+                    If blnStockFound = True Then dblUnitPrice = Math.Round(CDec(oCustPricing.customerunitprice(CStr(oSalesRecord("Account_Ref").value), CStr(oStockRecord("STOCK_CODE").value))), intUnitDP)
                 ElseIf IsNumeric(strText) Then
                     dblUnitPrice = CDec(strText)
                 End If
