@@ -509,7 +509,7 @@ Partial Public Class FrmObteTra
 
                                 If Len(strFields(frmStockStructure.txtSFTaxCode.Text)) = 0 And strStockTaxcode = "" Then
                                     SubWriteError("Stock tax code not supplied and default not set in settings ", lngLineNo, frmStockStructure.txtSFTaxCode.Text)
-                                Else
+                                ElseIf Len(Trim(strFields(frmStockStructure.txtSFTaxCode.Text))) > 0 Then
                                     If IsNumeric(Trim(strFields(frmStockStructure.txtSFTaxCode.Text))) Then
                                         If CDbl(Trim(strFields(frmStockStructure.txtSFTaxCode.Text))) > 99 Then
                                             SubWriteError("Tax code cannot be greater 99   ", lngLineNo, frmStockStructure.txtSFTaxCode.Text)
