@@ -299,6 +299,7 @@ jump4:
                     BoolOutstanding = False
                     UnMatchedInv = False
                     boolcurrency = False
+                    boolaccountfound = False
                     ' check Customer account ref
                     If IsDBNull(frmValidateDirectDebitstruc.TxtDFAccountRef.Text) Then
                         SubWriteError("Must specify location of  customer account ref in file   ", irow, "")
