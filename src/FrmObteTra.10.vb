@@ -547,7 +547,7 @@ Partial Public Class FrmObteTra
                         SubWriteError("Department out of range, 0-999 only  ", intX, frmCusValF.TxtCFDepartment.Text)
                     ElseIf Not IsNumeric(strImportfromcustFileRow(frmCusValF.TxtCFDepartment.Text)) Then
                         SubWriteError("Department must be numeric ", intX, frmCusValF.TxtCFDepartment.Text)
-                    ElseIf CInt(strImportfromcustFileRow(frmCusValF.TxtCFDepartment.Text)) > 999 Then
+                    ElseIf CInt(strImportfromcustFileRow(frmCusValF.TxtCFDepartment.Text)) > 999 Or CInt(strImportfromcustFileRow(frmCusValF.TxtCFDepartment.Text)) < 0 Then
                         SubWriteError("Department out of range, 0-999 only  ", intX, frmCusValF.TxtCFDepartment.Text)
                     Else
                     End If

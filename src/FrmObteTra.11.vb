@@ -840,7 +840,7 @@ skipCheckOnDetailsLength:
 
                                         Else
                                             ' Any other type needs a tax code that starts with T
-                                            ' or t and has a numeric part after it. Length is
+                                            ' or t and has a number from 0 to 99 after it. Length is
                                             ' measured on the untrimmed field.
                                             If CurrentImportLineArray(CInt(ValidatingForm.TxtTFTaxCode.Text) - 1).Length > 4 Then
                                                 SubWriteError("Tax Code cannot be larger than 4 characters   ", TransactionLineNumber, ValidatingForm.TxtTFTaxCode.Text)
@@ -853,7 +853,7 @@ skipCheckOnDetailsLength:
                                                 Else
 
                                                     'must be numeric after the T
-                                                    If Not IsNumeric(Mid(CurrentImportLineArray(CInt(ValidatingForm.TxtTFTaxCode.Text) - 1), 2, 3)) Then
+                                                    If Not IsNumeric(Mid(CurrentImportLineArray(CInt(ValidatingForm.TxtTFTaxCode.Text) - 1), 2, 3)) OrElse CDbl(Mid(CurrentImportLineArray(CInt(ValidatingForm.TxtTFTaxCode.Text) - 1), 2, 3)) < 0 OrElse CDbl(Mid(CurrentImportLineArray(CInt(ValidatingForm.TxtTFTaxCode.Text) - 1), 2, 3)) > 99 Then
                                                         SubWriteError("Tax Code must be a valid Sage tax code T0-T99   ", TransactionLineNumber, ValidatingForm.TxtTFTaxCode.Text)
                                                     Else
                                                         ' TaxCode keeps the characters after the T. For

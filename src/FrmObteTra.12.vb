@@ -1327,7 +1327,7 @@ Partial Public Class FrmObteTra
 
                                     Else
                                         'If it does then use this as VAT code
-                                        If IsNumeric(Mid(strArray(CInt(BFForm.TxtTFTaxCode.Text) - 1), 2, 3)) = False Then
+                                        If IsNumeric(Mid(strArray(CInt(BFForm.TxtTFTaxCode.Text) - 1), 2, 3)) = False OrElse CDbl(Mid(strArray(CInt(BFForm.TxtTFTaxCode.Text) - 1), 2, 3)) < 0 OrElse CDbl(Mid(strArray(CInt(BFForm.TxtTFTaxCode.Text) - 1), 2, 3)) > 99 Then
                                             SubWriteError("Tax Code must be a valid Sage tax code T0-T99   ", NumberOfRecords, BFForm.TxtTFTaxCode.Text)
                                         Else
                                             ' With a leading T, up to three characters after it

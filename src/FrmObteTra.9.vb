@@ -749,7 +749,7 @@ Partial Public Class FrmObteTra
                                             SubWriteError("Payment due days must be numeric   ", a, FrmSupplierStructure.TxtSFPaymentDue.Text)
                                         Else
 
-                                            If CInt(Fields(FrmSupplierStructure.TxtSFPaymentDue.Text)) > 999 Then
+                                            If CInt(Fields(FrmSupplierStructure.TxtSFPaymentDue.Text)) > 999 Or CInt(Fields(FrmSupplierStructure.TxtSFPaymentDue.Text)) < 0 Then
                                                 SubWriteError("Payment due days must between 0 and 999   ", a, FrmSupplierStructure.TxtSFPaymentDue.Text)
                                             End If
                                         End If
@@ -849,9 +849,9 @@ Partial Public Class FrmObteTra
                                             SubWriteError("Department must numeric ", a, FrmSupplierStructure.TxtSFDepartment.Text)
                                         Else
                                             ' This follows the payment due rule: at most three
-                                            ' characters, numeric, and no more than 999 after
+                                            ' characters, numeric, and from 0 to 999 after
                                             ' conversion.
-                                            If CInt(Fields(FrmSupplierStructure.TxtSFDepartment.Text)) > 999 Then
+                                            If CInt(Fields(FrmSupplierStructure.TxtSFDepartment.Text)) > 999 Or CInt(Fields(FrmSupplierStructure.TxtSFDepartment.Text)) < 0 Then
                                                 SubWriteError("Department out of range, 0-999 only  ", a, FrmSupplierStructure.TxtSFDepartment.Text)
                                             End If
 
@@ -897,7 +897,7 @@ Partial Public Class FrmObteTra
                                                 SubWriteError("Tax code must be valid Sage tax code T0-T99   ", a, FrmSupplierStructure.TxtSFDefaultTaxCode.Text)
                                             End If
                                         Else
-                                            If Not IsNumeric(Mid(Fields(FrmSupplierStructure.TxtSFDefaultTaxCode.Text), 2, 3)) Then
+                                            If Not IsNumeric(Mid(Fields(FrmSupplierStructure.TxtSFDefaultTaxCode.Text), 2, 3)) OrElse CDbl(Mid(Fields(FrmSupplierStructure.TxtSFDefaultTaxCode.Text), 2, 3)) < 0 OrElse CDbl(Mid(Fields(FrmSupplierStructure.TxtSFDefaultTaxCode.Text), 2, 3)) > 99 Then
                                                 SubWriteError("Tax code must be a valid Sage tax code T0-T99   ", a, FrmSupplierStructure.TxtSFDefaultTaxCode.Text)
                                             Else
                                                 tmp1field = Mid(Fields(FrmSupplierStructure.TxtSFDefaultTaxCode.Text), 2, 3)
