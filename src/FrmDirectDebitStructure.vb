@@ -38,7 +38,7 @@ Public Class FrmDirectDebitStructure
 
         ' Adding "\" makes GetDirectoryName return the folder itself rather than its parent, e.g.
         ' "C:\Imports" becomes "C:\Imports\" and then "C:\Imports" again.
-        If FolderExists(Path.GetDirectoryName(TxtDefaultLocation.Text & "\")) = False Then
+        If FolderExists(If(Path.GetDirectoryName(TxtDefaultLocation.Text & "\"), TxtDefaultLocation.Text)) = False Then
             ' A validation message takes precedence over the folder message.
             If strFullPath = "" Then
                 strFullPath = "Default folder does not exist"

@@ -38,7 +38,7 @@ Partial Public Class FrmPurchaseOrderStructure
         RetMessage = ""
         RetMessage = fValidateIFFields(RetMessage)
         'The default location must be an existing folder.
-        If FolderExists(Path.GetDirectoryName(TxtDefaultLocation.Text & "\")) = False Then
+        If FolderExists(If(Path.GetDirectoryName(TxtDefaultLocation.Text & "\"), TxtDefaultLocation.Text)) = False Then
             ' A validation message from the field checks wins, so only the first problem found is
             ' shown.
             If RetMessage = "" Or RetMessage = "Found Criteria" Then RetMessage = "Default folder does not exist"

@@ -212,6 +212,7 @@ Public Class frmBelvelia
     ''' </summary>
     Function FolderExists(ByVal LocationFolderPath As String) As Boolean
 
+        If String.IsNullOrEmpty(LocationFolderPath) Then Return False
         Dim ContinueFolderPath As New System.IO.DirectoryInfo(LocationFolderPath)
         Return ContinueFolderPath.Exists
 
@@ -231,7 +232,7 @@ Public Class frmBelvelia
         strerror = fValidateTFFields(strerror)
         ' Appending "\" makes GetDirectoryName return the folder itself. "C:\Imports" becomes
         ' "C:\Imports\", which gives "C:\Imports" rather than "C:\".
-        If FolderExists(System.IO.Path.GetDirectoryName(Me.TxtDefaultLocation.Text & "\")) = False Then
+        If FolderExists(If(System.IO.Path.GetDirectoryName(Me.TxtDefaultLocation.Text & "\"), Me.TxtDefaultLocation.Text)) = False Then
             ' A field validation message takes precedence over the missing folder message.
             If strerror = "" Then
 

@@ -582,7 +582,7 @@ errorhand:
         ' "C:\Maps" becomes "C:\Maps\", which gives "C:\Maps" rather than its parent "C:\". A
         ' missing folder is only reported when validation found nothing else, so the first error
         ' wins.
-        If FrmObteTra.FolderExists(System.IO.Path.GetDirectoryName(Me.TxtDefaultLocation.Text & "\")) = False Then
+        If FrmObteTra.FolderExists(If(System.IO.Path.GetDirectoryName(Me.TxtDefaultLocation.Text & "\"), Me.TxtDefaultLocation.Text)) = False Then
             If strerror = "" Then
                 strerror = "Default folder does not exist"
             End If

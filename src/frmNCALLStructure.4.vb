@@ -528,7 +528,7 @@ Partial Public Class frmNCALLStructure
         ' Appending a backslash makes GetDirectoryName return the folder itself rather than its
         ' parent. For example, "C:\Data" becomes "C:\Data\" and yields "C:\Data"; without the
         ' backslash the result would be "C:\".
-        If Not (FolderExists(System.IO.Path.GetDirectoryName(TxtDefaultLocation.Text & "\"))) Then
+        If Not (FolderExists(If(System.IO.Path.GetDirectoryName(TxtDefaultLocation.Text & "\"), TxtDefaultLocation.Text))) Then
             If strmessage = "" Or strmessage = "Found Criteria" Then
                 strmessage = "Default folder does not exist"
             End If

@@ -140,7 +140,7 @@ Public Class frmPriceListStructure
         strerror = fValidatePFFields(strerror)
         ' The added "\" keeps the last folder. "C:\Imports" becomes "C:\Imports\", and
         ' GetDirectoryName gives back "C:\Imports". Without it, the result would be "C:\".
-        If FolderExists(Path.GetDirectoryName(TxtDefaultLocation.Text & "\")) Then
+        If FolderExists(If(Path.GetDirectoryName(TxtDefaultLocation.Text & "\"), TxtDefaultLocation.Text)) Then
         Else
             ' The folder message is used only when no field error was found, so field errors show
             ' first.

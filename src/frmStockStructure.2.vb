@@ -74,7 +74,7 @@ Partial Public Class frmStockStructure
 
         ' Adding "\" before GetDirectoryName keeps the folder itself. For example, "C:\Imports"
         ' becomes "C:\Imports\" and yields "C:\Imports", not "C:\".
-        If FolderExists(System.IO.Path.GetDirectoryName(TxtDefaultLocation.Text & "\")) = False Then
+        If FolderExists(If(System.IO.Path.GetDirectoryName(TxtDefaultLocation.Text & "\"), TxtDefaultLocation.Text)) = False Then
             ' The folder message is used only when validation returned nothing, so an earlier
             ' validation message takes precedence.
             If strValidateMessage = "" Then

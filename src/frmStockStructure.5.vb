@@ -6,8 +6,9 @@ Partial Public Class frmStockStructure
 
     Public Function FolderExists(ByVal FolderPath As String) As Boolean
 
-        ' Throws on a null, empty or malformed path; Exists is False for files and inaccessible
-        ' folders.
+        ' A null or empty path returns False; a malformed one throws. Exists is False for files
+        ' and inaccessible folders.
+        If String.IsNullOrEmpty(FolderPath) Then Return False
         Dim objFolder As New DirectoryInfo(FolderPath)
         Return objFolder.Exists
 

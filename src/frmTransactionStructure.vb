@@ -258,6 +258,7 @@ Public Class frmTransactionStructure
 
     End Sub
     Public Function FolderExists(ByVal LocationFolderPath As String) As Boolean
+        If String.IsNullOrEmpty(LocationFolderPath) Then Return False
         Dim fi As New DirectoryInfo(LocationFolderPath)
         'If the directory does not exist this property will return "False". 
         Return fi.Exists  'Returns True if the directory exists, otherwise it returns False.
@@ -275,7 +276,7 @@ Public Class frmTransactionStructure
         ' The trailing backslash makes GetDirectoryName return the folder itself. For example,
         ' "C:\Imports" becomes "C:\Imports\" and yields "C:\Imports"; without it the result would
         ' be "C:\".
-        If FolderExists(Path.GetDirectoryName(TxtDefaultLocation.Text & "\")) = False Then
+        If FolderExists(If(Path.GetDirectoryName(TxtDefaultLocation.Text & "\"), TxtDefaultLocation.Text)) = False Then
             ' A validation message takes priority over the missing-folder message.
             If strerror = "" Then
                 strerror = "Default folder does not exist"
