@@ -63,10 +63,10 @@ Partial Public Class frmBOMStructure
             Call FrmObteTra.MakeFile(tmpstr)
             Try
                 MyWrite = New System.IO.StreamWriter(tmpstr)
-                ' Writes 49 lines: 47 blank, then "0", then a blank. This is what fLoadfields gets
+                ' Writes 103 lines: 101 blank, then "0", then a blank. This is what fLoadfields gets
                 ' on first run, so the count and order must match the layout that fLoadfields and
-                ' fStoreTofile use.
-                For Index = 1 To 47  'writes file with set lengths
+                ' fStoreTofile use: 101 columns, the heading line count and the default folder.
+                For Index = 1 To 101  'writes file with set lengths
                     MyWrite.WriteLine("")
                 Next Index
                 MyWrite.WriteLine("0")

@@ -574,10 +574,10 @@ Partial Public Class frmNCALLStructure
             Try
                 writers = New StreamWriter(strpath)
                 Dim reccounitnew As Integer = 0
-                ' The default file has 49 lines: 47 empty ones, a "0" and one more empty one.
-                ' fLoadfields reads 60 lines, and every read past the end comes back as Nothing,
-                ' which leaves those text boxes empty.
-                For reccounitnew = 1 To 47
+                ' The default file has 55 lines: 53 empty columns, a "0" heading line count and
+                ' an empty default folder. fLoadfields reads 60 lines, and every read past the end
+                ' comes back as Nothing, which leaves those text boxes empty.
+                For reccounitnew = 1 To 53
                     writers.WriteLine("")
                 Next
                 writers.WriteLine("0")
