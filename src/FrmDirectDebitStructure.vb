@@ -246,7 +246,7 @@ exit_label:
     Private Function fStoreTofile(ByVal FilenameIn As String, ByVal FullPathIn As String) As Object
         Dim strFileName As String
         Dim strFullPath As String
-        Dim srcOut As StreamWriter
+        Dim srcOut As StreamWriter = Nothing
         Dim strLineOut As String
         Dim strerror As String
 
@@ -342,6 +342,12 @@ exit_label:
 
             srcOut.Close()
         Catch ex As Exception
+            If srcOut IsNot Nothing Then
+                Try
+                    srcOut.Close()
+                Catch
+                End Try
+            End If
             strerror = ""
             strerror = ex.Message
             MsgBox("Unable to update settings " & strFullPath, , "Update settings")

@@ -20,7 +20,7 @@ Partial Public Class FrmPurchaseOrderStructure
         Dim Contents As String
         Dim Errtext As String
         Dim fullpath As String = FullPathIn
-        Dim objWriter As System.IO.StreamWriter
+        Dim objWriter As System.IO.StreamWriter = Nothing
         Try
             ' Opening this way replaces any existing file. Each save rewrites the whole set, never
             ' merging with what was there.
@@ -362,6 +362,12 @@ Partial Public Class FrmPurchaseOrderStructure
             objWriter.Close()
 
         Catch ex As Exception
+            If objWriter IsNot Nothing Then
+                Try
+                    objWriter.Close()
+                Catch
+                End Try
+            End If
             ' Any failure to open or write the file lands here. The user sees only the path.
             Errtext = ""
             Errtext = ex.Message

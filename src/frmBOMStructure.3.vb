@@ -11,7 +11,7 @@ Partial Public Class frmBOMStructure
     Private Function fStoreTofile(ByVal FilenameIn As String, ByVal FullPathIn As String)
         Dim Strpath As String = FilenameIn
         Dim strWork As String
-        Dim SW As System.IO.StreamWriter
+        Dim SW As System.IO.StreamWriter = Nothing
         Dim strpathin As String = FullPathIn
         Dim strEx As String
         Try
@@ -553,6 +553,12 @@ Partial Public Class frmBOMStructure
             SW.Close()
 
         Catch ex As Exception
+            If SW IsNot Nothing Then
+                Try
+                    SW.Close()
+                Catch
+                End Try
+            End If
             strEx = ""
             strEx = ex.Message
             ' Any failure while opening or writing ends here. The user sees only the path, and the

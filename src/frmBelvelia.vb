@@ -20,8 +20,8 @@ Public Class frmBelvelia
         Dim Strerror As String
         Dim strToWrite As String
 
+        Dim sw As System.IO.StreamWriter = Nothing
         Try
-            Dim sw As System.IO.StreamWriter
             sw = New System.IO.StreamWriter(Strfilepath)
 
             'Write file, first line is account reference position
@@ -127,6 +127,12 @@ Public Class frmBelvelia
             sw.Close()
 
         Catch ex As Exception
+            If sw IsNot Nothing Then
+                Try
+                    sw.Close()
+                Catch
+                End Try
+            End If
             ' A failed write only shows a message, so the caller carries on as if the save
             ' succeeded.
             strerror = ""

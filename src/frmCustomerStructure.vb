@@ -45,7 +45,7 @@ Public Class frmCustomerStructure
     Private Function fStoreTofile(ByVal FilenameIn As String, ByVal FullPathIn As String)
         Dim Filename = FilenameIn
         Dim FullPath = FullPathIn
-        Dim objReader As System.IO.StreamWriter
+        Dim objReader As System.IO.StreamWriter = Nothing
 
         Dim strvalue As String
         Dim strnewvalue As String
@@ -364,6 +364,12 @@ Public Class frmCustomerStructure
 
 
         Catch ex As Exception
+            If objReader IsNot Nothing Then
+                Try
+                    objReader.Close()
+                Catch
+                End Try
+            End If
             strvalue = ""
             strvalue = ex.Message
             MsgBox("Unable to update settings " & FullPath, MsgBoxStyle.OkOnly, "Update settings")

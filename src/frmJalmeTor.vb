@@ -124,9 +124,10 @@ Public Class frmJalmeTor
         'dialog returns full path to file
         Dim strPathout As String = FullPathIn
         Dim strMsg As String
+        Dim swex As System.IO.StreamWriter = Nothing
 
         Try
-            Dim swex As New System.IO.StreamWriter(strPathout)
+            swex = New System.IO.StreamWriter(strPathout)
             'headings
             Dim instring As String
             instring = ""
@@ -146,6 +147,12 @@ Public Class frmJalmeTor
 
             swex.Close()
         Catch ex As Exception
+            If swex IsNot Nothing Then
+                Try
+                    swex.Close()
+                Catch
+                End Try
+            End If
             strMsg = ""
             strMsg = ex.Message
             MsgBox("Unable to update settings " & strPathout, MsgBoxStyle.OkOnly, "Update settings")

@@ -14,7 +14,7 @@ Partial Public Class frmNCALLStructure
     ''' </summary>
     Private Function fStoreTofile(ByVal FilenameIn As String, ByVal FullPathIn As String)
         Dim Filename As String = FilenameIn
-        Dim writers As StreamWriter
+        Dim writers As StreamWriter = Nothing
         Dim FullPath As String = FullPathIn
         Try
             ' This creates the file or overwrites it. The config folder must already exist,
@@ -390,6 +390,12 @@ Partial Public Class frmNCALLStructure
 
             writers.Close()
         Catch ex As Exception
+            If writers IsNot Nothing Then
+                Try
+                    writers.Close()
+                Catch
+                End Try
+            End If
             Dim strmessage As String = ""
             strmessage = ex.Message
             ' The exception text is not shown; the message names only the path that could not be

@@ -280,7 +280,7 @@ ExitProcedure:
         Dim FileIn As String
         Dim EHMString As String
         Dim strstoreline As String
-        Dim WriteFile As StreamWriter
+        Dim WriteFile As StreamWriter = Nothing
         Dim FullPath As String
         FileIn = FilenameIn
         FullPath = FullPathIn
@@ -326,6 +326,12 @@ ExitProcedure:
             WriteFile.WriteLine(strstoreline)
             WriteFile.Close()
         Catch ErrorText As Exception
+            If WriteFile IsNot Nothing Then
+                Try
+                    WriteFile.Close()
+                Catch
+                End Try
+            End If
             EHMString = ""
             EHMString = ErrorText.Message
             MsgBox("Unable to update settings " & FullPath, 0, "Update settings")

@@ -57,7 +57,7 @@ Public Class frmSupplierStructure
     Private Function fStoreTofile(ByVal FilenameIn As String, ByVal FullPathIn As String) As Object
         Dim TmpStr, strerror As String
         Dim Strpath As String
-        Dim FWriter As System.IO.StreamWriter
+        Dim FWriter As System.IO.StreamWriter = Nothing
         Strpath = FullPathIn
         Try
             ' This StreamWriter constructor replaces an existing file rather than appending, so a
@@ -263,6 +263,12 @@ Public Class frmSupplierStructure
 
             FWriter.Close()
         Catch ex As Exception
+            If FWriter IsNot Nothing Then
+                Try
+                    FWriter.Close()
+                Catch
+                End Try
+            End If
             strerror = ""
             strerror = ex.Message
             MsgBox("Unable to update settings " & Strpath, MsgBoxStyle.OkOnly, "Update settings")

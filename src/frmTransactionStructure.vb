@@ -50,10 +50,11 @@ Public Class frmTransactionStructure
     Private Function fStoreTofile(ByVal FilenameIn As String, ByVal FullPathIn As String)
         Dim strFilename As String
         strFilename = FilenameIn
+        Dim sw As StreamWriter = Nothing
         Try
             ' Overwrites any existing file at FullPathIn. A failure shows a message and is not
             ' passed back to the caller.
-            Dim sw As New StreamWriter(FullPathIn)
+            sw = New StreamWriter(FullPathIn)
             Dim strLine As String
             strLine = ""
 
@@ -194,6 +195,12 @@ Public Class frmTransactionStructure
 
             sw.Close()
         Catch ex As Exception
+            If sw IsNot Nothing Then
+                Try
+                    sw.Close()
+                Catch
+                End Try
+            End If
             Dim strerror As String = ""
             strerror = ex.Message
             MsgBox("Unable to update settings " & FullPathIn, MsgBoxStyle.OkOnly, "Update settings")
