@@ -113,7 +113,7 @@ Partial Public Class frmBOMStructure
             Fileset = Fileset & "\config\BFBOMCFG.CII"
             ' The standard setup is saved under an empty name to the fixed settings file. The form
             ' closes only on this path, so a failed validation keeps it open for correction.
-            Call fStoreTofile("", Fileset)
+            If Not fStoreTofile("", Fileset) Then Exit Sub
             Me.Close()
         End If
 

@@ -383,6 +383,7 @@ Partial Public Class FrmInvoiceStructure
             Myfile.WriteLine(TextString)
 
             Myfile.Close()
+            Return True
         Catch ex As Exception
             If Myfile IsNot Nothing Then
                 Try
@@ -396,6 +397,7 @@ Partial Public Class FrmInvoiceStructure
             ' Only the path is reported. If the failure came after some WriteLine calls, the file
             ' already holds those lines and has lost its earlier content.
             MsgBox("Unable to update settings " & FullPath, , "Update settings")
+            Return False
         End Try
 
 

@@ -41,7 +41,7 @@ Partial Public Class FrmInvoiceStructure
             Dim Mname As String = ""
             ' The working configuration always goes to this fixed file, saved with an empty name.
             Mname = System.IO.Path.GetDirectoryName(Application.ExecutablePath) & "\config\IFCFG.CII"
-            fStoreTofile("", Mname)
+            If Not fStoreTofile("", Mname) Then Exit Sub
             Me.Close()
         End If
     End Sub

@@ -360,6 +360,7 @@ Partial Public Class FrmPurchaseOrderStructure
             ' Until the writer is closed, buffered lines may not be on disk yet, so the file is
             ' complete only after this call.
             objWriter.Close()
+            Return True
 
         Catch ex As Exception
             If objWriter IsNot Nothing Then
@@ -374,6 +375,7 @@ Partial Public Class FrmPurchaseOrderStructure
 
             MsgBox("Unable to update settings " & fullpath, MsgBoxStyle.OkOnly, "Update settings")
 
+            Return False
         End Try
     End Function
 

@@ -52,8 +52,8 @@ Partial Public Class FrmPurchaseOrderStructure
             ' The settings file always sits in a config folder beside the running executable,
             ' whatever the working directory is.
             CFGFileName = Path.GetDirectoryName(Application.ExecutablePath) & "\config\POFCFG.CII"
-            fStoreTofile("", CFGFileName)
-            ' The form closes only once the store call has returned.
+            If Not fStoreTofile("", CFGFileName) Then Exit Sub
+            ' The form closes only once the store call has returned and succeeded.
             Me.Close()
 
         End If

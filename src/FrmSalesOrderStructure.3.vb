@@ -232,10 +232,12 @@ Partial Public Class FrmSalesOrderStructure
             ' Close flushes the buffered lines. If an exception is raised before this point, the
             ' message below is shown and the file may hold only part of the mapping.
             file.Close()
+            Return True
         Catch ex As Exception
             errstr = ""
             errstr = ex.Message
             MsgBox("Unable to update settings " & FullPath, MsgBoxStyle.OkOnly, "Update settings")
+            Return False
         Finally
             If file IsNot Nothing Then
                 Try

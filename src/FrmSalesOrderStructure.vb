@@ -68,7 +68,7 @@ Partial Public Class FrmSalesOrderStructure
         ' structure name.
         TargetFile = Path.GetDirectoryName(Application.ExecutablePath) & "\config\SOFCFG.CII"
 
-        fStoreTofile("", TargetFile)
+        If Not fStoreTofile("", TargetFile) Then Exit Sub
 
         ' The form closes only after a successful save; a failed validation returns above and
         ' leaves it open.

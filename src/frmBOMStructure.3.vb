@@ -551,6 +551,7 @@ Partial Public Class frmBOMStructure
             ' Close flushes the buffered text, so the file is only complete once this line has
             ' run.
             SW.Close()
+            Return True
 
         Catch ex As Exception
             If SW IsNot Nothing Then
@@ -564,6 +565,7 @@ Partial Public Class frmBOMStructure
             ' Any failure while opening or writing ends here. The user sees only the path, and the
             ' failure is reported only through this message box.
             MsgBox("Unable to update settings " & strpathin, MsgBoxStyle.OkOnly, "Update settings")
+            Return False
         End Try
     End Function
 

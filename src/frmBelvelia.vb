@@ -125,6 +125,7 @@ Public Class frmBelvelia
 
 
             sw.Close()
+            Return True
 
         Catch ex As Exception
             If sw IsNot Nothing Then
@@ -133,12 +134,13 @@ Public Class frmBelvelia
                 Catch
                 End Try
             End If
-            ' A failed write only shows a message, so the caller carries on as if the save
-            ' succeeded.
+            ' A failed write shows a message and returns False, so the caller keeps the form
+            ' open.
             strerror = ""
             strerror = ex.Message
             MsgBox("Unable to update settings " & FullPathIn, , "Update settings")
 
+            Return False
         End Try
     End Function
 
@@ -255,7 +257,7 @@ Public Class frmBelvelia
             'The settings file is stored in the \config folder
             sFullPath = System.IO.Path.GetDirectoryName(Application.ExecutablePath) & "\config\SNCFG.CII"
 
-            fStoreTofile("", sFullPath)
+            If Not fStoreTofile("", sFullPath) Then Exit Sub
             Me.Close()
         End If
     End Sub

@@ -389,6 +389,7 @@ Partial Public Class frmNCALLStructure
             End Try
 
             writers.Close()
+            Return True
         Catch ex As Exception
             If writers IsNot Nothing Then
                 Try
@@ -401,6 +402,7 @@ Partial Public Class frmNCALLStructure
             ' The exception text is not shown; the message names only the path that could not be
             ' written.
             MsgBox("Unable to update settings " & FullPath, , "Update settings")
+            Return False
         End Try
     End Function
     Private Sub fLoadfields(ByVal Strpathin)
@@ -551,10 +553,10 @@ Partial Public Class frmNCALLStructure
             ' "\Config\".
             line = System.IO.Path.GetDirectoryName(Application.ExecutablePath) & "\config\NFCFG.CII"
 
-            fStoreTofile("", line)
+            If Not fStoreTofile("", line) Then Exit Sub
 
-            ' The form closes even when fStoreTofile could not write the file. Its own message box
-            ' is the only sign of that failure.
+            ' When fStoreTofile could not write the file, its own message box is shown and the form
+            ' stays open.
             Me.Close()
         End If
     End Sub

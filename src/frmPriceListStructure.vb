@@ -161,10 +161,10 @@ Public Class frmPriceListStructure
         strpath = ""
         strpath = Path.GetDirectoryName(Application.ExecutablePath) & "\config\PFCFG.CII"
         ' The name argument is left empty because the default file has a fixed path.
-        fStoreTofile("", strpath)
+        If Not fStoreTofile("", strpath) Then Exit Sub
 
-        ' fStoreTofile shows its own message on failure and returns nothing, so the form closes
-        ' either way.
+        ' fStoreTofile shows its own message on failure and returns False, so the form stays
+        ' open.
         Me.Close()
     End Sub
 
@@ -325,6 +325,7 @@ ExitProcedure:
             End If
             WriteFile.WriteLine(strstoreline)
             WriteFile.Close()
+            Return True
         Catch ErrorText As Exception
             If WriteFile IsNot Nothing Then
                 Try
@@ -335,6 +336,7 @@ ExitProcedure:
             EHMString = ""
             EHMString = ErrorText.Message
             MsgBox("Unable to update settings " & FullPath, 0, "Update settings")
+            Return False
         End Try
 
 

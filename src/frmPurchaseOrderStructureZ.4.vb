@@ -230,6 +230,7 @@ Partial Public Class frmPurchaseOrderStructureZ
             ' short, and a short file loads its missing fields as empty text and its options as
             ' ticked.
             MyWriter.Close()
+            Return True
         Catch myException As System.Exception
             ' Error. Can't save data. Inform the user.
             Errstr = ""
@@ -241,6 +242,7 @@ Partial Public Class frmPurchaseOrderStructureZ
                 End Try
             End If
             MsgBox("Unable to update settings " & StrPath, MsgBoxStyle.OkOnly, "Update settings")
+            Return False
         End Try
     End Function
     Private Sub FrmInvoiceStructure_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load

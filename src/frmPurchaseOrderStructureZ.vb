@@ -79,9 +79,9 @@ Partial Public Class frmPurchaseOrderStructureZ
         ' The setup is always written to POFCFG.CII in the config folder beside the executable,
         ' not to the folder the user chose.
         Filepath = System.IO.Path.GetDirectoryName(Application.ExecutablePath()) & "\config\POFCFG.CII"
-        fStoreTofile("", Filepath)
+        If Not fStoreTofile("", Filepath) Then Exit Sub
 
-        ' The form closes only after the store call returns, so a failed validation never reaches
+        ' The form closes only after the store call succeeds, so a failed validation never reaches
         ' this point.
         Me.Close()
 

@@ -98,7 +98,7 @@ Partial Public Class frmStockStructure
 
             ' An empty name marks the default settings file, while named layouts pass the user's
             ' name.
-            fStoreTofile("", strStockConfig)
+            If Not fStoreTofile("", strStockConfig) Then Exit Sub
         End If
         ' This is reached only after a save, because failed validation exits above and leaves the
         ' window open.

@@ -298,6 +298,7 @@ Partial Public Class frmStockStructure
 
 
             objfile.Close()
+            Return True
 
         Catch e As Exception
             ' Any failure while opening or writing the file ends up here. The user sees only the
@@ -305,6 +306,7 @@ Partial Public Class frmStockStructure
             StrError = ""
             StrError = e.Message
             MsgBox("Unable to update settings " & strFullPath, , "Update settings")
+            Return False
         Finally
             If objfile IsNot Nothing Then
                 Try

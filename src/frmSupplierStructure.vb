@@ -262,6 +262,7 @@ Public Class frmSupplierStructure
             FWriter.WriteLine(TmpStr)
 
             FWriter.Close()
+            Return True
         Catch ex As Exception
             If FWriter IsNot Nothing Then
                 Try
@@ -272,6 +273,7 @@ Public Class frmSupplierStructure
             strerror = ""
             strerror = ex.Message
             MsgBox("Unable to update settings " & Strpath, MsgBoxStyle.OkOnly, "Update settings")
+            Return False
         End Try
     End Function
 
@@ -825,8 +827,8 @@ Public Class frmSupplierStructure
         Strpath = System.IO.Path.GetDirectoryName(Application.ExecutablePath) & "\config\SFCFG.CII"
 
 
-        Call fStoreTofile("", Strpath)
-        ' The form closes after fStoreTofile returns, whether or not the write succeeded.
+        If Not fStoreTofile("", Strpath) Then Exit Sub
+        ' The form closes only after fStoreTofile has written the file.
         Me.Close()
 
     End Sub

@@ -52,8 +52,8 @@ Public Class frmTransactionStructure
         strFilename = FilenameIn
         Dim sw As StreamWriter = Nothing
         Try
-            ' Overwrites any existing file at FullPathIn. A failure shows a message and is not
-            ' passed back to the caller.
+            ' Overwrites any existing file at FullPathIn. A failure shows a message and returns
+            ' False to the caller.
             sw = New StreamWriter(FullPathIn)
             Dim strLine As String
             strLine = ""
@@ -194,6 +194,7 @@ Public Class frmTransactionStructure
             sw.WriteLine(strLine)
 
             sw.Close()
+            Return True
         Catch ex As Exception
             If sw IsNot Nothing Then
                 Try
@@ -204,6 +205,7 @@ Public Class frmTransactionStructure
             Dim strerror As String = ""
             strerror = ex.Message
             MsgBox("Unable to update settings " & FullPathIn, MsgBoxStyle.OkOnly, "Update settings")
+            Return False
         End Try
     End Function
     ''' <summary>
@@ -296,9 +298,9 @@ Public Class frmTransactionStructure
         'save to default file
         strfilename = ""
         strfilename = Path.GetDirectoryName(Application.ExecutablePath) + "\config\TFCFG.CII"
-        ' fStoreTofile shows its own error message, so the form closes even when the write did not
+        ' fStoreTofile shows its own error message, and the form stays open when the write did not
         ' succeed.
-        fStoreTofile("", strfilename)
+        If Not fStoreTofile("", strfilename) Then Exit Sub
 
         Me.Close()
     End Sub
