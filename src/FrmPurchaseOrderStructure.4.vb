@@ -395,8 +395,9 @@ Partial Public Class FrmPurchaseOrderStructure
             MsgBox("Must supply a valid path", MsgBoxStyle.OkOnly, "Load structure")
             Exit Sub
         End If
+        Dim objWriter As System.IO.StreamReader = Nothing
         Try
-            Dim objWriter As New System.IO.StreamReader(Strpath)
+            objWriter = New System.IO.StreamReader(Strpath)
             TxtIFAccountReference.Text = objWriter.ReadLine()
             TxtIFCarriageDepartment.Text = objWriter.ReadLine()
             TxtIFCarriageNet.Text = objWriter.ReadLine()
@@ -480,6 +481,7 @@ Partial Public Class FrmPurchaseOrderStructure
 
 
         Catch ex As Exception
+            If objWriter IsNot Nothing Then objWriter.Close()
             ' A batch runs unattended, so no message box waits on the user there.
             If FrmObteTra.bBatchInProgress = False Then MsgBox("Unable to load settings " & Strpath, MsgBoxStyle.OkOnly, "Load structure")
         End Try

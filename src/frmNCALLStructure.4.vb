@@ -407,7 +407,7 @@ Partial Public Class frmNCALLStructure
     End Function
     Private Sub fLoadfields(ByVal Strpathin)
         Dim Strpath As String = Strpathin
-        Dim readers As StreamReader
+        Dim readers As StreamReader = Nothing
         ' An empty path shows a message and leaves every field unchanged.
         If Strpath = "" Then
             MsgBox("Must supply a valid path", , "Load structure")
@@ -497,7 +497,7 @@ Partial Public Class frmNCALLStructure
 
             readers.Close()
         Catch ex As Exception
-
+            If readers IsNot Nothing Then readers.Close()
         End Try
         readers = Nothing
     End Sub

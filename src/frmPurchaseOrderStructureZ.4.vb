@@ -257,7 +257,7 @@ Partial Public Class frmPurchaseOrderStructureZ
     Private Sub fLoadfields(ByVal Strpathin)
         Dim Itemstr As String = ""
         Dim Strpath As String = Strpathin
-        Dim MyReader As System.IO.StreamReader
+        Dim MyReader As System.IO.StreamReader = Nothing
         ' An empty path shows a message and changes no field.
         If Strpath = "" Then
             MsgBox("Must supply a valid path", , "Load structure")
@@ -361,6 +361,7 @@ Partial Public Class frmPurchaseOrderStructureZ
                 MyReader = Nothing
             Catch myException As System.Exception
                 ' Error. Can't load data.
+                If MyReader IsNot Nothing Then MyReader.Close()
             End Try
         End If
     End Sub
