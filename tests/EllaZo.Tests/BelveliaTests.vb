@@ -91,8 +91,10 @@ Public Class BelveliaTests
         Return OnUi(Function() form.dtValidation.Rows.Cast(Of DataRow)().Select(Function(r) CStr(r(0))).ToList())
     End Function
 
-    <Fact>
-    Public Sub ReceiptFileIsValidatedImportedAndAllocatedToTheInvoice()
+    <Theory>
+    <InlineData("5")>
+    <InlineData("")>
+    Public Sub ReceiptFileIsValidatedImportedAndAllocatedToTheInvoice(details As String)
         Dim form = TestProgram.Main()
         UseSampleCompany(form)
         Dim account = NewCustomer(form)
@@ -102,7 +104,7 @@ Public Class BelveliaTests
 
         ' The layout, saved through the structure form as a user would.
         Dim layout = OnUi(Function() New EllaZo.frmBelvelia())
-        For Each box In {"TxtTFTransactionType:1", "TxtTFAccountREf:2", "TxtTFDate:3", "TxtTFTransactionReference:4", "TxtTFDetails:5",
+        For Each box In {"TxtTFTransactionType:1", "TxtTFAccountREf:2", "TxtTFDate:3", "TxtTFTransactionReference:4", "TxtTFDetails:" & details,
                          "TxtTFNetAmount:6", "TxtTFTaxCode:7", "TxtTFNominalCode:8", "TxtTFTaxAmount:9", "TxtTFDepartment:", "TxtNoOfHeadingLines:1",
                          "TxtDefaultLocation:" & folder}
             SetText(layout, box.Split(":"c)(0), box.Substring(box.IndexOf(":"c) + 1))

@@ -69,4 +69,19 @@ Public Class LayoutTests
         End Try
     End Sub
 
+    <Theory>
+    <InlineData("BtnInvoiceStructure", "FrmInvoiceStructure", "BtnTFSave", "TxtIFAccountReference", "Column positions must be between 0 and 400 ")>
+    <InlineData("BtnCustomerStructure", "frmCustomerStructure", "BtnCFSave", "TxtCFAccountName", "Column locations must be between 0 and 400")>
+    Public Sub ColumnPastTheLastIsRefusedWithAMessage(button As String, formName As String, saveButton As String, box As String, message As String)
+        Dim form = TestProgram.Main()
+        UseSampleCompany(form)
+        TakeMessages()
+        OpenLayout(form, button, formName, Sub(layout)
+                                               SetText(layout, "TxtNoOfHeadingLines", "1")
+                                               SetText(layout, box, "401")
+                                               Click(layout, saveButton)
+                                           End Sub)
+        Assert.Contains(message, TakeMessages())
+    End Sub
+
 End Class

@@ -20,6 +20,10 @@ Public Class WizardTests
         Assert.Equal({"Customer Updated|WIZC01", "Customer Added|WIZC02"}, Import().Take(2).Select(Function(r) r(0) & "|" & r(1)))
         Assert.Equal({"Wizard Customer One", "5 High St", "AB1 2CD"}, Record("SalesRecord", "ACCOUNT_REF", "WIZC01", "NAME", "ADDRESS_1", "ADDRESS_5"))
         Assert.Equal({"Wizard Two"}, Record("SalesRecord", "ACCOUNT_REF", "WIZC02", "NAME"))
+        ' A short row takes no field of the longer row before it.
+        Assert.Empty(Validate("ChkBoxCustomer", "Ref,Name,Street,Postcode", "WIZC03,Wizard Three,7 High St,AB1 2CF", "WIZC04,Wizard Four"))
+        Import()
+        Assert.Equal({"Wizard Four", ""}, Record("SalesRecord", "ACCOUNT_REF", "WIZC04", "NAME", "ADDRESS_1"))
     End Sub
 
     <Fact>
@@ -42,6 +46,10 @@ Public Class WizardTests
         Assert.Equal({"Stock record Amended|WIZSTK1", "Stock record Added|wizstk2"}, Import().Take(2).Select(Function(r) r(0) & "|" & r(1)))
         Assert.Equal({"Wizard widget", "2", "13.50"}, Record("StockRecord", "STOCK_CODE", "WIZSTK1", "DESCRIPTION", "ITEM_TYPE", "SALES_PRICE"))
         Assert.Equal({"WIZSTK2", "Wizard gadget", "1", "2.25"}, Record("StockRecord", "STOCK_CODE", "WIZSTK2", "STOCK_CODE", "DESCRIPTION", "ITEM_TYPE", "SALES_PRICE"))
+        ' An empty tax code cell is left to the company's default, on import as in validation.
+        SaveLayout("frmStockStructure", "BtnBFSave", "TxtSFProductCode=1;TxtSFDescription=2;TxtSFItemType=3;TxtSFSalesPrice=4;TxtSFTaxCode=5")
+        Assert.Empty(Validate("ChkBoxStock", "Code,Description,Type,Price,Tax", "WIZSTK3,Wizard taxed,1,1.00,"))
+        Assert.Equal({"Stock record Added|WIZSTK3"}, Import().Take(1).Select(Function(r) r(0) & "|" & r(1)))
     End Sub
 
     <Theory>
@@ -65,6 +73,9 @@ Public Class WizardTests
             Dim order = Record("POPRecord", "ORDER_NUMBER", number, "ACCOUNT_REF", "NET_AMOUNT", "TAX_AMOUNT")
             Assert.Equal({"SUPP001", "107.50", "16.25"}, {order(0), CDec(order(1)).ToString("0.00"), CDec(order(2)).ToString("0.00")})
             Assert.Equal({"14.50", "1.75"}, OrderLines(number, "TAX_AMOUNT"))
+            ' Each line with an empty grouping key is an order of its own, and every one is posted.
+            Assert.Empty(Validate("ChkBoxPurchaseOrder", header, "SUPP001,,STOCK001,1,7.25,Blue widget,01/03/2024,Each,5000,T1", "SUPP001,,STOCK001,2,7.25,Blue widget,01/03/2024,Each,5000,T1"))
+            Assert.Equal(2, Import().Where(Function(r) Text.RegularExpressions.Regex.IsMatch(r(0), "Order +\d+ Posted")).Count)
         Finally
             form.bZtech = False
         End Try
