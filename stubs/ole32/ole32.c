@@ -1,6 +1,6 @@
 /*
  * Stand-in for ole32.dll, the Windows COM runtime, which Mono on Linux does not have.
- * It exports the two functions EllaZo calls (FrmObteTra.38.vb, CreateEngine):
+ * It exports the two functions EllaZo calls (FrmObteTra.EngineAndLaterTypes.vb, CreateEngine):
  *   CLSIDFromProgID  - "SDOEngine.<version>" gives the stand-in engine's class id; any other ProgID is
  *                      not registered (REGDB_E_CLASSNOTREG).
  *   CoCreateInstance - for that class id, creates SdoEng.SDOEngine (the SDO stand-in, stubs/SdoEng) in the

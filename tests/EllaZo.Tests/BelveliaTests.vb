@@ -1,7 +1,7 @@
 ''' <summary>
 ''' Belvelia receipts (feature 02): the job validates and imports SA receipts, and allocates each
 ''' receipt with money on it to the same customer's outstanding invoices, oldest first
-''' (fbelveliaAllocate, FrmObteTra.45.vb).
+''' (fbelveliaAllocate, FrmObteTra.BelveliaAllocate.vb).
 ''' </summary>
 Public Class BelveliaTests
 

@@ -1,6 +1,6 @@
 ''' <summary>
 ''' The shared line and value helpers that every validator and importer rests on
-''' (FrmObteTra.35.vb and FrmObteTra.37.vb).
+''' (FrmObteTra.ResultRows.vb and FrmObteTra.Helpers.vb).
 ''' </summary>
 Public Class HelperTests
 

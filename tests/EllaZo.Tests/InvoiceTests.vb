@@ -1,7 +1,7 @@
 Imports System.Xml.Linq
 
 ''' <summary>
-''' Sales invoice import (fImportInvoiceFile, FrmObteTra.40.vb) behind its validator
+''' Sales invoice import (fImportInvoiceFile, FrmObteTra.ImportInvoice.vb) behind its validator
 ''' (fValidateInvoiceFile), run as Next runs them on a layout saved through FrmInvoiceStructure.
 ''' </summary>
 Public Class InvoiceTests

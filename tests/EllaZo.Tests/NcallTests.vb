@@ -1,6 +1,6 @@
 ''' <summary>
-''' NCALL billing import (fimportNCALLFile, FrmObteTra.43.vb) and its JalmeTor form, feature 01
-''' (fimportpa4youFile, FrmObteTra.44.vb), behind fvalidateNCALLFile, run as Next runs them on a
+''' NCALL billing import (fimportNCALLFile, FrmObteTra.ImportNCALL.vb) and its JalmeTor form, feature 01
+''' (fimportpa4youFile, FrmObteTra.ImportJalmeTor.vb), behind fvalidateNCALLFile, run as Next runs them on a
 ''' layout saved through frmNCALLStructure (and, for JalmeTor, a mapping saved through frmJalmeTor).
 ''' </summary>
 Public Class NcallTests

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Sales order import (fImportSalesOrderFile, FrmObteTra.39.vb) behind its validator
+''' Sales order import (fImportSalesOrderFile, FrmObteTra.ImportSalesOrder.vb) behind its validator
 ''' (fValidateSalesOrderFile), run as Next runs them on a layout saved through FrmSalesOrderStructure.
 ''' </summary>
 Public Class SalesOrderTests

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Audit transaction import (fimporttransactionfile, FrmObteTra.41.vb) behind its validator
+''' Audit transaction import (fimporttransactionfile, FrmObteTra.ImportTransaction.vb) behind its validator
 ''' (fValidateTransactionFile), run as Next runs them on a layout saved through frmTransactionStructure.
 ''' </summary>
 Public Class TransactionTests
