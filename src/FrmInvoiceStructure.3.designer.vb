@@ -1,4 +1,0 @@
-Partial Class FrmInvoiceStructure
-    Inherits System.Windows.Forms.Form
-
-End Class

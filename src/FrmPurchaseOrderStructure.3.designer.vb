@@ -1,4 +1,0 @@
-Partial Class FrmPurchaseOrderStructure
-    Inherits System.Windows.Forms.Form
-
-End Class

@@ -1,4 +1,0 @@
-Partial Class FrmSalesOrderStructure
-    Inherits System.Windows.Forms.Form
-
-End Class

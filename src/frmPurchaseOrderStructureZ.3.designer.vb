@@ -1,4 +1,0 @@
-Partial Class frmPurchaseOrderStructureZ
-    Inherits System.Windows.Forms.Form
-
-End Class
