@@ -54,7 +54,7 @@ Partial Public Class FrmObteTra
         End If
 
     End Sub
-    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BttnBrowse.Click
+    Private Sub BttnBrowse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BttnBrowse.Click
         Dim frm As frmPriceListStructure
         Dim strInitialDirectory As String
         strInitialDirectory = ""
@@ -389,7 +389,7 @@ Partial Public Class FrmObteTra
 
 
     End Sub
-    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_Browse_Import.Click
+    Private Sub Btn_Browse_Import_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_Browse_Import.Click
         ' Browse folder
         Dim folderBrowserDialogBrowse As FolderBrowserDialog
         Dim DlgResult As DialogResult
@@ -401,7 +401,7 @@ Partial Public Class FrmObteTra
             TxtBoxImportPath.Text = folderBrowserDialogBrowse.SelectedPath
         End If
     End Sub
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_Browse_Failed.Click
+    Private Sub Btn_Browse_Failed_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_Browse_Failed.Click
         ' Browse folder
         Dim folderBrowserDialogBrowse As FolderBrowserDialog
         Dim DlgResult As DialogResult
@@ -414,7 +414,7 @@ Partial Public Class FrmObteTra
             TxtBoxFailedPath.Text = folderBrowserDialogBrowse.SelectedPath
         End If
     End Sub
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_Browse_Success.Click
+    Private Sub Btn_Browse_Success_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_Browse_Success.Click
         ' Browse folder
         Dim folderBrowserDialogBrowse As FolderBrowserDialog
         Dim DlgResult As DialogResult

@@ -260,7 +260,7 @@ Partial Public Class FrmObteTra
         f.Dispose()
     End Sub
 
-    Private Sub Button1_Click_1(sender As Object, e As EventArgs) Handles Button1.Click
+    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         fimportPriceListFile()
         fimportBOMFile()
     End Sub

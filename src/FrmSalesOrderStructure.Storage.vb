@@ -250,7 +250,7 @@ Partial Public Class FrmSalesOrderStructure
 
     End Function
 
-    Private Sub FrmInvoiceStructure_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FrmSalesOrderStructure_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
     End Sub
     ''' <summary>

@@ -45,7 +45,7 @@ Public Class frmCustomerStructure
     Private Function fStoreTofile(ByVal FilenameIn As String, ByVal FullPathIn As String)
         Dim Filename = FilenameIn
         Dim FullPath = FullPathIn
-        Dim objReader As System.IO.StreamWriter = Nothing
+        Dim objWriter As System.IO.StreamWriter = Nothing
 
         Dim strvalue As String
         Dim strnewvalue As String
@@ -53,7 +53,7 @@ Public Class frmCustomerStructure
             ' The StreamWriter creates the file or overwrites it. If the config folder is missing
             ' or the file cannot be opened, the exception lands in the Catch below, a message is
             ' shown and False is returned.
-            objReader = New System.IO.StreamWriter(FullPath)
+            objWriter = New System.IO.StreamWriter(FullPath)
 
             ' One line is written per field, in a fixed order that fLoadfields reads back by
             ' position. Moving, adding or removing a line here without the same change there
@@ -63,310 +63,310 @@ Public Class frmCustomerStructure
             If Not IsDBNull(TxtCFSageAccountREf.Text) Then
                 strnewvalue = TxtCFSageAccountREf.Text
             End If
-            objReader.WriteLine(strnewvalue)
+            objWriter.WriteLine(strnewvalue)
 
             strnewvalue = ""
             If Not IsDBNull(TxtCFAccountName.Text) Then
                 strnewvalue = TxtCFAccountName.Text
             End If
-            objReader.WriteLine(strnewvalue)
+            objWriter.WriteLine(strnewvalue)
 
             strnewvalue = ""
             If Not IsDBNull(TxtCFStreet1.Text) Then
                 strnewvalue = TxtCFStreet1.Text
             End If
-            objReader.WriteLine(strnewvalue)
+            objWriter.WriteLine(strnewvalue)
 
             strnewvalue = ""
             If Not IsDBNull(TxtCFStreet2.Text) Then
                 strnewvalue = TxtCFStreet2.Text
             End If
-            objReader.WriteLine(strnewvalue)
+            objWriter.WriteLine(strnewvalue)
 
             strnewvalue = ""
             If Not IsDBNull(TxtCFTown.Text) Then
                 strnewvalue = TxtCFTown.Text
             End If
-            objReader.WriteLine(strnewvalue)
+            objWriter.WriteLine(strnewvalue)
 
             strnewvalue = ""
             If Not IsDBNull(TxtCFCounty.Text) Then
                 strnewvalue = TxtCFCounty.Text
             End If
-            objReader.WriteLine(strnewvalue)
+            objWriter.WriteLine(strnewvalue)
 
             strnewvalue = ""
             If Not IsDBNull(TxtCFPostCode.Text) Then
                 strnewvalue = TxtCFPostCode.Text
             End If
-            objReader.WriteLine(strnewvalue)
+            objWriter.WriteLine(strnewvalue)
 
 
             strnewvalue = ""
             If Not IsDBNull(TxtCFCountryCode.Text) Then
                 strnewvalue = TxtCFCountryCode.Text
             End If
-            objReader.WriteLine(strnewvalue)
+            objWriter.WriteLine(strnewvalue)
 
 
             strnewvalue = ""
             If Not IsDBNull(TxtCFVatREgistration.Text) Then
                 strnewvalue = TxtCFVatREgistration.Text
             End If
-            objReader.WriteLine(strnewvalue)
+            objWriter.WriteLine(strnewvalue)
 
             strnewvalue = ""
             If Not IsDBNull(TxtCFContactName.Text) Then
                 strnewvalue = TxtCFContactName.Text
             End If
-            objReader.WriteLine(strnewvalue)
+            objWriter.WriteLine(strnewvalue)
 
             strnewvalue = ""
             If Not IsDBNull(TxtCFTradeContact.Text) Then
                 strnewvalue = TxtCFTradeContact.Text
             End If
-            objReader.WriteLine(strnewvalue)
+            objWriter.WriteLine(strnewvalue)
 
 
             strnewvalue = ""
             If Not IsDBNull(TxtCFPhone1.Text) Then
                 strnewvalue = TxtCFPhone1.Text
             End If
-            objReader.WriteLine(strnewvalue)
+            objWriter.WriteLine(strnewvalue)
 
 
             strnewvalue = ""
             If Not IsDBNull(TxtCFPhone2.Text) Then
                 strnewvalue = TxtCFPhone2.Text
             End If
-            objReader.WriteLine(strnewvalue)
+            objWriter.WriteLine(strnewvalue)
 
 
             strnewvalue = ""
             If Not IsDBNull(TxtCFFax.Text) Then
                 strnewvalue = TxtCFFax.Text
             End If
-            objReader.WriteLine(strnewvalue)
+            objWriter.WriteLine(strnewvalue)
 
 
             strnewvalue = ""
             If Not IsDBNull(TxtCFWebsite.Text) Then
                 strnewvalue = TxtCFWebsite.Text
             End If
-            objReader.WriteLine(strnewvalue)
+            objWriter.WriteLine(strnewvalue)
 
 
             strnewvalue = ""
             If Not IsDBNull(TxtCFEmail.Text) Then
                 strnewvalue = TxtCFEmail.Text
             End If
-            objReader.WriteLine(strnewvalue)
+            objWriter.WriteLine(strnewvalue)
 
             strnewvalue = ""
             If Not IsDBNull(TxtCFEmail2.Text) Then
                 strnewvalue = TxtCFEmail2.Text
             End If
-            objReader.WriteLine(strnewvalue)
+            objWriter.WriteLine(strnewvalue)
 
             strnewvalue = ""
             If Not IsDBNull(TxtCFEmail3.Text) Then
                 strnewvalue = TxtCFEmail3.Text
             End If
-            objReader.WriteLine(strnewvalue)
+            objWriter.WriteLine(strnewvalue)
 
             strnewvalue = ""
             If Not IsDBNull(TxtCFSendViaEmail.Text) Then
                 strnewvalue = TxtCFSendViaEmail.Text
             End If
-            objReader.WriteLine(strnewvalue)
+            objWriter.WriteLine(strnewvalue)
 
             strnewvalue = ""
             If Not IsDBNull(TxtCFAnalysis1.Text) Then
                 strnewvalue = TxtCFAnalysis1.Text
             End If
-            objReader.WriteLine(strnewvalue)
+            objWriter.WriteLine(strnewvalue)
 
             strnewvalue = ""
             If Not IsDBNull(TxtCFAnalysis2.Text) Then
                 strnewvalue = TxtCFAnalysis2.Text
             End If
-            objReader.WriteLine(strnewvalue)
+            objWriter.WriteLine(strnewvalue)
 
             strnewvalue = ""
             If Not IsDBNull(TxtCFAnalysis3.Text) Then
                 strnewvalue = TxtCFAnalysis3.Text
             End If
-            objReader.WriteLine(strnewvalue)
+            objWriter.WriteLine(strnewvalue)
 
 
             strnewvalue = ""
             If Not IsDBNull(TxtCFDefaultNominal.Text) Then
                 strnewvalue = TxtCFDefaultNominal.Text
             End If
-            objReader.WriteLine(strnewvalue)
+            objWriter.WriteLine(strnewvalue)
 
 
             strnewvalue = ""
             If Not IsDBNull(TxtCFUseDefaultNominalCode.Text) Then
                 strnewvalue = TxtCFUseDefaultNominalCode.Text
             End If
-            objReader.WriteLine(strnewvalue)
+            objWriter.WriteLine(strnewvalue)
 
 
             strnewvalue = ""
             If Not IsDBNull(TxtCFDefaultTaxCode.Text) Then
                 strnewvalue = TxtCFDefaultTaxCode.Text
             End If
-            objReader.WriteLine(strnewvalue)
+            objWriter.WriteLine(strnewvalue)
 
             strnewvalue = ""
             If Not IsDBNull(TxtCFUseDefaultTaxforPurchases.Text) Then
                 strnewvalue = TxtCFUseDefaultTaxforPurchases.Text
             End If
-            objReader.WriteLine(strnewvalue)
+            objWriter.WriteLine(strnewvalue)
 
             strnewvalue = ""
             If Not IsDBNull(TxtCFDepartment.Text) Then
                 strnewvalue = TxtCFDepartment.Text
             End If
-            objReader.WriteLine(strnewvalue)
+            objWriter.WriteLine(strnewvalue)
 
 
             strnewvalue = ""
             If Not IsDBNull(TxtCFCurrencyCode.Text) Then
                 strnewvalue = TxtCFCurrencyCode.Text
             End If
-            objReader.WriteLine(strnewvalue)
+            objWriter.WriteLine(strnewvalue)
 
             strnewvalue = ""
             If Not IsDBNull(TxtCFCreditLimit.Text) Then
                 strnewvalue = TxtCFCreditLimit.Text
             End If
-            objReader.WriteLine(strnewvalue)
+            objWriter.WriteLine(strnewvalue)
 
             strnewvalue = ""
             If Not IsDBNull(TxtCFPaymentDue.Text) Then
                 strnewvalue = TxtCFPaymentDue.Text
             End If
-            objReader.WriteLine(strnewvalue)
+            objWriter.WriteLine(strnewvalue)
 
             strnewvalue = ""
             If Not IsDBNull(TxtCFTermsAgreed.Text) Then
                 strnewvalue = TxtCFTermsAgreed.Text
             End If
-            objReader.WriteLine(strnewvalue)
+            objWriter.WriteLine(strnewvalue)
 
             strnewvalue = ""
             If Not IsDBNull(TxtCFBankAccountNumber.Text) Then
                 strnewvalue = TxtCFBankAccountNumber.Text
             End If
-            objReader.WriteLine(strnewvalue)
+            objWriter.WriteLine(strnewvalue)
 
             strnewvalue = ""
             If Not IsDBNull(TxtCFBankName.Text) Then
                 strnewvalue = TxtCFBankName.Text
             End If
-            objReader.WriteLine(strnewvalue)
+            objWriter.WriteLine(strnewvalue)
 
             strnewvalue = ""
             If Not IsDBNull(TxtCFBankAccountName.Text) Then
                 strnewvalue = TxtCFBankAccountName.Text
             End If
-            objReader.WriteLine(strnewvalue)
+            objWriter.WriteLine(strnewvalue)
 
             strnewvalue = ""
             If Not IsDBNull(TxtCFBankSortCode.Text) Then
                 strnewvalue = TxtCFBankSortCode.Text
             End If
-            objReader.WriteLine(strnewvalue)
+            objWriter.WriteLine(strnewvalue)
 
             strnewvalue = ""
             If Not IsDBNull(TxtCFBankRollNumber.Text) Then
                 strnewvalue = TxtCFBankRollNumber.Text
             End If
-            objReader.WriteLine(strnewvalue)
+            objWriter.WriteLine(strnewvalue)
 
             strnewvalue = ""
             If Not IsDBNull(TxtCFBankAddress1.Text) Then
                 strnewvalue = TxtCFBankAddress1.Text
             End If
-            objReader.WriteLine(strnewvalue)
+            objWriter.WriteLine(strnewvalue)
 
             strnewvalue = ""
             If Not IsDBNull(TxtCFBankAddress2.Text) Then
                 strnewvalue = TxtCFBankAddress2.Text
             End If
-            objReader.WriteLine(strnewvalue)
+            objWriter.WriteLine(strnewvalue)
 
             strnewvalue = ""
             If Not IsDBNull(TxtCFBankAddress3.Text) Then
                 strnewvalue = TxtCFBankAddress3.Text
             End If
-            objReader.WriteLine(strnewvalue)
+            objWriter.WriteLine(strnewvalue)
 
             strnewvalue = ""
             If Not IsDBNull(TxtCFBankAddress4.Text) Then
                 strnewvalue = TxtCFBankAddress4.Text
             End If
-            objReader.WriteLine(strnewvalue)
+            objWriter.WriteLine(strnewvalue)
 
             strnewvalue = ""
             If Not IsDBNull(TxtCFBankAddress5.Text) Then
                 strnewvalue = TxtCFBankAddress5.Text
             End If
-            objReader.WriteLine(strnewvalue)
+            objWriter.WriteLine(strnewvalue)
 
             strnewvalue = ""
             If Not IsDBNull(TxtCFBankBicSwift.Text) Then
                 strnewvalue = TxtCFBankBicSwift.Text
             End If
-            objReader.WriteLine(strnewvalue)
+            objWriter.WriteLine(strnewvalue)
 
             strnewvalue = ""
             If Not IsDBNull(TxtCFIBAN.Text) Then
                 strnewvalue = TxtCFIBAN.Text
             End If
-            objReader.WriteLine(strnewvalue)
+            objWriter.WriteLine(strnewvalue)
 
             strnewvalue = ""
             If Not IsDBNull(TxtCFBankAddRef1.Text) Then
                 strnewvalue = TxtCFBankAddRef1.Text
             End If
-            objReader.WriteLine(strnewvalue)
+            objWriter.WriteLine(strnewvalue)
 
             strnewvalue = ""
             If Not IsDBNull(TxtCFBankAddRef2.Text) Then
                 strnewvalue = TxtCFBankAddRef2.Text
             End If
-            objReader.WriteLine(strnewvalue)
+            objWriter.WriteLine(strnewvalue)
 
             strnewvalue = ""
             If Not IsDBNull(txtCFBankRef3.Text) Then
                 strnewvalue = txtCFBankRef3.Text
             End If
-            objReader.WriteLine(strnewvalue)
+            objWriter.WriteLine(strnewvalue)
 
 
             strnewvalue = ""
             If Not IsDBNull(TxtNoOfHeadingLines.Text) Then
                 strnewvalue = TxtNoOfHeadingLines.Text
             End If
-            objReader.WriteLine(strnewvalue)
+            objWriter.WriteLine(strnewvalue)
 
             strnewvalue = ""
             If Not IsDBNull(TxtDefaultLocation.Text) Then
                 strnewvalue = TxtDefaultLocation.Text
             End If
-            objReader.WriteLine(strnewvalue)
+            objWriter.WriteLine(strnewvalue)
 
-            objReader.Close()
+            objWriter.Close()
             Return True
 
 
         Catch ex As Exception
-            If objReader IsNot Nothing Then
+            If objWriter IsNot Nothing Then
                 Try
-                    objReader.Close()
+                    objWriter.Close()
                 Catch
                 End Try
             End If
@@ -843,7 +843,7 @@ Public Class frmCustomerStructure
     End Function
     Private Sub BtnSFSave_Click(sender As Object, e As EventArgs) Handles BtnCFSave.Click
 
-        Dim objReader As System.IO.StreamWriter
+        Dim objWriter As System.IO.StreamWriter
 
         Dim strvalue As String
         Dim strnewvalue As String
@@ -1019,16 +1019,16 @@ Public Class frmCustomerStructure
             FrmObteTra.MakeFile(Strfilepath)
 
             Try
-                Dim objReader As System.IO.StreamWriter
+                Dim objWriter As System.IO.StreamWriter
 
-                objReader = New System.IO.StreamWriter(Strfilepath)
+                objWriter = New System.IO.StreamWriter(Strfilepath)
                 Dim i As Integer
                 For i = 1 To 46 ' Blank column positions; the heading line count and default folder follow
-                    objReader.WriteLine("")
+                    objWriter.WriteLine("")
                 Next i
-                objReader.WriteLine("0")
-                objReader.WriteLine("")
-                objReader.Close()
+                objWriter.WriteLine("0")
+                objWriter.WriteLine("")
+                objWriter.Close()
             Catch ex As Exception
                 MsgBox("Unable to update settings " & Strfilepath, MsgBoxStyle.OkOnly, " Update Settings")
             End Try

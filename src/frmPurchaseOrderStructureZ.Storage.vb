@@ -245,7 +245,7 @@ Partial Public Class frmPurchaseOrderStructureZ
             Return False
         End Try
     End Function
-    Private Sub FrmInvoiceStructure_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmPurchaseOrderStructureZ_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
     End Sub
     ''' <summary>
