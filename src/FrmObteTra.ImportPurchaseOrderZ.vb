@@ -250,7 +250,7 @@ Partial Public Class FrmObteTra
                     End If
                     ' For each record - extract the data items (comma separated)
                     Array.Clear(DataArray, 0, DataArray.Length)
-                    For MyCounter = 1 To CInt(Len(CurrentLine))
+                    For MyCounter = 1 To Len(CurrentLine)
                         If Mid(CurrentLine, MyCounter, 1) = Chr(44) Then
                             Col = Col + 1
                             DataArray(Col) = Temp
