@@ -509,7 +509,6 @@ Partial Public Class FrmObteTra
                         ' value, not as the version of the selected company.
                         If arraysageversion(k) <> "" AndAlso (StrSageVersion = "" OrElse New Version(arraysageversion(k)) > New Version(StrSageVersion)) Then
                             StrSageVersion = arraysageversion(k)
-                            bMultipleVersions = True
                         End If
                     End If
                     k = k + 1
