@@ -389,9 +389,7 @@ Partial Public Class FrmObteTra
                         'it's a new order
                         If sLineProductByFile = 0 Or sLineOrderByFile = 0 Then
                         Else
-                            If sLineProductByFile > 0 And sLineOrderByFile > 0 Then
-                                SubWriteError("Order cannot be both product and service format  ", lngRecordNoCount, frmSalesOrderDups.TxtIFOrderOrProforma.Text)
-                            End If
+                            SubWriteError("Order cannot be both product and service format  ", lngRecordNoCount, frmSalesOrderDups.TxtIFOrderOrProforma.Text)
                         End If
                         If sLineOrderByFileLastOrder <> sLineOrderAccount Then
                             SubWriteError("Cannot have different customer accounts on the same order  ", lngRecordNoCount, frmSalesOrderDups.TxtIFOrderOrProforma.Text)
@@ -2007,9 +2005,7 @@ Partial Public Class FrmObteTra
 eof:
         If sLineProductByFile = 0 Or sLineOrderByFile = 0 Then
         Else
-            If sLineProductByFile > 0 And sLineOrderByFile > 0 Then
-                SubWriteError("Order cannot be both product and service format  ", lngRecordNoCount, sLineOrderReference)
-            End If
+            SubWriteError("Order cannot be both product and service format  ", lngRecordNoCount, sLineOrderReference)
         End If
         If sLineOrderByFileLastOrder = "" Then
             sLineOrderByFileLastOrder = sLineOrderAccount
