@@ -554,8 +554,6 @@ Partial Public Class FrmSalesOrderStructure
                 GoTo End_Function
             End If
             intValidate(TxtIFLineUnits.Text) = intValidate(TxtIFLineUnits.Text) + 1
-        Else
-
         End If
         If Not IsDBNull(TxtIFLineVATCode) And TxtIFLineVATCode.Text <> "" Then
             If Not IsNumeric(TxtIFLineVATCode.Text) Then
