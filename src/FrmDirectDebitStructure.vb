@@ -342,12 +342,7 @@ exit_label:
 
             srcOut.Close()
         Catch ex As Exception
-            If srcOut IsNot Nothing Then
-                Try
-                    srcOut.Close()
-                Catch
-                End Try
-            End If
+            FrmObteTra.CloseWriter(srcOut)
             strerror = ""
             strerror = ex.Message
             MsgBox("Unable to update settings " & strFullPath, , "Update settings")

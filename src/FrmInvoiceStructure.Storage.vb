@@ -385,12 +385,7 @@ Partial Public Class FrmInvoiceStructure
             Myfile.Close()
             Return True
         Catch ex As Exception
-            If Myfile IsNot Nothing Then
-                Try
-                    Myfile.Close()
-                Catch
-                End Try
-            End If
+            FrmObteTra.CloseWriter(Myfile)
             Dim ErrString As String
             ErrString = ""
             ErrString = ex.Message

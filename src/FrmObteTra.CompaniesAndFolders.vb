@@ -470,6 +470,18 @@ Partial Public Class FrmObteTra
         Return True
     End Function
     ''' <summary>
+    ''' Closes a settings file writer, as after a failed write. A writer never opened (Nothing) is
+    ''' skipped, and a Close that fails again while flushing is ignored, as the write failure has
+    ''' already been reported.
+    ''' </summary>
+    Public Shared Sub CloseWriter(ByVal Writer As System.IO.TextWriter)
+        If Writer Is Nothing Then Exit Sub
+        Try
+            Writer.Close()
+        Catch
+        End Try
+    End Sub
+    ''' <summary>
     ''' FileInfo.Exists is False for a directory, so each "company" check only matches a file. A
     ''' path that FileInfo rejects shows a message box and returns False.
     ''' </summary>

@@ -363,12 +363,7 @@ Partial Public Class FrmPurchaseOrderStructure
             Return True
 
         Catch ex As Exception
-            If objWriter IsNot Nothing Then
-                Try
-                    objWriter.Close()
-                Catch
-                End Try
-            End If
+            FrmObteTra.CloseWriter(objWriter)
             ' Any failure to open or write the file lands here. The user sees only the path.
             Errtext = ""
             Errtext = ex.Message

@@ -239,12 +239,7 @@ Partial Public Class FrmSalesOrderStructure
             MsgBox("Unable to update settings " & FullPath, MsgBoxStyle.OkOnly, "Update settings")
             Return False
         Finally
-            If file IsNot Nothing Then
-                Try
-                    file.Close()
-                Catch
-                End Try
-            End If
+            FrmObteTra.CloseWriter(file)
         End Try
 
 

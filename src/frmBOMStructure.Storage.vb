@@ -554,12 +554,7 @@ Partial Public Class frmBOMStructure
             Return True
 
         Catch ex As Exception
-            If SW IsNot Nothing Then
-                Try
-                    SW.Close()
-                Catch
-                End Try
-            End If
+            FrmObteTra.CloseWriter(SW)
             strEx = ""
             strEx = ex.Message
             ' Any failure while opening or writing ends here. The user sees only the path, and the

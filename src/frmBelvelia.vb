@@ -128,12 +128,7 @@ Public Class frmBelvelia
             Return True
 
         Catch ex As Exception
-            If sw IsNot Nothing Then
-                Try
-                    sw.Close()
-                Catch
-                End Try
-            End If
+            FrmObteTra.CloseWriter(sw)
             ' A failed write shows a message and returns False, so the caller keeps the form
             ' open.
             strerror = ""

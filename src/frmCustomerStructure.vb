@@ -364,12 +364,7 @@ Public Class frmCustomerStructure
 
 
         Catch ex As Exception
-            If objWriter IsNot Nothing Then
-                Try
-                    objWriter.Close()
-                Catch
-                End Try
-            End If
+            FrmObteTra.CloseWriter(objWriter)
             strvalue = ""
             strvalue = ex.Message
             MsgBox("Unable to update settings " & FullPath, MsgBoxStyle.OkOnly, "Update settings")

@@ -147,12 +147,7 @@ Public Class frmJalmeTor
 
             swex.Close()
         Catch ex As Exception
-            If swex IsNot Nothing Then
-                Try
-                    swex.Close()
-                Catch
-                End Try
-            End If
+            FrmObteTra.CloseWriter(swex)
             strMsg = ""
             strMsg = ex.Message
             MsgBox("Unable to update settings " & strPathout, MsgBoxStyle.OkOnly, "Update settings")

@@ -391,12 +391,7 @@ Partial Public Class frmNCALLStructure
             writers.Close()
             Return True
         Catch ex As Exception
-            If writers IsNot Nothing Then
-                Try
-                    writers.Close()
-                Catch
-                End Try
-            End If
+            FrmObteTra.CloseWriter(writers)
             Dim strmessage As String = ""
             strmessage = ex.Message
             ' The exception text is not shown; the message names only the path that could not be

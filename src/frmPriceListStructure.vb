@@ -327,12 +327,7 @@ ExitProcedure:
             WriteFile.Close()
             Return True
         Catch ErrorText As Exception
-            If WriteFile IsNot Nothing Then
-                Try
-                    WriteFile.Close()
-                Catch
-                End Try
-            End If
+            FrmObteTra.CloseWriter(WriteFile)
             EHMString = ""
             EHMString = ErrorText.Message
             MsgBox("Unable to update settings " & FullPath, 0, "Update settings")

@@ -235,12 +235,7 @@ Partial Public Class frmPurchaseOrderStructureZ
             ' Error. Can't save data. Inform the user.
             Errstr = ""
             Errstr = myException.Message
-            If MyWriter IsNot Nothing Then
-                Try
-                    MyWriter.Close()
-                Catch
-                End Try
-            End If
+            FrmObteTra.CloseWriter(MyWriter)
             MsgBox("Unable to update settings " & StrPath, MsgBoxStyle.OkOnly, "Update settings")
             Return False
         End Try

@@ -308,12 +308,7 @@ Partial Public Class frmStockStructure
             MsgBox("Unable to update settings " & strFullPath, , "Update settings")
             Return False
         Finally
-            If objfile IsNot Nothing Then
-                Try
-                    objfile.Close()
-                Catch
-                End Try
-            End If
+            FrmObteTra.CloseWriter(objfile)
         End Try
 
     End Function

@@ -264,12 +264,7 @@ Public Class frmSupplierStructure
             FWriter.Close()
             Return True
         Catch ex As Exception
-            If FWriter IsNot Nothing Then
-                Try
-                    FWriter.Close()
-                Catch
-                End Try
-            End If
+            FrmObteTra.CloseWriter(FWriter)
             strerror = ""
             strerror = ex.Message
             MsgBox("Unable to update settings " & Strpath, MsgBoxStyle.OkOnly, "Update settings")

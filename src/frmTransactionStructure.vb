@@ -196,12 +196,7 @@ Public Class frmTransactionStructure
             sw.Close()
             Return True
         Catch ex As Exception
-            If sw IsNot Nothing Then
-                Try
-                    sw.Close()
-                Catch
-                End Try
-            End If
+            FrmObteTra.CloseWriter(sw)
             Dim strerror As String = ""
             strerror = ex.Message
             MsgBox("Unable to update settings " & FullPathIn, MsgBoxStyle.OkOnly, "Update settings")
