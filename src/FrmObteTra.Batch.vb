@@ -30,11 +30,11 @@ Partial Public Class FrmObteTra
                     ' 15 becomes 15 * 1000 * 60 = 900000. Wait is only called when bTimerRunning
                     ' is False.
                     If bTimerRunning = False Then Call Wait(CDec(TxtBoxInterval.Text) * 1000 * 60)
-                    ' The short sleep plus DoEvents lets BatchStopPressed be changed by the form
-                    ' between checks without pinning a CPU core.
-                    Threading.Thread.Sleep(150)
-                    Application.DoEvents()
                 End If
+                ' The short sleep plus DoEvents lets BatchStopPressed be changed by the form
+                ' between checks without pinning a CPU core, whatever the interval box holds.
+                Threading.Thread.Sleep(150)
+                Application.DoEvents()
             Loop Until BatchStopPressed = True
             Call fStartBatchUpload()
         Loop Until BatchStopPressed = True

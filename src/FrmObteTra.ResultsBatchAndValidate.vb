@@ -248,11 +248,11 @@ Partial Public Class FrmObteTra
                                     ' OverflowException above about 35791 minutes.
                                     Wait(CInt(CDec(TxtBoxInterval.Text) * 1000 * 60))
                                 End If
-                                ' A short sleep between DoEvents calls keeps the form responsive
-                                ' while polling.
-                                Thread.Sleep(150)
-                                System.Windows.Forms.Application.DoEvents()
                             End If
+                            ' A short sleep between DoEvents calls keeps the form responsive
+                            ' while polling, whatever the interval box holds.
+                            Thread.Sleep(150)
+                            System.Windows.Forms.Application.DoEvents()
                         Loop Until BatchStopPressed = True
                     Else
                         MessageBox.Show("Failed path cannot be the same as success path", "Cannot Start", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
