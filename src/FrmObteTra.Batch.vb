@@ -627,7 +627,7 @@ Partial Public Class FrmObteTra
                     ChkBoxSupplier.Checked = False
                     ChKBoxInvoice.Checked = True
                     ChkBoxCustomer.Checked = False
-                    ChKBoxInvoice.Checked = False
+                    ChkBoxPurchaseOrder.Checked = False
                     ChkBoxSalesOrder.Checked = False
                     ChKBoxTransimport.Checked = False
                     ListBoxBatchResults.Items.Add("Processing invoice file " & TxtFileToImport.Text)
@@ -714,7 +714,7 @@ Partial Public Class FrmObteTra
                     ChkBoxDirectDebit.Checked = True
                     ChkBoxNCALL.Checked = False
                     ChkBoxSupplier.Checked = False
-                    ChkBoxDirectDebit.Checked = False
+                    ChkBoxPurchaseOrder.Checked = False
                     ChkBoxCustomer.Checked = False
                     ChKBoxInvoice.Checked = False
                     ChkBoxSalesOrder.Checked = False
@@ -804,7 +804,7 @@ Partial Public Class FrmObteTra
                     ChkBoxNCALL.Checked = True
                     ChkBoxSupplier.Checked = False
                     ChkBoxSupplier.Checked = False
-                    ChkBoxNCALL.Checked = False
+                    ChkBoxDirectDebit.Checked = False
                     ChkBoxCustomer.Checked = False
                     ChKBoxInvoice.Checked = False
                     ChkBoxSalesOrder.Checked = False
