@@ -225,7 +225,7 @@ Public Class frmBelvelia
     ''' Validates the fields and the default folder, then writes the fixed settings file and closes
     ''' the form. On any failure the form stays open.
     ''' </summary>
-    Private Sub BtnSFSave_Click(sender As Object, e As EventArgs) Handles BtnTFSave.Click, BtnTFSave.MouseEnter
+    Private Sub BtnSFSave_Click(sender As Object, e As EventArgs) Handles BtnTFSave.Click
         Dim sFullPath As String
         Dim strerror As String
         Dim strstoredata As String

@@ -104,6 +104,9 @@ Public Class BelveliaTests
 
         ' The layout, saved through the structure form as a user would.
         Dim layout = OnUi(Function() New EllaZo.frmBelvelia())
+        ' Pointing at Save only colours it: nothing is checked or saved until it is clicked.
+        Dim save = CType(Member(layout, "BtnTFSave"), Control)
+        OnUi(Sub() GetType(Control).GetMethod("OnMouseEnter", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(save, {EventArgs.Empty}))
         For Each box In {"TxtTFTransactionType:1", "TxtTFAccountREf:2", "TxtTFDate:3", "TxtTFTransactionReference:4", "TxtTFDetails:" & details,
                          "TxtTFNetAmount:6", "TxtTFTaxCode:7", "TxtTFNominalCode:8", "TxtTFTaxAmount:9", "TxtTFDepartment:", "TxtNoOfHeadingLines:1",
                          "TxtDefaultLocation:" & folder}
