@@ -2,10 +2,30 @@ Option Explicit On
 Option Strict Off
 
 Imports System.Data
+Imports System.Security.Cryptography
 
 Partial Public Class FrmObteTra
     Inherits System.Windows.Forms.Form
 
+    ''' <summary>
+    ''' The Sage 50 password as line 4 of bfImports.cfg holds it: protected for this Windows user
+    ''' (DPAPI) and written as Base64, so the file does not show it.
+    ''' </summary>
+    Private Function ProtectPassword(ByVal strPassword As String) As String
+        Return Convert.ToBase64String(ProtectedData.Protect(System.Text.Encoding.UTF8.GetBytes(strPassword), Nothing, DataProtectionScope.CurrentUser))
+    End Function
+
+    ''' <summary>
+    ''' Reads back a password written by ProtectPassword. A line that does not unprotect, as one
+    ''' saved in plain text before, is taken as the password itself.
+    ''' </summary>
+    Private Function UnprotectPassword(ByVal strLine As String) As String
+        Try
+            Return System.Text.Encoding.UTF8.GetString(ProtectedData.Unprotect(Convert.FromBase64String(strLine), Nothing, DataProtectionScope.CurrentUser))
+        Catch ex As Exception
+            Return strLine
+        End Try
+    End Function
 
     ''' <summary>
     ''' Strips commas that sit inside double-quoted fields and then removes the quote marks around

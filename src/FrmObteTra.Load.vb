@@ -213,7 +213,7 @@ Partial Public Class FrmObteTra
             nexter = objStreamReader.ReadLine
             MskTxtBoxSage50UserName.Text = Mid(nexter, 1, 60) '*****CL202
             nexter = objStreamReader.ReadLine
-            MskTxtBoxSage50Password.Text = Mid(nexter, 1, 60) '*****CL202
+            MskTxtBoxSage50Password.Text = Mid(UnprotectPassword(nexter), 1, 60) '*****CL202
             nexter = objStreamReader.ReadLine
             ' Ticked whenever the file opens, whatever the saved values are.
             ChkBoxRememberSettings.Checked = True '*** CL211

@@ -25,6 +25,7 @@ Public Class SettingsTests
         SetText(form, "TxtBoxImportPath", "/tmp/EllaZoImport")
         SetText(form, "TxtBoxInterval", "0.5")
         SetText(form, "TxtBoxStockFolder", "StockFiles")
+        SetText(form, "MskTxtBoxSage50Password", "letmein")
         TakeMessages()
         Click(form, "BtnNext")
         Assert.Contains("Settings Saved", TakeMessages())
@@ -34,9 +35,20 @@ Public Class SettingsTests
                                  Return started
                              End Function)
         Try
+            ' The password is kept protected, not as typed.
+            Assert.NotEqual("letmein", File.ReadAllLines(ConfigFolder & "/bfImports.cfg")(3))
             Assert.Equal("/tmp/EllaZoImport", OnUi(Function() CType(Member(nextStart, "TxtBoxImportPath"), Control).Text))
             Assert.Equal("0.5", OnUi(Function() CType(Member(nextStart, "TxtBoxInterval"), Control).Text))
             Assert.Equal("StockFiles", OnUi(Function() CType(Member(nextStart, "TxtBoxStockFolder"), Control).Text))
+            Assert.Equal("letmein", OnUi(Function() CType(Member(nextStart, "MskTxtBoxSage50Password"), Control).Text))
+            ' A password that an earlier save kept as typed still comes back.
+            Dim lines = File.ReadAllLines(ConfigFolder & "/bfImports.cfg")
+            lines(3) = "letmein"
+            File.WriteAllLines(ConfigFolder & "/bfImports.cfg", lines)
+            Dim earlier = OnUi(Function() New EllaZo.FrmObteTra())
+            OnUi(Sub() earlier.Show())
+            Assert.Equal("letmein", OnUi(Function() CType(Member(earlier, "MskTxtBoxSage50Password"), Control).Text))
+            OnUi(Sub() earlier.Dispose())
         Finally
             OnUi(Sub()
                      nextStart.Dispose()
