@@ -259,10 +259,10 @@ Partial Public Class FrmObteTra
                                 If Len(Trim(strFields(frmStockStructure.TxtSFProductCode.Text))) > 30 Then
                                     SubWriteError("Stock code  cannot be larger than 30 characters   ", lngLineNo, frmStockStructure.TxtSFProductCode.Text)
                                 Else
-                                    oStockRecord.Fields.Item("STOCK_CODE").Value = (Trim(strFields(frmStockStructure.TxtSFProductCode.Text)))
-                                    ' This lookup uses the trimmed code as written in the file.
-                                    ' Its result sets blnRecordExists for the Added/Amended
-                                    ' decision.
+                                    oStockRecord.Fields.Item("STOCK_CODE").Value = (Trim(strFields(frmStockStructure.TxtSFProductCode.Text))).ToUpper
+                                    ' This lookup uses the trimmed, upper-cased code, as the one
+                                    ' below does. Its result sets blnRecordExists for the
+                                    ' Added/Amended decision.
                                     If oStockRecord.Find(False) Then
                                         blnRecordExists = True
                                     Else
