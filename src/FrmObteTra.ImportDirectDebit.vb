@@ -697,15 +697,15 @@ jump4:
                                 oHeaderData = oWS.CreateObject("HeaderData")
 
 
-                                ' This second walk matches on INV_REF alone and stops at the first
-                                ' header that matches.
+                                ' This second walk matches as the first one did, a non-deleted
+                                ' type 1 header with the field's INV_REF, and stops at the first.
                                 oHeaderData = oSalesRecord.link
                                 oHeaderData.movefirst
 
 
                                 Do
 
-                                    If oHeaderData.fields.item("INV_REF").value = inputrecord(frmValidateDirectDebitstruc.TxtDFCommentInvNo.Text) Then
+                                    If oHeaderData.fields.item("DELETED_FLAG").value <> True And oHeaderData.fields.item("TYPE").value = 1 And oHeaderData.fields.item("INV_REF").value = inputrecord(frmValidateDirectDebitstruc.TxtDFCommentInvNo.Text) Then
                                         ' The row amount is spread over the invoice's splits in
                                         ' order, each taking no more than its own outstanding
                                         ' value. For an amount of 150 against splits outstanding

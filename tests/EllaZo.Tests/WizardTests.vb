@@ -104,6 +104,8 @@ Public Class WizardTests
     <Fact>
     Public Sub DirectDebitFileShowsItsTotalsThenPostsAndAllocates()
         AddRecord("SalesRecord", "ACCOUNT_REF", "WIZD01")
+        ' A credit note of the invoice's reference, posted before it, is not what the receipt pays.
+        PostInvoice("WIZD01", "WIZINV1", 10, 0, 2)
         PostInvoice("WIZD01", "WIZINV1", 100, 20)
         SaveLayout("FrmDirectDebitStructure", "BtnTFSave", "TxtDFAccountRef=1;TxtDFCommentInvNo=2;TxtDFStatus=3;TxtDFAmount=4;TxtDFCollectionDate=5;" &
                    "TxtDFPayerName=6;TxtDFAccountName=7;TxtDFClient=8;TxtDFSageBankAccount=1200;ChkBoxImportPayment=True")
@@ -131,7 +133,7 @@ Public Class WizardTests
                      rows.Where(Function(r) Not r.StartsWith("Sales Allocation")))
         Assert.Single(rows, Function(r) r.StartsWith("Sales Allocation posted   WIZINV1"))
         Dim account = Record("SalesRecord", "ACCOUNT_REF", "WIZD01", "BALANCE", "MEMO")
-        Assert.Equal(45D, CDec(account(0)))
+        Assert.Equal(35D, CDec(account(0)))
         Assert.Contains("UnpaidTransaction :WIZINV1 For Client C1", account(1))
     End Sub
 
@@ -312,19 +314,19 @@ Public Class WizardTests
                End Function)
     End Sub
 
-    ''' <summary>Posts a sales invoice of one split to a customer unless its reference is there.</summary>
-    Private Shared Sub PostInvoice(account As String, reference As String, net As Decimal, tax As Decimal)
+    ''' <summary>Posts a sales invoice (or, by type, credit) of one split to a customer unless one of its type and reference is there.</summary>
+    Private Shared Sub PostInvoice(account As String, reference As String, net As Decimal, tax As Decimal, Optional type As Integer = 1)
         InSage(Function(ws)
                    Dim customer As Object = ws.CreateObject("SalesRecord")
                    customer.Fields.Item("ACCOUNT_REF").Value = account
                    customer.Find(False)
                    Dim headers As Object = customer.Link(), more As Boolean = headers.MoveFirst()
                    While more
-                       If CStr(headers.Fields.Item("INV_REF").Value) = reference Then Return False
+                       If CStr(headers.Fields.Item("INV_REF").Value) = reference AndAlso CInt(headers.Fields.Item("TYPE").Value) = type Then Return False
                        more = headers.MoveNext()
                    End While
                    Dim post As Object = ws.CreateObject("TransactionPost")
-                   post.Header("TYPE").Value = 1
+                   post.Header("TYPE").Value = type
                    post.Header("ACCOUNT_REF").Value = account
                    post.Header("DATE").Value = New Date(2024, 2, 1)
                    post.Header("INV_REF").Value = reference
