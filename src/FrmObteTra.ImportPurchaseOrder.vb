@@ -1868,9 +1868,8 @@ NominalCode:
                             ' pricing for this supplier and oStockRecord's code. The price is
                             ' rounded to STOCK_UNitDP places with banker's rounding: 1.125 at 2
                             ' places gives 1.12. oStockRecord changes only in the product lookup
-                            ' above, so for S1, S2 and M lines the code passed is that of the last
-                            ' product found.
-                            oPOPItem.fields.item("UNIT_PRICE").Value = oCustPricing.supplierunitprice(CStr(oPurchaseRecord("Account_Ref").value), CStr(oStockRecord("STOCK_CODE").value))
+                            ' above, so S1, S2 and M lines, which find no product, get 0.
+                            oPOPItem.fields.item("UNIT_PRICE").Value = If(blnStockFound, oCustPricing.supplierunitprice(CStr(oPurchaseRecord("Account_Ref").value), CStr(oStockRecord("STOCK_CODE").value)), 0)
                             dblUnitPrice = Math.Round(oPOPItem.fields.item("UNIT_PRICE").Value, intUnitDP)
                         End If
 
@@ -1885,7 +1884,7 @@ NominalCode:
 
                                 ' A blank price value follows the same rule as a missing price
                                 ' column.
-                                oPOPItem.fields.item("UNIT_PRICE").Value = oCustPricing.supplierunitprice(CStr(oPurchaseRecord("Account_Ref").value), CStr(oStockRecord("STOCK_CODE").value))
+                                oPOPItem.fields.item("UNIT_PRICE").Value = If(blnStockFound, oCustPricing.supplierunitprice(CStr(oPurchaseRecord("Account_Ref").value), CStr(oStockRecord("STOCK_CODE").value)), 0)
                                 dblUnitPrice = Math.Round(oPOPItem.fields.item("UNIT_PRICE").Value, intUnitDP)
                             End If
 
@@ -2029,9 +2028,9 @@ NominalCode:
                     If String.IsNullOrEmpty(frm2.TxtIFLineDepartment.Text) Then
 
 
-                        ' The department falls back from the product's department to the
-                        ' supplier's, and then to 0.
-                        If String.IsNullOrEmpty(oStockRecord.fields.item("DEPT_NUMBER").value) Then
+                        ' The department falls back from the product's department (when this
+                        ' line found one) to the supplier's, and then to 0.
+                        If blnStockFound = False Or String.IsNullOrEmpty(oStockRecord.fields.item("DEPT_NUMBER").value) Then
                             If String.IsNullOrEmpty(oPurchaseRecord.fields.item("DEPT_NUMBER").value) Then
                                 oPOPItem.fields.item("DEPT_NUMBER").Value = 0
                             Else
@@ -2045,7 +2044,7 @@ NominalCode:
                         If String.IsNullOrEmpty(Trim(strAryLine(frm2.TxtIFLineDepartment.Text))) Then
 
 
-                            If String.IsNullOrEmpty(oStockRecord.fields.item("DEPT_NUMBER").value) Then
+                            If blnStockFound = False Or String.IsNullOrEmpty(oStockRecord.fields.item("DEPT_NUMBER").value) Then
                                 If String.IsNullOrEmpty(oPurchaseRecord.fields.item("DEPT_NUMBER").value) Then
                                     oPOPItem.fields.item("DEPT_NUMBER").Value = 0
                                 Else
@@ -2362,9 +2361,9 @@ NominalCode:
                     'line nominal code
                     If String.IsNullOrEmpty(frm2.TxtIFLineNominalCode.Text) Then
                         ' With no nominal column, the supplier's default nominal applies when the
-                        ' supplier overrides product nominals. Otherwise the product's nominal
-                        ' code from oStockRecord is used.
-                        If oPurchaseRecord.fields.item("OVERRIDE_PRODUCT_NOMINAL").value = 1 Then
+                        ' supplier overrides product nominals or the line found no product.
+                        ' Otherwise the product's nominal code from oStockRecord is used.
+                        If oPurchaseRecord.fields.item("OVERRIDE_PRODUCT_NOMINAL").value = 1 Or blnStockFound = False Then
                             oPOPItem.fields.item("NOMINAL_CODE").value = oPurchaseRecord.fields.item("DEF_NOM_CODE").value
                         Else
                             oPOPItem.fields.item("NOMINAL_CODE").value = oStockRecord.fields.item("NOMINAL_CODE").value
@@ -2374,7 +2373,7 @@ NominalCode:
 
                         If String.IsNullOrEmpty(Trim(strAryLine(frm2.TxtIFLineNominalCode.Text))) Then
 
-                            If oPurchaseRecord.fields.item("OVERRIDE_PRODUCT_NOMINAL").value = 1 Then
+                            If oPurchaseRecord.fields.item("OVERRIDE_PRODUCT_NOMINAL").value = 1 Or blnStockFound = False Then
 
                                 oPOPItem.fields.item("NOMINAL_CODE").value = oPurchaseRecord.fields.item("DEF_NOM_CODE").value
 

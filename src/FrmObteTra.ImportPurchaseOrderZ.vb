@@ -50,6 +50,7 @@ Partial Public Class FrmObteTra
         Dim ValidCourier As Boolean = True
         Dim FoundProject As Boolean = False
         Dim ValidateItemHeldType As Boolean = False
+        Dim StockItemFound As Boolean = False
         Dim NoteModuleInstalled As Boolean = False
         Dim Row As Integer = 1
         Dim TotalRows As Long
@@ -1203,6 +1204,7 @@ AddLinesToPo:
                     End If
                     ValidateItemHeldType = False
                     StockModuleInstalled = False
+                    StockItemFound = False
                     ' Every line starts with stock code S3. A row whose product code is missing,
                     ' too long or not found keeps S3 as its code.
                     oPOPItem.fields.item("STOCK_CODE").value = "S3"
@@ -1284,11 +1286,10 @@ AddLinesToPo:
                                             Case "M"
                                                 StockModuleInstalled = True
                                                 oPOPItem.fields.item("STOCK_CODE").Value = DataArray(FrmPurchaseOrder.TxtIFLineProductCode.Text)
-                                            ' Only this branch positions oStockRecord. The later
+                                            ' Only this branch positions oStockRecord, so the later
                                             ' department, nominal code, tax code and supplier
-                                            ' price defaults all read oStockRecord, so for S1, S2,
-                                            ' S3 and M they see whichever stock record was last
-                                            ' found.
+                                            ' price defaults read it only when StockItemFound says
+                                            ' it holds this line's product.
                                             Case Else
 
                                                 oStockRecord.Fields.Item("STOCK_CODE").Value = DataArray(FrmPurchaseOrder.TxtIFLineProductCode.Text)
@@ -1296,6 +1297,7 @@ AddLinesToPo:
 
                                                     oPOPItem.fields.item("STOCK_CODE").Value = DataArray(FrmPurchaseOrder.TxtIFLineProductCode.Text)
                                                     FoundProject = True
+                                                    StockItemFound = True
 
                                                     If oStockRecord.fields.item("ITEM_TYPE").value = 2 Then
                                                         ValidateItemHeldType = True
@@ -1424,8 +1426,9 @@ AddLinesToPo:
                     End If
 
                     ' When no price column is configured, the supplier's price for this supplier
-                    ' and stock code is used, rounded to the stock unit decimal places from setup.
-                    ' For example, 1.23456 becomes 1.23 with 2 places. For items where
+                    ' and the line's stock item is used (0 for a line with no stock item), rounded
+                    ' to the stock unit decimal places from setup. For example, 1.23456 becomes
+                    ' 1.23 with 2 places. For items where
                     ' ValidateItemHeldType is set, an error is logged instead, and unitprice stays
                     ' 0.
                     If String.IsNullOrEmpty(FrmPurchaseOrder.TxtIFLineUnitPrice.Text) Then
@@ -1435,7 +1438,7 @@ AddLinesToPo:
                             Call SubWriteImportError("Must specify location of line unit price in file  ", CStr(InputLine), "")
                             Call SubWriteError("Must specify location of line unit price in file  ", CStr(InputLine), "")
                         Else
-                            oPOPItem.fields.item("UNIT_PRICE").value = oCustPricing.supplierunitprice(CStr(oPurchaseRecord("Account_Ref").value), CStr(oStockRecord("STOCK_CODE").value))
+                            oPOPItem.fields.item("UNIT_PRICE").value = If(StockItemFound, oCustPricing.supplierunitprice(CStr(oPurchaseRecord("Account_Ref").value), CStr(oStockRecord("STOCK_CODE").value)), 0)
 
                             unitprice = Math.Round(oPOPItem.fields.item("UNIT_PRICE").Value, StockUnitsDP)
                         End If
@@ -1447,7 +1450,7 @@ AddLinesToPo:
                                 Call SubWriteError("Must specify location of line unit price in file  ", CStr(InputLine), "")
                             Else
 
-                                oPOPItem.fields.item("UNIT_PRICE").value = oCustPricing.supplierunitprice(CStr(oPurchaseRecord("Account_Ref").value), CStr(oStockRecord("STOCK_CODE").value))
+                                oPOPItem.fields.item("UNIT_PRICE").value = If(StockItemFound, oCustPricing.supplierunitprice(CStr(oPurchaseRecord("Account_Ref").value), CStr(oStockRecord("STOCK_CODE").value)), 0)
 
                                 unitprice = Math.Round(oPOPItem.fields.item("UNIT_PRICE").Value, StockUnitsDP)
                             End If
@@ -1552,11 +1555,12 @@ AddLinesToPo:
                     End If
 
                     ' With no department column, or a blank value, the department comes from the
-                    ' stock record. When that is empty, it comes from the supplier record, and
+                    ' line's stock item. When there is none, or its department is empty, it comes
+                    ' from the supplier record, and
                     ' when both are empty it is 0.
                     If String.IsNullOrEmpty(FrmPurchaseOrder.TxtIFLineDepartment.Text) Then
 
-                        If String.IsNullOrEmpty(oStockRecord.fields.item("DEPT_NUMBER").value) = True Then
+                        If StockItemFound = False Or String.IsNullOrEmpty(oStockRecord.fields.item("DEPT_NUMBER").value) = True Then
                             If String.IsNullOrEmpty(oPurchaseRecord.fields.item("DEPT_NUMBER").value) = True Then
                                 oPOPItem.fields.item("DEPT_NUMBER").Value = 0
 
@@ -1572,7 +1576,7 @@ AddLinesToPo:
                     Else
 
                         If String.IsNullOrEmpty(DataArray(FrmPurchaseOrder.TxtIFLineDepartment.Text)) Then
-                            If String.IsNullOrEmpty(oStockRecord.fields.item("DEPT_NUMBER").value) = True Then
+                            If StockItemFound = False Or String.IsNullOrEmpty(oStockRecord.fields.item("DEPT_NUMBER").value) = True Then
 
 
                                 If String.IsNullOrEmpty(oPurchaseRecord.fields.item("DEPT_NUMBER").value) = True Then
@@ -1804,11 +1808,11 @@ AddLinesToPo:
                     End If
 
                     ' With no nominal column, or a blank value, the supplier's default nominal
-                    ' code is used when OVERRIDE_PRODUCT_NOMINAL is 1. Otherwise the stock item's
-                    ' nominal code is used.
+                    ' code is used when OVERRIDE_PRODUCT_NOMINAL is 1 or the line has no stock item.
+                    ' Otherwise the stock item's nominal code is used.
                     If String.IsNullOrEmpty(FrmPurchaseOrder.TxtIFLineNominalCode.Text) Then
 
-                        If oPurchaseRecord.fields.item("OVERRIDE_PRODUCT_NOMINAL").value = 1 Then
+                        If oPurchaseRecord.fields.item("OVERRIDE_PRODUCT_NOMINAL").value = 1 Or StockItemFound = False Then
                             oPOPItem.fields.item("NOMINAL_CODE").value = oPurchaseRecord.fields.item("DEF_NOM_CODE").value
                         Else
                             oPOPItem.fields.item("NOMINAL_CODE").value = oStockRecord.fields.item("NOMINAL_CODE").value
@@ -1816,7 +1820,7 @@ AddLinesToPo:
                     Else
                         If String.IsNullOrEmpty(DataArray(FrmPurchaseOrder.TxtIFLineNominalCode.Text)) Then
 
-                            If oPurchaseRecord.fields.item("OVERRIDE_PRODUCT_NOMINAL").value = 1 Then
+                            If oPurchaseRecord.fields.item("OVERRIDE_PRODUCT_NOMINAL").value = 1 Or StockItemFound = False Then
 
                                 oPOPItem.fields.item("NOMINAL_CODE").value = oPurchaseRecord.fields.item("DEF_NOM_CODE").value
                             Else
@@ -1855,11 +1859,12 @@ AddLinesToPo:
                     End If
 
                     ' With no tax column, or a blank value, the supplier's default tax code is
-                    ' used when OVERRIDE_PRODUCT_TAX is 1. Otherwise the stock item's tax code is
-                    ' used, and TAX_RATE comes from the percentage table built at start.
+                    ' used when OVERRIDE_PRODUCT_TAX is 1 or the line has no stock item. Otherwise
+                    ' the stock item's tax code is used, and TAX_RATE comes from the percentage
+                    ' table built at start.
                     If String.IsNullOrEmpty(FrmPurchaseOrder.TxtIFLineVATCode.Text) Then
 
-                        If oPurchaseRecord.fields.item("OVERRIDE_PRODUCT_TAX").value = 1 Then
+                        If oPurchaseRecord.fields.item("OVERRIDE_PRODUCT_TAX").value = 1 Or StockItemFound = False Then
                             oPOPItem.FIELDS.ITEM("TAX_CODE").Value = oPurchaseRecord.FIELDS.ITEM("DEF_TAX_CODE").VALUE
                             Vatrate = oPurchaseRecord.FIELDS.ITEM("DEF_TAX_CODE").VALUE
                         Else
@@ -1872,7 +1877,7 @@ AddLinesToPo:
                         If String.IsNullOrEmpty(DataArray(FrmPurchaseOrder.TxtIFLineVATCode.Text)) Then
 
 
-                            If oPurchaseRecord.fields.item("OVERRIDE_PRODUCT_TAX").value = 1 Then
+                            If oPurchaseRecord.fields.item("OVERRIDE_PRODUCT_TAX").value = 1 Or StockItemFound = False Then
                                 oPOPItem.FIELDS.ITEM("TAX_CODE").Value = oPurchaseRecord.FIELDS.ITEM("DEF_TAX_CODE").VALUE
                                 Vatrate = oPurchaseRecord.FIELDS.ITEM("DEF_TAX_CODE").VALUE
                             Else

@@ -76,6 +76,10 @@ Public Class WizardTests
             ' Each line with an empty grouping key is an order of its own, and every one is posted.
             Assert.Empty(Validate("ChkBoxPurchaseOrder", header, "SUPP001,,STOCK001,1,7.25,Blue widget,01/03/2024,Each,5000,T1", "SUPP001,,STOCK001,2,7.25,Blue widget,01/03/2024,Each,5000,T1"))
             Assert.Equal(2, Import().Where(Function(r) Text.RegularExpressions.Regex.IsMatch(r(0), "Order +\d+ Posted")).Count)
+            ' With no price or nominal code, a message line takes neither from the stock line before it.
+            Assert.Empty(Validate("ChkBoxPurchaseOrder", header, "SUPP001,PO-M,STOCK001,1,,Blue widget,01/03/2024,Each,,T1", "SUPP001,PO-M,M,1,,Call-out note,01/03/2024,Each,,T1"))
+            number = Text.RegularExpressions.Regex.Match(Import().First(Function(r) r(2) = "PO-M")(0), "Order +(\d+)").Groups(1).Value
+            Assert.Equal({"7.25|4000", "0.00|5000"}, OrderLines(number, "UNIT_PRICE").Zip(OrderLines(number, "NOMINAL_CODE"), Function(price, nominal) price & "|" & CInt(nominal)))
         Finally
             form.bZtech = False
         End Try
